@@ -1,0 +1,3 @@
+Public Class C_CSV
+
+End Class

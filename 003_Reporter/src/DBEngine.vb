@@ -1,0 +1,276 @@
+Imports System.Data.SqlClient
+Imports System.IO
+Imports System.Xml
+
+''' <summary>
+''' Database functions
+''' </summary>
+Public Class DBEngine
+    ' Declarations
+    Public Shared ConnectionString As String = String.Empty ' Class based connection string used throughout this application
+    Private Shared SettingsFile As String = Application.StartupPath & "\DBEngine.settings"
+    Public Shared CurrentUser As String = String.Empty ' Name of current user
+    Public Shared LastError As String = String.Empty ' Last error discription
+    Public Shared LogChanges As Boolean = False
+
+
+    Public Shared Function BuildConnectionString(ByVal Server As String, ByVal Database As String, _
+                                                 ByVal Username As String, ByVal Password As String) As String
+        ' Assemble connection string to server and database
+        Try
+            Dim ConnStr As String = String.Empty
+            ' Database defaults to Master when Nothing is passed, so GetDatabases can connect
+            ' before a database is chosen. The key names written here are the ones the extract
+            ' functions below look for.
+            ConnStr = String.Format("Server={0};Database={1};User ID={2};Password={3};Trusted_Connection=false;Persist Security Info=False", _
+                                    Server, IIf(Database Is Nothing, "Master", Database), Username, Password)
+            Return ConnStr
+        Catch ex As Exception
+            Return String.Empty
+        End Try
+    End Function
+
+    Public Shared Function Server() As String
+        ' Extract Server from connection string
+        Dim sRes As String = String.Empty
+        ' Segments are split on ";" and the prefix match is case-sensitive, so "server=" is not
+        ' found. The first matching segment wins.
+        For Each Item As String In ConnectionString.Split(";")
+            If Item.StartsWith("Server=") Then
+                ' Everything after the first "=" is kept, so a value that itself contains "="
+                ' stays whole.
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            End If
+        Next
+        Return sRes
+    End Function
+
+    ''' <summary>
+    ''' This accepts User, Uid and User ID, whichever segment appears first.
+    ''' </summary>
+    Public Shared Function Username() As String
+        ' Extract user from connection string
+        Dim sRes As String = String.Empty
+        For Each Item As String In ConnectionString.Split(";")
+            If Item.StartsWith("User=") Then
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            ElseIf Item.StartsWith("Uid=") Then
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            ElseIf Item.StartsWith("User ID=") Then
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            End If
+        Next
+        Return sRes
+    End Function
+
+    ''' <summary>
+    ''' This accepts Password or Pwd, whichever segment appears first.
+    ''' </summary>
+    Public Shared Function Password() As String
+        ' Extract password from connection string
+        Dim sRes As String = String.Empty
+        For Each Item As String In ConnectionString.Split(";")
+            If Item.StartsWith("Password=") Then
+                ' Extract password from connection string
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            ElseIf Item.StartsWith("Pwd=") Then
+                ' Extract password from connection string
+                sRes = Item.Substring(Item.IndexOf("=") + 1)
+                Exit For
+            End If
+        Next
+        Return sRes
+    End Function
+
+    Public Shared Function DatabaseName() As String
+        ' Extract database name from connection string
+        Dim sRes As String = String.Empty
+        Try
+            For Each Item As String In ConnectionString.Split(";")
+                If Item.StartsWith("Database=") Then
+                    sRes = Item.Substring(Item.IndexOf("=") + 1)
+                    Exit For
+                End If
+            Next
+        Catch ex As Exception
+            sRes = String.Empty
+        End Try
+        Return sRes
+    End Function
+
+    ''' <summary>
+    ''' On failure this stores the message in LastError, shows it and returns False, so callers need
+    ''' no Try.
+    ''' </summary>
+    Public Shared Function TestConnection() As Boolean
+        ' Test connection with connection string
+        Dim conn As Object = Nothing
+        conn = New SqlConnection(ConnectionString)
+        Try
+            conn.Open()
+            conn.Close()
+            conn.Dispose()
+            Return True
+        Catch ex As Exception
+            LastError = ex.Message
+            MessageBox.Show(LastError, "Error connecting to database", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' This builds its own connection string against Master instead of using ConnectionString, so
+    ''' it works before a database is set. On failure it shows the error and returns the rows read
+    ''' so far, or an empty list.
+    ''' </summary>
+    Public Shared Function GetDatabases(ByVal Server, ByVal Username, ByVal Password) As ArrayList
+        ' Get all databases installed on the server
+        ' For backwards compatiblity reasons the return value is an arraylist
+        Dim oReturn As New ArrayList
+
+        Dim conn As Object = Nothing
+        Dim com As Object = Nothing
+        Dim result As Object = Nothing
+        ' Names are excluded by a substring test against this single string, not by comparing
+        ' whole entries.
+        Dim lb As String = "master,model,msdb,tempdb,information_schema,cdcol,mysql"
+
+        Dim ConnStr As String = BuildConnectionString(Server, Nothing, Username, Password)
+
+        Try
+            conn = New SqlConnection(ConnStr)
+            com = New SqlCommand("sp_databases", conn)
+            conn.Open()
+            result = com.ExecuteReader
+            Do While result.Read
+                If Not lb.Contains(result(0)) Then
+                    oReturn.Add(result(0))
+                End If
+            Loop
+        Catch ex As Exception
+            LastError = ex.Message
+            MessageBox.Show(LastError, "Error connecting to database", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' result and conn are still Nothing if the connection failed. Each cleanup has its own
+            ' Try, so a failure closing the reader does not prevent the connection from being
+            ' closed.
+            Try
+                result.Close()
+            Catch ex As Exception
+            End Try
+            Try
+                conn.Close()
+                conn.Dispose()
+            Catch ex As Exception
+            End Try
+        End Try
+        Return oReturn
+
+    End Function
+
+    Public Shared Sub Load()
+        ' Get connection information from settings file
+        ' The setting file for this module is DBEngine.settings
+        Try
+            Dim oDs As New DataSet
+            ' This expects the layout Save writes: first table, first row, with columns Server,
+            ' Database, Username and Password.
+            oDs.ReadXml(SettingsFile)
+            Dim dr As DataRow = oDs.Tables(0).Rows(0)
+            ConnectionString = BuildConnectionString(dr("Server"), dr("Database"), dr("Username"), dr("Password"))
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Loading DBEngine", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' Any load failure, including a missing file, rewrites the settings file from the
+            ' current ConnectionString, which is empty at first start.
+            Save()
+        End Try
+    End Sub
+
+    Public Shared Sub Save()
+        ' Save connection information to settings file
+        Try
+            ' The old file is removed before the new one is written. If the write below fails, no
+            ' settings file remains.
+            File.Delete(SettingsFile)
+            Dim oDS As New XmlDocument
+            With oDS
+
+                Dim [oN] As XmlElement = .CreateElement("DBEngine")
+                ' A new document has no DocumentElement, so InsertAfter with a Nothing reference
+                ' inserts the element first, making it the root.
+                oDS.InsertAfter([oN], oDS.DocumentElement)
+
+                Dim oE As XmlElement = .CreateElement("Server")
+                ' The values are read back from ConnectionString, so Save stores only what Load or
+                ' BuildConnectionString last assigned.
+                oE.InnerText = DBEngine.Server
+                [oN].AppendChild(oE)
+
+                oE = .CreateElement("Username")
+                oE.InnerText = DBEngine.Username
+                [oN].AppendChild(oE)
+
+                oE = .CreateElement("Password")
+                oE.InnerText = DBEngine.Password
+                [oN].AppendChild(oE)
+
+                oE = .CreateElement("Database")
+                oE.InnerText = DBEngine.DatabaseName
+                [oN].AppendChild(oE)
+
+                .Save(SettingsFile)
+            End With
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Saving DBEngine", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Public Shared Function GetReportDataSources() As ArrayList
+        ' Get SQL views used for reports and rqry
+        Dim oReturn As New ArrayList
+
+        Dim conn As Object = Nothing
+        Dim com As Object = Nothing
+        Dim result As Object = Nothing
+        Dim lb As String = "master,model,msdb,tempdb,information_schema,cdcol,mysql"
+        ' Only views whose names start with rqry are listed, in name order.
+        Dim SQL As String = "SELECT TABLE_NAME FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_TYPE = 'VIEW' AND TABLE_NAME LIKE 'rqry%' ORDER BY TABLE_NAME"
+
+        Try
+            conn = New SqlConnection(ConnectionString)
+            com = New SqlCommand(SQL, conn)
+            conn.Open()
+            result = com.ExecuteReader
+            Do While result.Read
+                ' Mid is 1-based, so Mid(name, 5) removes the four-character rqry prefix, e.g.
+                ' rqrySales becomes Sales.
+                If Not lb.Contains(result(0)) Then
+                    ' ignore system databases
+                    oReturn.Add(Mid(result(0), 5))
+                End If
+            Loop
+        Catch ex As Exception
+            LastError = ex.Message
+            MessageBox.Show(LastError, "Error connecting to database", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Try
+                result.Close()
+            Catch ex As Exception
+            End Try
+            Try
+                conn.Close()
+                conn.Dispose()
+            Catch ex As Exception
+            End Try
+        End Try
+        Return oReturn
+
+    End Function
+
+End Class
