@@ -6,8 +6,18 @@ cd "$(dirname "$0")"
 top=$(pwd)
 export MONO_IOMAP=all LANG=en_US.UTF-8
 dotnet build Enterprise.sln -nologo -v q >/dev/null || exit 1
+# The SQL Server stand-in on 127.0.0.1:1433 (localhost, and localhost\SQLEXPRESS through its browser),
+# databases in ./data; login sa with the password $SA_PASSWORD (default sa) when ./data is new.
+standin() {
+  if ! (echo > /dev/tcp/127.0.0.1/1433) 2>/dev/null; then
+    dotnet "$top/stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll" --port 1433 --data "$top/data" --sa-password "${SA_PASSWORD:-sa}" &
+    sleep 3
+  fi
+}
+# RunScript writes its error log to the desktop folder, which a Windows account always has.
+mkdir -p "$HOME/Desktop"
 run() { if [ -n "${DISPLAY:-}" ]; then mono "$@"; else xvfb-run -a -s "-screen 0 1280x900x24" mono "$@"; fi; }
 case "${1:-}" in
-  sqltool) run "$top/001_SQLTool/src/bin/Debug/net48/SQLTool.exe" ;;
+  sqltool) standin; run "$top/001_SQLTool/src/bin/Debug/net48/SQLTool.exe" ;;
   *) echo "usage: $0 sqltool"; exit 2 ;;
 esac

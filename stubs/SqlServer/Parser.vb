@@ -1,0 +1,833 @@
+' Stands in for Microsoft SQL Server: reads T-SQL as tokens and turns each statement into SQLite SQL
+' or a catalogue action. Statements run one by one, so a later one sees what an earlier one made.
+' Types travel with expressions: a select column that is an expression is named "alias" & Chr(1) & type;
+' a column's type not known yet is written Chr(2) & "table.column" & Chr(2) until its FROM is read.
+Public Class Tk
+  Public K As Char, T As String, U As String, P As Integer
+End Class
+
+Public Class Parser
+  Private ReadOnly s As Session, src As String, tk As New List(Of Tk)
+  Private i As Integer, first As Boolean = True, inView As Boolean, into As List(Of String), tp As String, tn As String
+  Private Const Ph As Char = ChrW(2)
+  Private Shared ReadOnly Starters As New HashSet(Of String)("SELECT INSERT UPDATE DELETE CREATE DROP ALTER USE EXEC EXECUTE IF ELSE BEGIN END SET DECLARE PRINT BACKUP RESTORE GO TRUNCATE COMMIT ROLLBACK RETURN".Split(" "c))
+  Private Shared ReadOnly Reserved As New HashSet(Of String)(("FROM WHERE GROUP ORDER HAVING UNION EXCEPT INTERSECT ON JOIN INNER LEFT RIGHT FULL OUTER CROSS INTO AS AND OR NOT " &
+    "IS IN LIKE BETWEEN WITH WHEN THEN CASE VALUES FOR OPTION COLLATE ASC DESC").Split(" "c).Concat(Starters))
+
+  Public Sub New(ses As Session, sql As String)
+    s = ses : src = sql
+    Dim p = 0, n = sql.Length
+    While p < n
+      Dim c = sql(p), st = p, k = "o"c, t As String
+      If Char.IsWhiteSpace(c) Then p += 1 : Continue While
+      If c = "-"c AndAlso p + 1 < n AndAlso sql(p + 1) = "-"c Then
+        While p < n AndAlso sql(p) <> vbLf : p += 1 : End While
+        Continue While
+      End If
+      If c = "/"c AndAlso p + 1 < n AndAlso sql(p + 1) = "*"c Then p = sql.IndexOf("*/", p + 2) : p = If(p < 0, n, p + 2) : Continue While
+      If (c = "N"c OrElse c = "n"c) AndAlso p + 1 < n AndAlso sql(p + 1) = "'"c Then p += 1 : c = "'"c
+      If c = "'"c OrElse c = "["c OrElse c = """"c Then
+        Dim cl = If(c = "["c, "]"c, c), sb As New StringBuilder
+        p += 1
+        Do
+          If p >= n Then Throw New SqlErr(105, "Unclosed quotation mark after the character string '" & sb.ToString() & "'.")
+          If sql(p) = cl AndAlso p + 1 < n AndAlso sql(p + 1) = cl Then
+            sb.Append(cl) : p += 2
+          ElseIf sql(p) = cl Then
+            p += 1 : Exit Do
+          Else
+            sb.Append(sql(p)) : p += 1
+          End If
+        Loop
+        k = If(c = "'"c, "s"c, "q"c) : t = sb.ToString()
+      ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso p + 1 < n AndAlso Char.IsDigit(sql(p + 1))) Then
+        While p < n AndAlso (Char.IsDigit(sql(p)) OrElse sql(p) = "."c) : p += 1 : End While
+        Dim m = Regex.Match(sql.Substring(p), "^[eE][-+]?\d+")
+        p += m.Length : k = "n"c : t = sql.Substring(st, p - st)
+      ElseIf Char.IsLetter(c) OrElse "_@#".Contains(c) Then
+        p += 1
+        While p < n AndAlso (Char.IsLetterOrDigit(sql(p)) OrElse "_@#$".Contains(sql(p))) : p += 1 : End While
+        k = If(c = "@"c, "v"c, "i"c) : t = sql.Substring(st, p - st)
+      Else
+        Dim two = If(p + 1 < n, sql.Substring(p, 2), "")
+        t = If({"<>", "!=", "<=", ">=", "!<", "!>"}.Contains(two), two, c.ToString()) : p += t.Length
+      End If
+      tk.Add(New Tk With {.K = k, .T = t, .U = t.ToUpperInvariant(), .P = st})
+    End While
+    tk.Add(New Tk With {.K = "e"c, .T = "", .U = "", .P = n})
+  End Sub
+
+  ' ---- tokens
+  Private Function Pk(Optional o As Integer = 0) As Tk
+    Return tk(Math.Min(i + o, tk.Count - 1))
+  End Function
+  Private Function Nxt() As Tk
+    i += 1 : Return tk(Math.Min(i - 1, tk.Count - 1))
+  End Function
+  Private Function Kw(w As String, Optional o As Integer = 0) As Boolean
+    Return Pk(o).K = "i"c AndAlso Pk(o).U = w
+  End Function
+  Private Function Op(w As String, Optional o As Integer = 0) As Boolean
+    Return Pk(o).K = "o"c AndAlso Pk(o).T = w
+  End Function
+  Private Function IsName(Optional o As Integer = 0) As Boolean
+    Return Pk(o).K = "i"c OrElse Pk(o).K = "q"c
+  End Function
+  Private Function Acc(ParamArray w As String()) As Boolean
+    If w.Any(Function(x) Kw(x) OrElse Op(x)) Then i += 1 : Return True
+    Return False
+  End Function
+  Private Sub Exp(ParamArray w As String())
+    For Each x In w
+      If Not Acc(x) Then Throw Syn()
+    Next
+  End Sub
+  Private Function Syn() As SqlErr
+    Return New SqlErr(102, "Incorrect syntax near '" & If(Pk().K = "e"c AndAlso i > 0, tk(i - 1).T, Pk().T) & "'.")
+  End Function
+  Private Function Ident() As String
+    If Not IsName() Then Throw Syn()
+    Return Nxt().T
+  End Function
+  Private Function Parts() As List(Of String)
+    Dim r As New List(Of String) From {Ident()}
+    While Acc(".")
+      r.Add(If(Op("."), "", If(Acc("*"), "*", Ident())))
+    End While
+    Return r
+  End Function
+  Private Sub SkipParens()
+    Exp("(")
+    Dim d = 1
+    While d > 0
+      If Pk().K = "e"c Then Throw Syn()
+      d += If(Op("("), 1, If(Op(")"), -1, 0)) : i += 1
+    End While
+  End Sub
+  Private Function AtStmtEnd() As Boolean
+    Return Pk().K = "e"c OrElse Op(";") OrElse (Pk().K = "i"c AndAlso Starters.Contains(Pk().U))
+  End Function
+  ' f() repeated while a comma follows, joined with ", "
+  Private Function List(f As Func(Of String)) As String
+    Dim l As New List(Of String)
+    Do : l.Add(f()) : Loop While Acc(",")
+    Return String.Join(", ", l)
+  End Function
+
+  Private Shared Function Emb(h As String) As String
+    Return If(h IsNot Nothing AndAlso h.StartsWith("col:"), Ph & h.Substring(4) & Ph, h)
+  End Function
+  Private Shared Function Clean(sql As String) As String
+    Return Regex.Replace(sql, Ph & "[^" & Ph & "]*" & Ph, "")
+  End Function
+  Private Shared Function Kind(h As String) As Integer ' 1 number, 2 string, 0 unknown
+    If h Is Nothing OrElse h.StartsWith("col:") OrElse h.Contains(Ph) Then Return 0
+    Dim b = Fn.BaseType(h)
+    If {"int", "bigint", "smallint", "tinyint", "bit", "float", "real", "decimal", "numeric", "money", "smallmoney"}.Contains(b) Then Return 1
+    Return If({"char", "varchar", "nchar", "nvarchar", "text", "ntext"}.Contains(b), 2, 0)
+  End Function
+  Private Shared Function Arith(a As String, b As String) As String
+    If Kind(a) <> 1 OrElse Kind(b) <> 1 Then Return Nothing
+    For Each t In {"float", "real", "money", "decimal", "numeric", "bigint"}
+      If Fn.BaseType(a) = t OrElse Fn.BaseType(b) = t Then Return If(t = "real", "float", If(t = "numeric" OrElse t = "decimal", "decimal(38,6)", t))
+    Next
+    Return "int"
+  End Function
+  Private Function Ddl(sql As String) As Action
+    Return Sub()
+         Engine.Exec(s, sql) : s.SendDone()
+       End Sub
+  End Function
+
+  ' ---- statements
+  Public Function AtEnd() As Boolean
+    While Acc(";") : End While
+    Return Pk().K = "e"c
+  End Function
+
+  Public Function Statement() As Action
+    Dim t = Pk(), wasFirst = first
+    first = False
+    If Op("(") Then Return SelectStmt()
+    If t.K <> "i"c Then Throw Syn()
+    Select Case t.U
+      Case "SELECT" : Return SelectStmt()
+      Case "INSERT" : Return InsertStmt()
+      Case "UPDATE", "DELETE", "TRUNCATE" : Return ChangeStmt()
+      Case "CREATE" : Return CreateStmt()
+      Case "DROP" : Return DropStmt()
+      Case "ALTER" : Return AlterStmt()
+      Case "USE"
+        i += 1
+        Dim n = Ident()
+        Return Sub() Engine.UseDb(s, n)
+      Case "EXEC", "EXECUTE" : i += 1 : Return ExecStmt()
+      Case "IF" : Return IfStmt()
+      Case "BEGIN" : Return BeginStmt()
+      Case "SET" : Return SetStmt()
+      Case "BACKUP", "RESTORE" : Return BackupStmt()
+      Case "PRINT" : i += 1 : Ex(Nothing) : Return Nothing
+      Case "GO" : i += 1 : Return Nothing
+      Case "COMMIT", "ROLLBACK"
+        i += 1 : Acc("TRAN", "TRANSACTION", "WORK") : Return Nothing
+    End Select
+    If wasFirst Then Return ExecStmt()
+    Throw Syn()
+  End Function
+
+  Private Function SelectStmt() As Action
+    into = Nothing
+    Dim q = Clean(Query(True))
+    If into Is Nothing Then Return Sub() s.SendRS(Engine.Query(s, q))
+    TableRef(into)
+    Dim pre = tp, nm = tn
+    Return Sub() Engine.SelectInto(s, q, pre, nm)
+  End Function
+
+  Private Function InsertStmt() As Action
+    i += 1 : Acc("INTO")
+    Dim sb As New StringBuilder("INSERT INTO " & TableRef(Parts()))
+    If Op("(") AndAlso Not Kw("SELECT", 1) Then
+      i += 1 : sb.Append(" (" & List(Function() Q(Parts().Last())) & ")") : Exp(")")
+    End If
+    If Acc("VALUES") Then
+      sb.Append(" VALUES " & List(Function()
+                      Exp("(")
+                      Dim v = List(Function() Ex(Nothing))
+                      Exp(")") : Return "(" & v & ")"
+                    End Function))
+    ElseIf Kw("SELECT") OrElse Op("(") Then
+      sb.Append(" " & Query(False))
+    Else
+      Exp("DEFAULT", "VALUES") : sb.Append(" DEFAULT VALUES")
+    End If
+    Dim sql = Clean(sb.ToString())
+    Return Sub() s.SendDone(&HC3, Engine.Exec(s, sql))
+  End Function
+
+  ' UPDATE, DELETE and TRUNCATE TABLE
+  Private Function ChangeStmt() As Action
+    Dim k = Nxt().U, sb As New StringBuilder
+    If k = "TRUNCATE" Then Exp("TABLE")
+    If k = "DELETE" Then Acc("FROM")
+    sb.Append(If(k = "UPDATE", "UPDATE ", "DELETE FROM ") & TableRef(Parts()))
+    Dim al As New List(Of String()) From {New String() {tn, tp, tn}}
+    If k = "UPDATE" Then
+      Exp("SET")
+      sb.Append(" SET " & List(Function()
+                    Dim c = Parts().Last()
+                    Exp("=") : Return Q(c) & " = " & Ex(Nothing)
+                  End Function))
+      If Acc("FROM") Then sb.Append(" FROM " & FromClause(al))
+    End If
+    If Acc("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
+    Dim sql = Clean(Resolve(sb.ToString(), al))
+    Return Sub() s.SendDone(If(k = "UPDATE", &HC5, &HC4), Engine.Exec(s, sql))
+  End Function
+
+  Private Function CreateStmt() As Action
+    Dim st = Pk().P
+    i += 1
+    Dim uq = Acc("UNIQUE")
+    Acc("CLUSTERED", "NONCLUSTERED")
+    Select Case Nxt().U
+      Case "TABLE" : Return CreateTable()
+      Case "VIEW"
+        Dim tr = TableRef(Parts()), pre = tp, nm = tn
+        If Op("(") Then SkipParens()
+        Exp("AS")
+        inView = True ' a view names its tables without a schema: SQLite reads them in the view's own
+        Dim q = Clean(Query(False)), text = src.Substring(st, Pk().P - st).Trim()
+        Return Sub() Engine.CreateView(s, pre, nm, "CREATE VIEW " & tr & " AS " & q, text)
+      Case "FUNCTION", "PROCEDURE", "PROC", "TRIGGER"
+        Dim ty = If(tk(i - 1).U = "FUNCTION", "FN", If(tk(i - 1).U = "TRIGGER", "TR", "P")), nm = Parts().Last(), text = src.Substring(st).Trim()
+        i = tk.Count - 1
+        Return Sub() Engine.SaveObj(s, nm, ty, text)
+      Case "INDEX"
+        Dim ix = Ident()
+        Exp("ON") : TableRef(Parts()) : Exp("(")
+        Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & Q(tp) & "." & Q(ix) & " ON " & Q(tn) & " (" & List(Function()
+                                                                Dim c = Q(Ident()) & If(Acc("DESC"), " DESC", "")
+                                                                Acc("ASC") : Return c
+                                                              End Function) & ")"
+        Exp(")") : SkipOptions()
+        Return Ddl(sql)
+      Case "DATABASE"
+        Dim n = Ident(), f As String = Nothing
+        While Acc("ON", "LOG", "PRIMARY", ",")
+          If Acc("(") Then
+            While Not Acc(")")
+              If Pk().K = "e"c Then Throw Syn()
+              If Acc("FILENAME") Then Exp("=") : f = If(f, Nxt().T) Else i += 1
+            End While
+          End If
+        End While
+        If Acc("COLLATE") Then i += 1
+        Return Sub() Engine.CreateDb(s, n, f)
+      Case "LOGIN"
+        Dim n = Ident(), o As New Dictionary(Of String, String)
+        Exp("WITH")
+        Do
+          Dim k = Nxt().U
+          Exp("=") : o(k) = Nxt().T : Acc("MUST_CHANGE")
+        Loop While Acc(",")
+        Return Sub() Engine.CreateLogin(s, n, o.GetValueOrDefault("PASSWORD", ""), o.GetValueOrDefault("DEFAULT_DATABASE"))
+    End Select
+    Throw Syn()
+  End Function
+
+  Private Sub SkipOptions()
+    Do
+      If Kw("WITH") AndAlso Op("(", 1) Then
+        i += 1 : SkipParens()
+      ElseIf Acc("ON", "TEXTIMAGE_ON") Then
+        i += 1
+      Else
+        Exit Do
+      End If
+    Loop
+  End Sub
+  Private Sub SkipRefs()
+    Parts()
+    If Op("(") Then SkipParens()
+    While Kw("ON") AndAlso (Kw("DELETE", 1) OrElse Kw("UPDATE", 1))
+      i += 2
+      If Acc("NO", "SET") Then i += 1 Else Acc("CASCADE")
+    End While
+  End Sub
+
+  Private Function CreateTable() As Action
+    Dim tr = TableRef(Parts()), defs As New List(Of String), pks As New List(Of String()), idn As String = Nothing
+    Exp("(")
+    Do
+      If Acc("CONSTRAINT") Then Ident()
+      If Kw("PRIMARY") OrElse Kw("UNIQUE") OrElse Kw("FOREIGN") OrElse Kw("CHECK") Then
+        Dim k = Nxt().U
+        If k = "CHECK" Then SkipParens() : Continue Do
+        If k <> "UNIQUE" Then Exp("KEY")
+        Acc("CLUSTERED", "NONCLUSTERED") : Exp("(")
+        Dim c = List(Function()
+                Dim x = Q(Ident())
+                Acc("ASC", "DESC") : Return x
+              End Function)
+        Exp(")")
+        If k = "FOREIGN" Then Exp("REFERENCES") : SkipRefs() Else pks.Add({k, c})
+        SkipOptions()
+      Else
+        Dim c = ColDef()
+        If c(2) = "1" Then idn = Q(c(0))
+        defs.Add(c(1))
+      End If
+    Loop While Acc(",")
+    Exp(")") : SkipOptions()
+    For Each c In pks ' with an identity column (SQLite's INTEGER PRIMARY KEY) another key becomes UNIQUE
+      If c(0) = "PRIMARY" AndAlso idn IsNot Nothing AndAlso c(1).Equals(idn, StringComparison.OrdinalIgnoreCase) Then Continue For
+      defs.Add(If(c(0) = "PRIMARY" AndAlso idn Is Nothing, "PRIMARY KEY", "UNIQUE") & " (" & c(1) & ")")
+    Next
+    Return Ddl("CREATE TABLE " & tr & " (" & String.Join(", ", defs) & ")")
+  End Function
+
+  ' Column definition: returns {name, SQLite text, identity "1"/"0"}
+  Private Function ColDef() As String()
+    Dim n = Ident(), ty = TypeName(False), opts As New StringBuilder, isId = False, pk = False
+    Do
+      If Acc("IDENTITY") Then
+        isId = True
+        If Op("(") Then SkipParens()
+      ElseIf Acc("NOT") Then
+        Exp("NULL") : opts.Append(" NOT NULL")
+      ElseIf Acc("CONSTRAINT") OrElse Acc("COLLATE") Then
+        i += 1
+      ElseIf Acc("PRIMARY") Then
+        Exp("KEY") : pk = True : Acc("CLUSTERED", "NONCLUSTERED")
+      ElseIf Acc("UNIQUE") Then
+        opts.Append(" UNIQUE") : Acc("CLUSTERED", "NONCLUSTERED")
+      ElseIf Acc("DEFAULT") Then
+        opts.Append(" DEFAULT (" & Clean(Ex(Nothing)) & ")")
+      ElseIf Acc("REFERENCES") Then
+        SkipRefs()
+      ElseIf Acc("CHECK") Then
+        SkipParens()
+      ElseIf Not Acc("NULL", "ROWGUIDCOL", "SPARSE") Then
+        Exit Do
+      End If
+    Loop
+    Dim t = If(isId, "INTEGER PRIMARY KEY AUTOINCREMENT", Engine.Enc(ty) & If(pk, " PRIMARY KEY", ""))
+    Return {n, Q(n) & " " & t & opts.ToString() & If(Engine.IsText(Fn.BaseType(ty)), " COLLATE NOCASE", ""), If(isId, "1", "0")}
+  End Function
+
+  Private Function TypeName(Optional defLen As Boolean = True) As String
+    Dim b = Ident().ToLowerInvariant()
+    If Acc("(") Then
+      Dim a = List(Function() Nxt().T.ToLowerInvariant())
+      Exp(")") : Return b & "(" & a.Replace(" ", "") & ")"
+    End If
+    Return If(defLen AndAlso {"char", "varchar", "nchar", "nvarchar"}.Contains(b), b & "(30)", b)
+  End Function
+
+  Private Function DropStmt() As Action
+    i += 1
+    Dim k = Nxt().U, ifEx = Kw("IF") AndAlso Kw("EXISTS", 1), acts As New List(Of Action)
+    If ifEx Then i += 2
+    Do
+      Dim p = Parts()
+      Select Case k
+        Case "DATABASE" : acts.Add(Sub() Engine.DropDb(s, p.Last()))
+        Case "TABLE", "VIEW", "FUNCTION", "PROCEDURE", "PROC", "TRIGGER"
+          TableRef(p)
+          Dim pre = tp, nm = tn
+          acts.Add(Sub() Engine.DropObj(s, pre, nm, If(k = "PROCEDURE", "PROC", k), ifEx))
+        Case "INDEX"
+          If Acc("ON") Then Parts()
+          acts.Add(Ddl("DROP INDEX " & If(ifEx, "IF EXISTS ", "") & Q(p.Last())))
+        Case Else : Throw Syn()
+      End Select
+    Loop While Acc(",")
+    Return Sub() acts.ForEach(Sub(a) a())
+  End Function
+
+  Private Function AlterStmt() As Action
+    i += 1 : Exp("TABLE")
+    Dim tr = TableRef(Parts()), sqls As New List(Of String)
+    If Acc("WITH") Then i += 1
+    If Acc("CHECK", "NOCHECK") Then Exp("CONSTRAINT") : Ident() : Return Nothing
+    If Acc("ADD") Then
+      Do
+        If Acc("CONSTRAINT") OrElse Kw("PRIMARY") OrElse Kw("FOREIGN") OrElse Kw("UNIQUE") OrElse Kw("DEFAULT") OrElse Kw("CHECK") Then
+          ' constraints added later change nothing here (no foreign keys; defaults stay as created)
+          While Not (Op(",") OrElse AtStmtEnd())
+            If Op("(") Then SkipParens() Else i += 1
+          End While
+        Else
+          sqls.Add("ALTER TABLE " & tr & " ADD COLUMN " & ColDef()(1))
+        End If
+      Loop While Acc(",")
+    Else
+      Exp("DROP") : Acc("COLUMN")
+      Do : sqls.Add("ALTER TABLE " & tr & " DROP COLUMN " & Q(Ident())) : Loop While Acc(",")
+    End If
+    Return Sub()
+         sqls.ForEach(Sub(x) Engine.Exec(s, x))
+         s.SendDone()
+       End Sub
+  End Function
+
+  ' A constant argument: a literal, a parameter's value or a bare word.
+  Private Function ConstVal() As Object
+    Dim t = Nxt()
+    If t.K = "v"c Then
+      If Not s.Params.ContainsKey(t.T) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.T & """.")
+      Return s.Params(t.T)
+    End If
+    If t.K = "o"c AndAlso t.T = "-" Then Return "-" & Nxt().T
+    If t.K = "o"c Then Throw Syn()
+    Return If(t.U = "NULL" AndAlso t.K = "i"c, Nothing, t.T)
+  End Function
+
+  Private Function ExecStmt() As Action
+    If Acc("(") Then
+      Dim sb As New StringBuilder
+      Do : sb.Append(ConstVal()) : Loop While Acc("+")
+      Exp(")")
+      Dim sql = sb.ToString()
+      Return Sub()
+           Dim ps As New Parser(s, sql)
+           While Not ps.AtEnd()
+             Dim a = ps.Statement()
+             If a IsNot Nothing Then a()
+           End While
+         End Sub
+    End If
+    If Pk().K = "v"c AndAlso Op("=", 1) Then i += 2
+    Dim name = Parts().Last(), pos As New List(Of Object), named As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+    If Not AtStmtEnd() Then
+      Do
+        If Pk().K = "v"c AndAlso Op("=", 1) Then
+          Dim pn = Nxt().T
+          i += 1 : named(pn) = ConstVal()
+        Else
+          pos.Add(ConstVal())
+        End If
+        Acc("OUTPUT", "OUT")
+      Loop While Acc(",")
+    End If
+    Return Sub() Engine.Proc(s, name, pos, named)
+  End Function
+
+  Private Function IfStmt() As Action
+    i += 1
+    Dim c = Clean(Ex(Nothing)), a = Statement(), b = If(Acc("ELSE"), Statement(), Nothing)
+    Return Sub()
+         Dim r = If(Engine.Truth(s, c), a, b)
+         If r IsNot Nothing Then r()
+       End Sub
+  End Function
+
+  Private Function BeginStmt() As Action
+    i += 1
+    If Acc("TRAN", "TRANSACTION") Then Return Nothing
+    Dim l As New List(Of Action)
+    While Not Acc("END")
+      If Pk().K = "e"c Then Throw Syn()
+      If Not AtEnd() Then l.Add(Statement())
+    End While
+    Return Sub()
+         For Each a In l
+           If a IsNot Nothing Then a()
+         Next
+       End Sub
+  End Function
+
+  Private Function SetStmt() As Action
+    i += 1
+    If Pk().K = "v"c Then Throw New SqlErr(137, "Must declare the scalar variable """ & Pk().T & """.")
+    Select Case Ident().ToUpperInvariant()
+      Case "DATEFORMAT", "LANGUAGE", "ROWCOUNT", "LOCK_TIMEOUT", "TEXTSIZE", "DEADLOCK_PRIORITY" : i += 1
+      Case "TRANSACTION"
+        While Not AtStmtEnd() : i += 1 : End While
+      Case "IDENTITY_INSERT" : Parts() : i += 1
+      Case Else
+        While Acc(",") : Ident() : End While
+        If Not Acc("ON") Then Exp("OFF")
+    End Select
+    Return Nothing
+  End Function
+
+  ' BACKUP DATABASE and RESTORE DATABASE / FILELISTONLY
+  Private Function BackupStmt() As Action
+    Dim bk = Nxt().U = "BACKUP", k = Nxt().U, db = If(k = "DATABASE" OrElse k = "LOG", Ident(), Nothing)
+    Exp(If(bk, "TO", "FROM"), "DISK", "=")
+    Dim p = CStr(ConstVal()), n = 1, o As New Dictionary(Of String, Object), moves As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+    If Acc("WITH") Then
+      Do
+        Dim w = Nxt().U
+        If w = "MOVE" Then
+          Dim a = CStr(ConstVal())
+          Exp("TO") : moves(a) = CStr(ConstVal())
+        Else
+          o(w) = If(Acc("="), ConstVal(), "")
+        End If
+      Loop While Acc(",")
+    End If
+    If o.ContainsKey("FILE") Then n = CInt(o("FILE"))
+    If bk Then Return Sub() Engine.Backup(s, db, p, o.ContainsKey("INIT") OrElse o.ContainsKey("FORMAT"), CStr(o.GetValueOrDefault("NAME", "")))
+    If k = "FILELISTONLY" Then Return Sub() s.SendRS(Engine.FileList(p, n))
+    If k <> "DATABASE" Then Throw Syn()
+    Return Sub() Engine.Restore(s, db, p, n, moves, o.ContainsKey("REPLACE"))
+  End Function
+
+  ' ---- queries
+  ' A table or catalogue view; sets tp (schema, Nothing for a catalogue view) and tn (name).
+  Private Function TableRef(p As List(Of String)) As String
+    tn = p.Last()
+    Dim sch = If(p.Count >= 2, p(p.Count - 2), ""), db = If(p.Count >= 3, p(p.Count - 3), "")
+    tp = If(db = "", "main", Engine.AttachDb(s, db))
+    Dim cat = Engine.Catalog(tn, sch, tp, If(db = "", s.Db, db), s)
+    If cat IsNot Nothing Then tp = Nothing : Return cat
+    Return If(inView AndAlso tp = "main", "", Q(tp) & ".") & Q(tn)
+  End Function
+
+  Private Function AliasName() As String
+    If Acc("AS") OrElse Pk().K = "s"c OrElse Pk().K = "q"c OrElse (Pk().K = "i"c AndAlso Not Reserved.Contains(Pk().U)) Then Return Nxt().T
+    Return Nothing
+  End Function
+
+  Private Function Source(al As List(Of String())) As String
+    Dim sql As String
+    tp = Nothing : tn = Nothing
+    If Acc("(") Then
+      sql = "(" & Query(False) & ")" : Exp(")")
+    Else
+      sql = TableRef(Parts())
+    End If
+    Dim a = AliasName()
+    If Kw("WITH") AndAlso Op("(", 1) Then i += 1 : SkipParens()
+    If a Is Nothing AndAlso tp Is Nothing Then a = tn
+    al.Add({If(a, tn), tp, tn})
+    Return sql & If(a IsNot Nothing, " AS " & Q(a), "")
+  End Function
+
+  Private Function FromClause(al As List(Of String())) As String
+    Dim sb As New StringBuilder(Source(al))
+    Do
+      If Acc(",") Then sb.Append(", " & Source(al)) : Continue Do
+      Dim j = ""
+      If Acc("INNER") Then
+        j = "INNER "
+      ElseIf Kw("LEFT") OrElse Kw("RIGHT") OrElse Kw("FULL") OrElse Kw("CROSS") Then
+        j = Nxt().U & If(Acc("OUTER"), " OUTER ", " ")
+      ElseIf Not Kw("JOIN") Then
+        Exit Do
+      End If
+      Exp("JOIN") : sb.Append(" " & j & "JOIN " & Source(al))
+      If Acc("ON") Then sb.Append(" ON " & Ex(Nothing))
+    Loop
+    Return sb.ToString()
+  End Function
+
+  ' Fills in the types of columns named Chr(2) & "alias.column" & Chr(2) from the FROM list al.
+  Private Function Resolve(sql As String, al As List(Of String())) As String
+    Return Regex.Replace(sql, Ph & "([^" & Ph & "]*)" & Ph,
+      Function(m)
+        Dim v = m.Groups(1).Value, k = v.LastIndexOf("."c), a = v.Substring(0, k)
+        For Each f In al
+          If f(1) Is Nothing OrElse (a <> "" AndAlso Not a.Equals(f(0), StringComparison.OrdinalIgnoreCase)) Then Continue For
+          Dim t = Engine.ColType(s, f(1), f(2), v.Substring(k + 1))
+          If t <> "" Then Return t.Replace(" identity", "")
+        Next
+        Return m.Value
+      End Function)
+  End Function
+
+  Private Function Query(mark As Boolean) As String
+    If Acc("(") Then
+      Dim inner = Query(mark)
+      Exp(")") : Return inner
+    End If
+    Dim aliases As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase), top As String = Nothing, al As List(Of String()) = Nothing
+    Dim sb As New StringBuilder(Core(mark, aliases, top, al))
+    While Kw("UNION") OrElse Kw("EXCEPT") OrElse Kw("INTERSECT")
+      sb.Append(" " & Nxt().U & If(Acc("ALL"), " ALL ", " ") & Core(False, Nothing, Nothing, Nothing))
+    End While
+    If Acc("ORDER") Then
+      Exp("BY")
+      sb.Append(" ORDER BY " & Resolve(List(Function()
+                           Dim h As String = Nothing, e As String
+                           If IsName() AndAlso aliases.ContainsKey(Pk().T) AndAlso Not Op(".", 1) AndAlso Not Op("(", 1) Then
+                             Dim a = aliases(Nxt().T)
+                             e = a(0) : h = a(1)
+                           Else
+                             e = Ex(h)
+                           End If
+                           If Kind(h) = 2 Then e &= " COLLATE NOCASE"
+                           If Kw("ASC") OrElse Kw("DESC") Then e &= " " & Nxt().U
+                           Return e
+                         End Function), al))
+    End If
+    Return sb.ToString() & If(top IsNot Nothing, " LIMIT " & top, "")
+  End Function
+
+  Private Function Core(mark As Boolean, aliases As Dictionary(Of String, String()), ByRef top As String, ByRef al As List(Of String())) As String
+    Exp("SELECT")
+    Dim sb As New StringBuilder("SELECT ")
+    If Acc("DISTINCT") Then sb.Append("DISTINCT ") Else Acc("ALL")
+    If Acc("TOP") Then
+      top = If(Acc("("), Ex(Nothing), Nxt().T)
+      Acc(")")
+      If Acc("PERCENT") Then top = Nothing
+    End If
+    sb.Append(List(Function() SelItem(mark, aliases)))
+    If mark AndAlso Acc("INTO") Then into = Parts()
+    al = New List(Of String())
+    If Acc("FROM") Then sb.Append(" FROM " & FromClause(al))
+    If Acc("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
+    If Acc("GROUP") Then Exp("BY") : sb.Append(" GROUP BY " & List(Function() Ex(Nothing)))
+    If Acc("HAVING") Then sb.Append(" HAVING " & Ex(Nothing))
+    Return Resolve(sb.ToString(), al)
+  End Function
+
+  Private Function SelItem(mark As Boolean, aliases As Dictionary(Of String, String())) As String
+    If Acc("*") Then Return "*"
+    If IsName() AndAlso Op(".", 1) Then
+      Dim j = i, p = Parts()
+      If p.Last() = "*" Then Return Q(p(p.Count - 2)) & ".*"
+      i = j
+    End If
+    Dim al As String = Nothing, h As String = Nothing
+    If IsName() AndAlso Op("=", 1) Then al = Nxt().T : i += 1
+    Dim e = Ex(h)
+    If al Is Nothing Then al = AliasName()
+    If Not mark OrElse (h IsNot Nothing AndAlso h.StartsWith("col:")) Then
+      If al Is Nothing Then Return e
+      If mark Then aliases(al) = {Q(al), h}
+      Return e & " AS " & Q(al)
+    End If
+    Dim emitted = Q(If(al, "") & ChrW(1) & If(h, ""))
+    If al IsNot Nothing Then aliases(al) = {emitted, h}
+    Return e & " AS " & emitted
+  End Function
+
+  ' ---- expressions: each returns SQLite text and sets h to its T-SQL type when known
+  Private Function Ex(ByRef h As String) As String
+    Dim r = AndEx(h)
+    While Acc("OR") : r &= " OR " & AndEx(Nothing) : End While
+    Return r
+  End Function
+  Private Function AndEx(ByRef h As String) As String
+    Dim r = NotEx(h)
+    While Acc("AND") : r &= " AND " & NotEx(Nothing) : End While
+    Return r
+  End Function
+  Private Function NotEx(ByRef h As String) As String
+    Return If(Acc("NOT"), "NOT " & NotEx(h), Pred(h))
+  End Function
+  Private Function Pred(ByRef h As String) As String
+    If Acc("EXISTS") Then
+      Exp("(")
+      Dim q = Query(False)
+      Exp(")") : Return "EXISTS (" & q & ")"
+    End If
+    Dim l = Add(h), neg = ""
+    If Kw("NOT") AndAlso (Kw("LIKE", 1) OrElse Kw("IN", 1) OrElse Kw("BETWEEN", 1)) Then i += 1 : neg = "NOT "
+    If Pk().K = "o"c AndAlso {"=", "<>", "!=", "<", ">", "<=", ">=", "!<", "!>"}.Contains(Pk().T) Then
+      Dim o = Nxt().T
+      Return l & " " & If(o = "!<", ">=", If(o = "!>", "<=", o)) & " " & Add(Nothing)
+    ElseIf Acc("LIKE") Then
+      Return l & " " & neg & "LIKE " & Add(Nothing) & If(Acc("ESCAPE"), " ESCAPE " & Add(Nothing), "")
+    ElseIf Acc("IN") Then
+      Exp("(")
+      Dim r = If(Kw("SELECT"), Query(False), List(Function() Ex(Nothing)))
+      Exp(")") : Return l & " " & neg & "IN (" & r & ")"
+    ElseIf Acc("BETWEEN") Then
+      Dim a = Add(Nothing)
+      Exp("AND") : Return l & " " & neg & "BETWEEN " & a & " AND " & Add(Nothing)
+    ElseIf Acc("IS") Then
+      Dim n = Acc("NOT")
+      Exp("NULL") : Return l & " IS " & If(n, "NOT ", "") & "NULL"
+    End If
+    Return l
+  End Function
+  ' + adds numbers and joins strings: decided here when both types are known, else by tplus at run time
+  Private Function Add(ByRef h As String) As String
+    Dim r = Mul(h)
+    While Op("+") OrElse Op("-")
+      Dim o = Nxt().T, h2 As String = Nothing, r2 = Mul(h2)
+      If o = "-" OrElse (Kind(h) = 1 AndAlso Kind(h2) = 1) Then
+        r = "(" & r & " " & o & " " & r2 & ")" : h = Arith(h, h2)
+      ElseIf Kind(h) = 2 AndAlso Kind(h2) = 2 Then
+        r = "(" & r & " || " & r2 & ")" : h = "nvarchar(4000)"
+      Else
+        r = "tplus(" & r & ", " & r2 & ")" : h = If(Kind(h) = 1, h, If(Kind(h2) = 1, h2, If(Kind(h) = 2 OrElse Kind(h2) = 2, "nvarchar(4000)", Nothing)))
+      End If
+    End While
+    Return r
+  End Function
+  Private Function Mul(ByRef h As String) As String
+    Dim r = Unary(h)
+    While Op("*") OrElse Op("/") OrElse Op("%")
+      Dim o = Nxt().T, h2 As String = Nothing
+      r = "(" & r & " " & o & " " & Unary(h2) & ")" : h = Arith(h, h2)
+    End While
+    Return r
+  End Function
+  Private Function Unary(ByRef h As String) As String
+    If Op("-") OrElse Op("~") Then Return Nxt().T & Unary(h)
+    If Acc("+") Then Return Unary(h)
+    Return Prim(h)
+  End Function
+
+  Private Function Prim(ByRef h As String) As String
+    Dim t = Nxt()
+    Select Case t.K
+      Case "n"c
+        h = If(t.U.Contains("E"), "float", If(t.T.Contains("."), "decimal(38," & (t.T.Length - t.T.IndexOf("."c) - 1) & ")",
+          If(t.T.Length > 9 AndAlso CDec(t.T) > Integer.MaxValue, "bigint", "int")))
+        Return t.T
+      Case "s"c
+        h = "varchar(" & Math.Max(1, t.T.Length) & ")"
+        Return Lit(Fn.DateLiteral(t.T))
+      Case "v"c
+        Select Case t.U
+          Case "@@VERSION" : h = "nvarchar(300)" : Return Lit("Microsoft SQL Server 2012 - 11.0.2100.60 (stand-in on SQLite)")
+          Case "@@IDENTITY" : h = "int" : Return "last_insert_rowid()"
+          Case "@@ROWCOUNT" : h = "int" : Return "changes()"
+          Case "@@SERVERNAME" : h = "nvarchar(128)" : Return Lit(Environment.MachineName)
+          Case "@@SPID" : h = "int" : Return "51"
+        End Select
+        If t.T.StartsWith("@@") Then h = "int" : Return "0"
+        If Not s.Params.ContainsKey(t.T) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.T & """.")
+        h = s.PTypes.GetValueOrDefault(t.T)
+        Return t.T
+      Case "o"c
+        If t.T <> "(" Then i -= 1 : Throw Syn()
+        Dim e = If(Kw("SELECT"), Query(False), Ex(h))
+        Exp(")") : Return "(" & e & ")"
+      Case "i"c, "q"c
+        If t.K = "i"c AndAlso t.U = "NULL" Then Return "NULL"
+        If t.K = "i"c AndAlso t.U = "CASE" Then Return CaseEx(h)
+        If t.K = "i"c AndAlso t.U = "CURRENT_TIMESTAMP" Then h = "datetime" : Return "tgetdate()"
+        i -= 1
+        Dim p = Parts()
+        If Op("(") AndAlso t.K = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
+        h = "col:" & If(p.Count >= 2, p(p.Count - 2), "") & "." & p.Last()
+        Return If(p.Count >= 2, Q(p(p.Count - 2)) & ".", "") & Q(p.Last())
+    End Select
+    i -= 1 : Throw Syn()
+  End Function
+
+  Private Function CaseEx(ByRef h As String) As String
+    Dim sb As New StringBuilder("CASE")
+    If Not Kw("WHEN") Then sb.Append(" " & Ex(Nothing))
+    While Acc("WHEN")
+      Dim th As String = Nothing
+      sb.Append(" WHEN " & Ex(Nothing)) : Exp("THEN") : sb.Append(" THEN " & Ex(th))
+      If h Is Nothing Then h = Emb(th)
+    End While
+    If Acc("ELSE") Then sb.Append(" ELSE " & Ex(Nothing))
+    Exp("END") : Return sb.Append(" END").ToString()
+  End Function
+
+  Private Function Func(n As String, ByRef h As String) As String
+    Exp("(")
+    Select Case n
+      Case "COUNT", "COUNT_BIG"
+        h = If(n = "COUNT", "int", "bigint")
+        If Acc("*") Then Exp(")") : Return "count(*)"
+      Case "CAST", "TRY_CAST", "CONVERT", "TRY_CONVERT"
+        Dim hs As String = Nothing, ty As String, e As String, st = "NULL"
+        If n.EndsWith("CAST") Then
+          e = Ex(hs) : Exp("AS") : ty = TypeName()
+        Else
+          ty = TypeName() : Exp(",") : e = Ex(hs)
+          If Acc(",") Then st = Ex(Nothing)
+        End If
+        Exp(")") : h = ty
+        Return "tconv(" & e & ", " & Lit(ty) & ", " & st & ", " & Lit(If(Emb(hs), "")) & ")"
+      Case "DATEADD", "DATEDIFF", "DATEPART"
+        Dim pt = Lit(Nxt().T), a = ""
+        Do : Exp(",") : a &= ", " & Ex(Nothing) : Loop Until Op(")")
+        Exp(")") : h = If(n = "DATEADD", "datetime", "int")
+        Return "t" & n.ToLowerInvariant() & "(" & pt & a & ")"
+      Case "OBJECT_ID", "DB_ID"
+        Dim v = CStr(ConstVal())
+        If Acc(",") Then ConstVal()
+        Exp(")") : h = "int"
+        If n = "DB_ID" Then Return "(SELECT dbid FROM " & Q(Engine.AttachDb(s, "master")) & ".__databases WHERE name = " & Lit(v) & ")"
+        Return "(SELECT id FROM " & Engine.Catalog("sysobjects", "", "main", s.Db, s) & " WHERE name = " & Lit(v.Split("."c).Last().Trim("["c, "]"c)) & " COLLATE NOCASE)"
+    End Select
+    Dim dist = If(Acc("DISTINCT"), "DISTINCT ", ""), args As New List(Of String), hs0 As String = Nothing
+    Acc("ALL")
+    If Not Op(")") Then
+      Do
+        Dim ah As String = Nothing
+        args.Add(Ex(ah))
+        If args.Count = 1 Then hs0 = Emb(ah)
+      Loop While Acc(",")
+    End If
+    Exp(")")
+    Dim arg = Function(k As Integer) If(k < args.Count, args(k), "NULL"), all = dist & String.Join(", ", args)
+    Select Case n
+      Case "COUNT", "COUNT_BIG" : Return "count(" & all & ")"
+      Case "SUM", "MIN", "MAX", "AVG", "ABS", "ROUND", "COALESCE", "NULLIF" : h = hs0 : Return n.ToLowerInvariant() & "(" & all & ")"
+      Case "ISNULL" : h = hs0 : Return "ifnull(" & all & ")"
+      Case "UPPER", "LOWER", "LTRIM", "RTRIM", "REPLACE" : h = "nvarchar(4000)" : Return n.ToLowerInvariant() & "(" & all & ")"
+      Case "SUBSTRING" : h = "nvarchar(4000)" : Return "substr(" & all & ")"
+      Case "LEFT" : h = "nvarchar(4000)" : Return "substr(" & arg(0) & ", 1, " & arg(1) & ")"
+      Case "RIGHT" : h = "nvarchar(4000)" : Return "substr(" & arg(0) & ", -(" & arg(1) & "))"
+      Case "LEN" : h = "int" : Return "length(rtrim(" & arg(0) & "))"
+      Case "CHARINDEX" : h = "int" : Return "instr(" & arg(1) & ", " & arg(0) & ")"
+      Case "YEAR", "MONTH", "DAY" : h = "int" : Return "tdatepart('" & n & "', " & arg(0) & ")"
+      Case "GETDATE", "SYSDATETIME", "GETUTCDATE" : h = "datetime" : Return "tgetdate()"
+      Case "NEWID" : h = "uniqueidentifier" : Return "tnewid()"
+      Case "SCOPE_IDENTITY", "IDENT_CURRENT" : h = "int" : Return "last_insert_rowid()"
+      Case "BIRTHDAY" : h = "bit" : Return "tbirthday(" & arg(0) & ", " & arg(1) & ", " & arg(2) & ")"
+      Case "DB_NAME" : h = "nvarchar(128)" : Return Lit(s.Db)
+      Case "SUSER_SNAME", "SUSER_NAME", "USER_NAME" : h = "nvarchar(128)" : Return Lit(s.User)
+      Case "OBJECTPROPERTY"
+        h = "int"
+        Return "(SELECT count(*) FROM " & Engine.Catalog("sysobjects", "", "main", s.Db, s) & " WHERE id = " & arg(0) & " AND xtype = CASE lower(" & arg(1) &
+          ") WHEN 'isusertable' THEN 'U' WHEN 'isview' THEN 'V' WHEN 'isprocedure' THEN 'P' ELSE 'FN' END)"
+    End Select
+    Return n.ToLowerInvariant() & "(" & all & ")"
+  End Function
+End Class
