@@ -134,7 +134,7 @@ Public Class C_Data
 
     End Function
 
-    Public Function Exec(ByVal CommandString As String, ByVal LogIt As Boolean) As Boolean
+    Public Function Exec(ByVal CommandString As String, Optional ByVal LogIt As Boolean = True) As Boolean
 
         Dim oCon As New SqlConnection
         Dim oCmd As SqlCommand

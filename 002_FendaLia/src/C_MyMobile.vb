@@ -45,13 +45,13 @@ Public Class C_MyMobile
 
 
         If M_Settings.MySettings.ProxyURL <> String.Empty Then
-            Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort())
+            Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort)
             oPR.Credentials = System.Net.CredentialCache.DefaultCredentials
             sSMSApi.Proxy = oPR
         End If
 
         Dim sResult As String = sSMSApi.Send_STR_STR( _
-            M_Settings.MySettings.MyMobileUser(), M_Settings.MySettings.MyMobilePassword(), _
+            M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword, _
             arrXML.ToString)
         sSMSApi = Nothing
 
@@ -91,13 +91,13 @@ Public Class C_MyMobile
         Dim sSMSapi As New MyMobileAPI_FIX
 
         If M_Settings.MySettings.ProxyURL <> String.Empty Then
-            Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort())
+            Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort)
             oPR.Credentials = System.Net.CredentialCache.DefaultCredentials
             sSMSApi.Proxy = oPR
         End If
 
         X1 = sSMSApi.Reply_STR_STR( _
-            M_Settings.MySettings.MyMobileUser(), M_Settings.MySettings.MyMobilePassword(), _
+            M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword, _
             arrXML.ToString)
         sSMSApi = Nothing
 
@@ -165,13 +165,13 @@ Public Class C_MyMobile
         Try
             sSMSapi = New MyMobileAPI_FIX
             If M_Settings.MySettings.ProxyURL <> String.Empty Then
-                Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort())
+                Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort)
                 oPR.Credentials = System.Net.CredentialCache.DefaultCredentials
                 sSMSApi.Proxy = oPR
             End If
 
             X1 = sSMSapi.Credits_STR( _
-                M_Settings.MySettings.MyMobileUser(), M_Settings.MySettings.MyMobilePassword())
+                M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword)
             sSMSApi = Nothing
 
             If (GetResult(X1) = "True") Then
@@ -331,13 +331,13 @@ Public Class C_MyMobile
             Dim sSMSapi As New MyMobileAPI_FIX
 
             If M_Settings.MySettings.ProxyURL <> String.Empty Then
-                Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort())
+                Dim oPR As New System.Net.WebProxy(M_Settings.MySettings.ProxyURL, M_Settings.MySettings.ProxyPort)
                 oPR.Credentials = System.Net.CredentialCache.DefaultCredentials
                 sSMSApi.Proxy = oPR
             End If
 
             oDS1 = sSMSapi.Send_DS_DS( _
-                    M_Settings.MySettings.MyMobileUser(), M_Settings.MySettings.MyMobilePassword(), ds)
+                    M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword, ds)
             sSMSApi = Nothing
             Return oDS1
 

@@ -54,7 +54,7 @@ Public Class C_User
             Return _LoggedIn
         End Get
     End Property
-    ReadOnly Property isGranted(ByVal Privilege As PrivilegeEnum) As Boolean
+    Default ReadOnly Property isGranted(ByVal Privilege As PrivilegeEnum) As Boolean
         Get
             Return _Permissions.Chars(Privilege) = "1"c
         End Get

@@ -104,7 +104,7 @@ Public Class F_SendStandardMessage
 
                     ' A nonzero result counts every recipient of this message as sent and zero
                     ' counts none, so the sent count moves in steps of the row count.
-                    If .Send <> 0 Then
+                    If .Send(Me) <> 0 Then
                         sent = sent + _dt.Rows.Count
                     End If
                 End With

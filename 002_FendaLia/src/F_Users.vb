@@ -78,11 +78,11 @@ Public Class F_Users
 
         txtLoginName.Text = _User.LoginName
         txtPassword.Text = _User.Password
-        chkLogin.Checked = _User.GetPrivilege(C_User.PrivilegeEnum.Login)
-        chkUsers.Checked = _User.GetPrivilege(C_User.PrivilegeEnum.Users)
-        chkEdit.Checked = _User.GetPrivilege(C_User.PrivilegeEnum.Edit)
-        chkSend.Checked = _User.GetPrivilege(C_User.PrivilegeEnum.Send)
-        chkTools.Checked = _User.GetPrivilege(C_User.PrivilegeEnum.Tools)
+        chkLogin.Checked = _User.isGranted(C_User.PrivilegeEnum.Login)
+        chkUsers.Checked = _User.isGranted(C_User.PrivilegeEnum.Users)
+        chkEdit.Checked = _User.isGranted(C_User.PrivilegeEnum.Edit)
+        chkSend.Checked = _User.isGranted(C_User.PrivilegeEnum.Send)
+        chkTools.Checked = _User.isGranted(C_User.PrivilegeEnum.Tools)
 
 
     End Sub

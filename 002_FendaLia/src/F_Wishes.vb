@@ -80,7 +80,7 @@ Public Class F_Wishes
             End If
             For Each dr As DataRow In _dt.Rows
                 With New C_Message
-                    .Type = MessageTypeEnum.SMS
+                    .Type = C_Messaging.MessageTypeEnum.SMS
                     .Body = Me.txtBody.Text
                     ' Takes the birth month and day in the current year at the chosen hour; DOB
                     ' 1980-03-14 with hour 9 gives 14 March this year at 09:00. A 29 February DOB

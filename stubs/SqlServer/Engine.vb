@@ -245,7 +245,7 @@ Public Module Engine
     s.SendDone(&HC1, r.Rows.Count)
   End Sub
 
-  Private Function ObjType(s As Session, pre As String, n As String) As String
+  Public Function ObjType(s As Session, pre As String, n As String) As String
     Return CStr(If(Scalar(Conn(s.Db), "SELECT type FROM " & Q(pre) & ".sqlite_master WHERE name = @n COLLATE NOCASE", "@n", n),
            Scalar(Conn(s.Db), "SELECT type FROM " & Q(pre) & ".__sql WHERE name = @n", "@n", n)))
   End Function

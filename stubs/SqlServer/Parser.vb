@@ -820,7 +820,9 @@ Public Class Parser
       Case "GETDATE", "SYSDATETIME", "GETUTCDATE" : h = "datetime" : Return "tgetdate()"
       Case "NEWID" : h = "uniqueidentifier" : Return "tnewid()"
       Case "SCOPE_IDENTITY", "IDENT_CURRENT" : h = "int" : Return "last_insert_rowid()"
-      Case "BIRTHDAY" : h = "bit" : Return "tbirthday(" & arg(0) & ", " & arg(1) & ", " & arg(2) & ")"
+      Case "BIRTHDAY" ' FendaLia.sql's function, computed here as its definition says
+        If Engine.ObjType(s, "main", "Birthday") <> "FN" Then Throw New SqlErr(4121, "Cannot find either column ""dbo"" or the user-defined function or aggregate ""dbo.Birthday"", or the name is ambiguous.")
+        h = "bit" : Return "tbirthday(" & arg(0) & ", " & arg(1) & ", " & arg(2) & ")"
       Case "DB_NAME" : h = "nvarchar(128)" : Return Lit(s.Db)
       Case "SUSER_SNAME", "SUSER_NAME", "USER_NAME" : h = "nvarchar(128)" : Return Lit(s.User)
       Case "OBJECTPROPERTY"
