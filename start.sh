@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Starts one of the programs under Mono with the stand-ins it needs: ./start.sh sqltool
+# Starts one of the programs under Mono with the stand-ins it needs: ./start.sh sqltool|fendalia
 # Needs a display; without one it runs under Xvfb. Run ./run-tests.sh once first (it installs and builds).
 set -u
 cd "$(dirname "$0")"
@@ -19,5 +19,11 @@ mkdir -p "$HOME/Desktop"
 run() { if [ -n "${DISPLAY:-}" ]; then mono "$@"; else xvfb-run -a -s "-screen 0 1280x900x24" mono "$@"; fi; }
 case "${1:-}" in
   sqltool) standin; run "$top/001_SQLTool/src/bin/Debug/net48/SQLTool.exe" ;;
-  *) echo "usage: $0 sqltool"; exit 2 ;;
+  fendalia)
+    standin
+    bin="$top/002_FendaLia/src/bin/Debug/net48"
+    # FendaLia's database, made once from its own FendaLia.sql by the OSQL stand-in.
+    [ -f "$top/data/FendaLia.mdf" ] || mono "$top/stubs/OSQL/bin/Debug/net48/OSQL.exe" -S 127.0.0.1 -U sa -P "${SA_PASSWORD:-sa}" -i "$bin/FendaLia.sql"
+    cd "$bin" && run FendaLia.exe ;;
+  *) echo "usage: $0 sqltool|fendalia"; exit 2 ;;
 esac

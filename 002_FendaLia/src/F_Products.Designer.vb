@@ -24,7 +24,6 @@ Partial Class F_Products
         '
         Me.Grid.AllowUserToAddRows = False
         Me.Grid.AllowUserToDeleteRows = False
-        Me.Grid.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
         Me.Grid.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.Grid.Location = New Point(8, 8)
         Me.Grid.MultiSelect = False
@@ -35,41 +34,34 @@ Partial Class F_Products
         Me.Grid.Size = New Size(456, 220)
         Me.Grid.TabIndex = 0
         '
-        Me.Label1.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.Label1.AutoSize = True
         Me.Label1.Location = New Point(8, 241)
         Me.Label1.Text = "Code"
         '
-        Me.Label2.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.Label2.AutoSize = True
         Me.Label2.Location = New Point(8, 267)
         Me.Label2.Text = "Description"
         '
-        Me.Label3.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.Label3.AutoSize = True
         Me.Label3.Location = New Point(8, 293)
         Me.Label3.Text = "Unit cost"
         '
-        Me.Label4.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.Label4.AutoSize = True
         Me.Label4.Location = New Point(190, 293)
         Me.Label4.Text = "per"
         '
-        Me.txtCode.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.txtCode.Location = New Point(80, 238)
         Me.txtCode.MaxLength = 20
         Me.txtCode.Name = "txtCode"
         Me.txtCode.Size = New Size(100, 20)
         Me.txtCode.TabIndex = 1
         '
-        Me.txtDescription.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.txtDescription.Location = New Point(80, 264)
         Me.txtDescription.MaxLength = 200
         Me.txtDescription.Name = "txtDescription"
         Me.txtDescription.Size = New Size(250, 20)
         Me.txtDescription.TabIndex = 2
         '
-        Me.numCost.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.numCost.DecimalPlaces = 2
         Me.numCost.Location = New Point(80, 290)
         Me.numCost.Maximum = New Decimal(New Integer() {100000000, 0, 0, 0})
@@ -78,42 +70,36 @@ Partial Class F_Products
         Me.numCost.TabIndex = 3
         Me.numCost.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        Me.txtDoq.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Left, AnchorStyles)
         Me.txtDoq.Location = New Point(220, 290)
         Me.txtDoq.MaxLength = 20
         Me.txtDoq.Name = "txtDoq"
         Me.txtDoq.Size = New Size(110, 20)
         Me.txtDoq.TabIndex = 4
         '
-        Me.cmdNew.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Right, AnchorStyles)
         Me.cmdNew.Location = New Point(392, 236)
         Me.cmdNew.Name = "cmdNew"
         Me.cmdNew.Size = New Size(72, 23)
         Me.cmdNew.TabIndex = 5
         Me.cmdNew.Text = "New"
         '
-        Me.cmdSave.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Right, AnchorStyles)
         Me.cmdSave.Location = New Point(392, 262)
         Me.cmdSave.Name = "cmdSave"
         Me.cmdSave.Size = New Size(72, 23)
         Me.cmdSave.TabIndex = 6
         Me.cmdSave.Text = "Save"
         '
-        Me.cmdDelete.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Right, AnchorStyles)
         Me.cmdDelete.Location = New Point(392, 288)
         Me.cmdDelete.Name = "cmdDelete"
         Me.cmdDelete.Size = New Size(72, 23)
         Me.cmdDelete.TabIndex = 7
         Me.cmdDelete.Text = "Delete"
         '
-        Me.cmdSelect.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Right, AnchorStyles)
         Me.cmdSelect.Location = New Point(314, 324)
         Me.cmdSelect.Name = "cmdSelect"
         Me.cmdSelect.Size = New Size(72, 23)
         Me.cmdSelect.TabIndex = 8
         Me.cmdSelect.Text = "Select"
         '
-        Me.Cancel_Button.Anchor = CType(AnchorStyles.Bottom Or AnchorStyles.Right, AnchorStyles)
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Cancel_Button.Location = New Point(392, 324)
         Me.Cancel_Button.Name = "Cancel_Button"
@@ -129,6 +115,8 @@ Partial Class F_Products
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New Size(472, 356)
         Me.Controls.AddRange(New Control() {Me.Grid, Me.Label1, Me.Label2, Me.Label3, Me.Label4, Me.txtCode, Me.txtDescription, Me.numCost, Me.txtDoq, Me.cmdNew, Me.cmdSave, Me.cmdDelete, Me.cmdSelect, Me.Cancel_Button})
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "F_Products"
         Me.ShowInTaskbar = False

@@ -19,6 +19,9 @@ Public Class F_Products
         Grid.DataSource = _ds.Tables(0)
         Grid.Columns("ProdGUID").Visible = False
         Grid.Columns("UnitCost").DefaultCellStyle.Format = "N2"
+        Grid.Columns("ProdCode").HeaderText = "Code"
+        Grid.Columns("UnitCost").HeaderText = "Unit cost"
+        Grid.Columns("doq").HeaderText = "Per"
         For Each r As DataGridViewRow In Grid.Rows
             If r.Cells("ProdGUID").Value.ToString = ProdGUID Then Grid.CurrentCell = r.Cells("ProdCode")
         Next
@@ -26,8 +29,8 @@ Public Class F_Products
     End Sub
 
     Private Function CurrentRow() As DataRow
-        If Grid.CurrentRow Is Nothing Then Return Nothing
-        Return CType(Grid.CurrentRow.DataBoundItem, DataRowView).Row
+        Dim v As DataRowView = If(Grid.CurrentRow Is Nothing, Nothing, TryCast(Grid.CurrentRow.DataBoundItem, DataRowView))
+        Return If(v Is Nothing, Nothing, v.Row)
     End Function
 
     Private Sub ShowRow() Handles Grid.SelectionChanged
@@ -59,7 +62,9 @@ Public Class F_Products
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         If _New Then Exit Sub
         If MessageBox.Show("Delete " & txtDescription.Text & "?", "Delete product", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-            CurrentRow().Delete()
+            Dim r As DataRow = CurrentRow()
+            Grid.DataSource = Nothing
+            r.Delete()
             If Not _data.Update(_ds) Then MessageBox.Show(_data.LastError, "Delete product")
             LoadGrid(Nothing)
         End If

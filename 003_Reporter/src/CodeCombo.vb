@@ -96,12 +96,32 @@ Public Class CodeCombo
 
     Public Sub Load(ByVal CanAdd As Boolean)
         ' Load choice list into code combo if a category is selected during design time
+        Load(_Category, CanAdd)
     End Sub
 
     Public Sub Load(ByVal Category As String, ByVal CanAdd As Boolean)
         ' Load choice list into code combo
         _Category = Category
+        Me.Items.Clear()
+        ' CanAdd lets the user type a value that is not in the list.
+        Me.DropDownStyle = IIf(CanAdd, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)
 
+        Dim conn As New SqlClient.SqlConnection(DBEngine.ConnectionString)
+        Try
+            Dim com As New SqlClient.SqlCommand("SELECT CodeGUID, Description FROM Codes WHERE Category = @Category ORDER BY Description", conn)
+            com.Parameters.AddWithValue("@Category", Category)
+            conn.Open()
+            Dim result As SqlClient.SqlDataReader = com.ExecuteReader
+            Do While result.Read
+                Me.Items.Add(New C_Comboitem(result(0).ToString, result(1).ToString))
+            Loop
+            result.Close()
+        Catch ex As Exception
+            DBEngine.LastError = ex.Message
+            MessageBox.Show(DBEngine.LastError, "Error loading codes", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            conn.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
