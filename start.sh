@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Starts one of the programs under Mono with the stand-ins it needs: ./start.sh sqltool|fendalia
+# Starts one of the programs under Mono with the stand-ins it needs: ./start.sh sqltool|fendalia|reporter
 # Needs a display; without one it runs under Xvfb. Run ./run-tests.sh once first (it installs and builds).
 set -u
 cd "$(dirname "$0")"
@@ -25,5 +25,10 @@ case "${1:-}" in
     # FendaLia's database, made once from its own FendaLia.sql by the OSQL stand-in.
     [ -f "$top/data/FendaLia.mdf" ] || mono "$top/stubs/OSQL/bin/Debug/net48/OSQL.exe" -S 127.0.0.1 -U sa -P "${SA_PASSWORD:-sa}" -i "$bin/FendaLia.sql"
     cd "$bin" && run FendaLia.exe ;;
-  *) echo "usage: $0 sqltool|fendalia"; exit 2 ;;
+  reporter)
+    standin
+    # The example's demonstration database, made once from demo.sql by the OSQL stand-in.
+    [ -f "$top/data/ReporterDemo.mdf" ] || mono "$top/stubs/OSQL/bin/Debug/net48/OSQL.exe" -S 127.0.0.1 -U sa -P "${SA_PASSWORD:-sa}" -i "$top/003_Reporter/example/demo.sql"
+    cd "$top/003_Reporter/example/bin/Debug/net48" && run Example.exe ;;
+  *) echo "usage: $0 sqltool|fendalia|reporter"; exit 2 ;;
 esac

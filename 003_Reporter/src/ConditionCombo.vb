@@ -194,6 +194,9 @@ Public Class ConditionCombo
                             sRes = _DBField & Me.SelectedItem.Key.Replace("|", sText.Replace("'", "''"))
                             sRes = sRes.Replace("~", sParam.Replace("'", "''"))
                         End If
+                        If _Type = E_ConditionTypes.TypeNumber Then
+                            sRes = _DBField & Me.SelectedItem.Key.Replace("|", Val(sText).ToString).Replace("~", Val(sParam).ToString)
+                        End If
                         ' If sText is not a date, CType throws and the outer Catch returns an
                         ' empty string. Dates are formatted with the current culture's abbreviated
                         ' month name.

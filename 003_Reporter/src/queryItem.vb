@@ -258,7 +258,8 @@ Public Class queryItem
                     txtNo2.Visible = False
                     txtText.Visible = True
                 End If
-
+            Case E_DataTypes.TypePickList
+                cboPickList.Visible = True
 
         End Select
 
@@ -316,7 +317,7 @@ Public Class queryItem
                             strQuery.Append(CType(lblColumnName.Tag, _
                                 C_DBField).FieldName)
                             strQuery.Append(CType(cboCondition.SelectedItem, _
-                                C_ConditionItem).ConditionString & " '|' AND '~'")
+                                C_ConditionItem).ConditionString)
                             strQuery.Replace("|", dtDate1.Value.Date.ToString("dd MMM yyyy HH:mm:ss.fff"))
                             strQuery.Replace("~", dtDate2.Value.Date.ToString("dd MMM yyyy HH:mm:ss.fff"))
                         Else
