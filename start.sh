@@ -21,6 +21,21 @@ case "${1:-}" in
   sqltool) standin; run "$top/001_SQLTool/src/bin/Debug/net48/SQLTool.exe" ;;
   fendalia)
     standin
+    # The SMS gateway's stand-in on 127.0.0.1:18088 (FendaLia's setting FendaLia_MyAPI_API points there),
+    # with the account demo / demo, which has no credits until its control request gives some.
+    if ! (echo > /dev/tcp/127.0.0.1/18088) 2>/dev/null; then
+      dotnet "$top/stubs/MyMobile/bin/Debug/net10.0/MyMobile.dll" --port 18088 --data "$top/data/mymobile.xml" --account demo:demo &
+    fi
+    # The mail server, Debian's python3-aiosmtpd on 127.0.0.1:2525: mail that FendaLia sends lands in
+    # ./data/mail/new (set SMTP host 127.0.0.1 and port 2525 in FendaLia's settings, Tools - Settings - Email).
+    if ! (echo > /dev/tcp/127.0.0.1/2525) 2>/dev/null; then
+      /usr/bin/python3 -m aiosmtpd -n -l 127.0.0.1:2525 -c aiosmtpd.handlers.Mailbox "$top/data/mail" &
+    fi
+    # Print preview needs a printer queue: cups with its PDF printer.
+    pgrep -x cupsd >/dev/null || service cups start >/dev/null 2>&1 || cupsd
+    # FendaLia opens its SMS error log with Notepad.exe: here that is xmessage.
+    mkdir -p "$top/data/bin" && printf '#!/bin/sh\nexec xmessage -file "$1"\n' > "$top/data/bin/Notepad.exe" && chmod +x "$top/data/bin/Notepad.exe"
+    export PATH="$top/data/bin:$PATH"
     bin="$top/002_FendaLia/src/bin/Debug/net48"
     # FendaLia's database, made once from its own FendaLia.sql by the OSQL stand-in.
     [ -f "$top/data/FendaLia.mdf" ] || mono "$top/stubs/OSQL/bin/Debug/net48/OSQL.exe" -S 127.0.0.1 -U sa -P "${SA_PASSWORD:-sa}" -i "$bin/FendaLia.sql"

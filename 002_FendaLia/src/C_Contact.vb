@@ -74,6 +74,7 @@ Public Class C_Contact
                 RepeatMessages = New C_RepeatingMessages(_dr.Item("ContactGUID").ToString)
                 Appointments = New C_Appointments(_dr.Item("ContactGUID").ToString)
                 Interactions = New C_Interactions(_dr.Item("ContactGUID").ToString)
+                Transactions = New C_Transactions(_dr.Item("ContactGUID").ToString)
                 Return True
             Else
                 Return False

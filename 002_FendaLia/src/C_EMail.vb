@@ -22,15 +22,14 @@ Public Class C_EMail
                 End If
             Next
 
-            'Message
-            Dim plainView As AlternateView
-
+            'Message: the text part as the body, which goes first among the views (without a body,
+            'Mono's SmtpClient puts the views in the preamble, unseen, when there are attachments)
             Dim oHTML As IHTMLDocument2
             oHTML = Document
             If oHTML.body.outerText = String.Empty Then
-                plainView = AlternateView.CreateAlternateViewFromString("Unable to display message content", Nothing, "text/plain")
+                eMessage.Body = "Unable to display message content"
             Else
-                plainView = AlternateView.CreateAlternateViewFromString(oHTML.body.outerText.ToString, Nothing, "text/plain")
+                eMessage.Body = oHTML.body.outerText.ToString
             End If
 
             Dim htmlView As AlternateView = AlternateView.CreateAlternateViewFromString(oHTML.body.outerHTML.Trim, Nothing, "text/html")
@@ -45,7 +44,6 @@ Public Class C_EMail
 
 
             'Add the parts
-            eMessage.AlternateViews.Add(plainView)
             eMessage.AlternateViews.Add(htmlView)
 
             'SMTP Client
@@ -71,10 +69,11 @@ Public Class C_EMail
 
                 client.Send(eMessage)
 
-            Catch se As SmtpException
+            Catch se As SmtpException When client.GetType.GetField("transport", BindingFlags.Instance Or BindingFlags.NonPublic) IsNot Nothing
 
                 'this block works around the authentication method chosen by the server
-                'by replacing entries of the client's authentication module list
+                'by replacing entries of the client's authentication module list (Mono's client
+                'has no such field, and its failure goes to the Catch below)
 
                 ' Get reference to instance field of SmtpClient that holds the 
                 ' SmtpTransport; 'transport' is the name of the field for .NET

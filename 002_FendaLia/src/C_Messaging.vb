@@ -74,7 +74,7 @@ Public Class C_Messaging
                     ' Only a reply that is exactly STOP, in any case and with no spaces, opts the
                     ' contact out.
                     If oM.Message.ToUpper = "STOP" Then
-                        Dim oCo As New C_Contact(True)
+                        Dim oCo As New C_Contact
                         ' Contacts are matched on the gateway number with a leading "+".
                         If oCo.FindByMobileNumber("+" & oM.Number) Then
                             oCo.SetValue("sendSMS", 0)

@@ -1,6 +1,7 @@
 ''' <summary>
-''' Imports contacts from a table of an ODBC data source, with a column mapping onto Contacts.
-''' Close returns Cancel, on which F_Main reloads the contacts.
+''' Imports contacts from a table of an ODBC data source or from a CSV file, with a column mapping
+''' onto Contacts; each row is added through C_Contact. Close returns Cancel, on which F_Main reloads
+''' the contacts.
 ''' </summary>
 Public Class F_Import
     Private _data As New C_Data(MySettings.ConnectionString, MySettings.User, "Contacts", "ContactID")
@@ -35,12 +36,32 @@ Public Class F_Import
         F.Dispose()
     End Sub
 
+    Private Sub cmdCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCSV.Click
+        Using F As New OpenFileDialog With {.Title = "Import from a CSV file", .Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"}
+            If F.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+            txtDSN.Text = F.FileName
+            cboTable.Items.Clear()
+            cboTable.Text = ""
+            Read(Function() C_CSV.Read(F.FileName))
+        End Using
+    End Sub
+
     Private Sub cmdRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRead.Click
-        _Source = New DataTable
+        Read(Function()
+                 Dim t As New DataTable
+                 Using da As New Odbc.OdbcDataAdapter("SELECT * FROM " & cboTable.Text, "DSN=" & txtDSN.Text)
+                     da.Fill(t)
+                 End Using
+                 Return t
+             End Function)
+    End Sub
+
+    ''' <summary>
+    ''' Reads the source table and offers its columns for the mapping.
+    ''' </summary>
+    Private Sub Read(ByVal Source As Func(Of DataTable))
         Try
-            Using da As New Odbc.OdbcDataAdapter("SELECT * FROM " & cboTable.Text, "DSN=" & txtDSN.Text)
-                da.Fill(_Source)
-            End Using
+            _Source = Source()
         Catch ex As Exception
             _Source = Nothing
             MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -67,22 +88,16 @@ Public Class F_Import
         Dim n, Failed As Integer
         Me.Cursor = Cursors.WaitCursor
         For Each s As DataRow In _Source.Rows
-            Try
-                Dim r As DataRow = _Contacts.Tables(0).NewRow
-                r("ContactGUID") = Guid.NewGuid.ToString
-                r("Pick") = False
-                For Each m As DataGridViewRow In Grid.Rows
-                    If m.Cells(1).Value & "" <> "" Then r(m.Cells(0).Value.ToString) = s(m.Cells(1).Value.ToString)
-                Next
-                _Contacts.Tables(0).Rows.Add(r)
-                ' One row at a time, so that each row's result is known.
-                If _data.Update(_Contacts) Then n += 1 Else Failed += 1
-            Catch ex As Exception
-                Failed += 1
-            End Try
+            Dim c As New C_Contact
+            For Each m As DataGridViewRow In Grid.Rows
+                ' Empty values are left out, as an insert leaves them out.
+                If m.Cells(1).Value & "" <> "" AndAlso s(m.Cells(1).Value.ToString).ToString <> "" Then c.SetValue(m.Cells(0).Value.ToString, s(m.Cells(1).Value.ToString))
+            Next
+            ' C_Contact.Save says why a row failed.
+            If c.Save() Then n += 1 Else Failed += 1
         Next
         Me.Cursor = Cursors.Default
-        MessageBox.Show(n & " contacts imported" & If(Failed > 0, ", " & Failed & " failed" & vbCrLf & _data.LastError, ""), "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show(n & " contacts imported" & If(Failed > 0, ", " & Failed & " failed", ""), "Import", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
 End Class

@@ -71,19 +71,31 @@ Partial Public Class F_Main
             MessageBox.Show("No recipients tagged", "Send E-Mail", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
+    Private Sub rbContactSMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbContactSMS.Click
+        Grid.UpdateData()
+        If CountTagged() > 0 Then
+            SMS = New C_SMSSender(New DataView(_ds.Tables(0), "Pick = 1", Nothing, DataViewRowState.CurrentRows).ToTable, "CellPhone", String.Empty)
+            SMS.SaveToDB = True
+            SMS.LogErrors = True
+            If SMS.Edit() Then SMS.SendMessagesBatch()
+        Else
+            MessageBox.Show("No recipients tagged", "Send SMS", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+    End Sub
 #End Region
 #Region "Contacts/Messages"
     Private Sub rbReload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbReload.Click
         ' Clearing the filter makes the reload show all contacts. The ribbon buttons disabled by
-        ' other views are then turned back on.
+        ' other views are then turned back on, those behind a right or registration as F_Main.New
+        ' set them.
         _whereclause = Nothing
         LoadData("Contacts", True)
-        rbEdit.Enabled = True
+        rbEdit.Enabled = CurrentUser(C_User.PrivilegeEnum.Edit)
         rbContactDelete.Enabled = True
         rbNewContact.Enabled = True
         rbContactAppointment.Enabled = True
-        rbAddToGroup.Enabled = True
-        rgLayout.Enabled = True
+        rbAddToGroup.Enabled = RegInfo.isRegistered
+        rgLayout.Enabled = RegInfo.isRegistered
     End Sub
     Private Sub rbAddToGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbAddToGroup.Click
         Me.Cursor = Cursors.WaitCursor
@@ -413,8 +425,9 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub rbImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbImport.Click
-        ' On OK the contact-editing buttons stay off. Any other result turns them back on, reloads
-        ' contacts and selects the Contacts tab.
+        ' On OK the contact-editing buttons stay off. Any other result turns them back on (those
+        ' behind a right or registration as F_Main.New set them), reloads contacts and selects the
+        ' Contacts tab.
         If F_Import.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             rbEdit.Enabled = False
             rbContactDelete.Enabled = False
@@ -423,12 +436,12 @@ Partial Public Class F_Main
             rbAddToGroup.Enabled = False
             rgLayout.Enabled = False
         Else
-            rbEdit.Enabled = True
+            rbEdit.Enabled = CurrentUser(C_User.PrivilegeEnum.Edit)
             rbContactDelete.Enabled = True
             rbNewContact.Enabled = True
             rbContactAppointment.Enabled = True
-            rbAddToGroup.Enabled = True
-            rgLayout.Enabled = True
+            rbAddToGroup.Enabled = RegInfo.isRegistered
+            rgLayout.Enabled = RegInfo.isRegistered
             LoadData("Contacts", True)
             rtContacts.Selected = True
         End If

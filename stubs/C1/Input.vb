@@ -41,7 +41,7 @@ Namespace Global.C1.Win.C1Input
         Public Property MinShortYear As Integer
         Public Property UseColumnStyles As Boolean
 
-        ' The date shown, or DBNull when the box is empty, shows the null text or holds no date.
+        ' The date shown, or DBNull when the box is empty, shows the null text or holds no date (so does "" with EmptyAsNull).
         Public Property Value As Object
             Get
                 Dim s = Text.Trim(), d As Date
@@ -50,7 +50,7 @@ Namespace Global.C1.Win.C1Input
                 Return DBNull.Value
             End Get
             Set(value As Object)
-                Text = If(value Is Nothing OrElse IsDBNull(value), Shown(FormatInfoInheritFlags.NullText, DisplayFormat.NullText, NullText), CDate(value).ToString(Pattern()))
+                Text = If(value Is Nothing OrElse IsDBNull(value) OrElse (EmptyAsNull AndAlso TypeOf value Is String AndAlso CStr(value) = ""), Shown(FormatInfoInheritFlags.NullText, DisplayFormat.NullText, NullText), CDate(value).ToString(Pattern()))
             End Set
         End Property
 
