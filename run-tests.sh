@@ -19,9 +19,10 @@ runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472)
 passed=0; failed=0
 for t in */tests/bin/Debug/net48/*.Tests.dll; do
   d=$(dirname "$t")
-  # The runner sits beside the tests, so that Application.StartupPath is the tests' folder.
+  # The runner sits beside the tests, so that Application.StartupPath is the tests' folder. The tests
+  # run in the runner's own domain: unloading a domain that held forms can crash Mono's drawing.
   cp "$runner"/* "$d"/
-  MONO_IOMAP=all LANG=en_US.UTF-8 timeout 1800 xvfb-run -a mono "$d/xunit.console.exe" "$t" -parallel none -noshadow -xml "$d/results.xml"
+  MONO_IOMAP=all LANG=en_US.UTF-8 timeout 1800 xvfb-run -a mono "$d/xunit.console.exe" "$t" -parallel none -noshadow -noappdomain -xml "$d/results.xml"
   if [ -f "$d/results.xml" ]; then
     p=$(grep -o '<assembly [^>]*' "$d/results.xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
     f=$(grep -o '<assembly [^>]*' "$d/results.xml" | grep -o ' \(failed\|errors\)="[0-9]*"' | grep -o '[0-9]*' | awk '{s+=$1} END {print s}')
