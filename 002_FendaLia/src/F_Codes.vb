@@ -78,17 +78,17 @@ Public Class F_Codes
             DA.Exec("DELETE FROM Codes WHERE CodeGUID = '" & CodeGUID & "'", False)
             'Delete any assosiations
             Select Case cboCats.SelectedIndex
-                Case 0 'Title
+                Case 2 'Title
                     SQL = "UPDATE CONTACTS SET Title = NULL WHERE Title = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
-                Case 1 'Language
+                Case 0 'Language
                     SQL = "UPDATE CONTACTS SET Language = NULL WHERE Language = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
-                Case 2 'Marital status
+                Case 1 'Marital status
                     SQL = "UPDATE CONTACTS SET MaritalStatus = NULL WHERE MaritalStatus = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
                 Case 4 'Medical Aid
-                    SQL = "UPDATE CONTACTS SET Title = NULL WHERE Title = '" & CodeGUID & "'"
+                    SQL = "UPDATE CONTACTS SET MBF = NULL WHERE MBF = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
             End Select
             LoadData(CType(cboCats.SelectedIndex, M_Common.CategoryEnum))

@@ -103,6 +103,7 @@ Public Class F_Connect
                     ' Doubling any closing bracket keeps the name one bracketed identifier, so a
                     ' database named a]b is queried as [a]]b].
                     oDa = New SqlClient.SqlDataAdapter("SELECT name FROM [" & oRow("name").ToString.Replace("]", "]]") & "].dbo.sysobjects", oCon)
+                    oDsDb.Clear()
                     oDa.Fill(oDsDb, "TABLES")
                     Dim oRowDb As DataRow
                     For Each oRowDb In oDsDb.Tables("TABLES").Rows
