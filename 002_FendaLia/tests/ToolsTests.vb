@@ -263,6 +263,38 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub CategoriesAndGroupsAddRenameAndDelete()
+        Dim cat As String = "Cat " & Guid.NewGuid.ToString("N")
+        Using d As New Dialogs
+            Dim m As F_Main = DiaryTests.OpenMain(d)
+            m.rtTools.Selected = True
+            ' The buttons are behind the registration check; the test starts behind it, with their handlers.
+            Dim click = Sub(Name As String) GetType(F_Main).GetMethod(Name & "_Click", Reflection.BindingFlags.NonPublic Or
+                Reflection.BindingFlags.Instance).Invoke(m, {Nothing, EventArgs.Empty})
+            click("rbViewCategories")
+            Dim node = Function(Text As String) m.tvCategories.Nodes.Cast(Of TreeNode).SelectMany(
+                Function(n) n.Nodes.Cast(Of TreeNode).Concat({n})).First(Function(n) n.Text = Text)
+            d.OnForm = Sub(f) Answer(f, cat)
+            click("rbNewCategory")
+            m.tvCategories.SelectedNode = node(cat)
+            d.OnForm = Sub(f) Answer(f, "Walkers")
+            click("rbNewGroup")
+            m.tvCategories.SelectedNode = node("Walkers")
+            d.OnForm = Sub(f) Answer(f, "Hikers")
+            click("rbEditGroup")
+            Assert.Equal("Hikers", Sql("SELECT g.Description FROM Groups g INNER JOIN Categories c ON g.CatID = c.CatID WHERE c.Description = @p0", cat).Rows(0)(0))
+            Assert.Equal({"Hikers"}, node(cat).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+            m.tvCategories.SelectedNode = node("Hikers")
+            click("rbDeleteGroup")
+            m.tvCategories.SelectedNode = node(cat)
+            click("rbDeleteGroup")
+            Assert.Equal(0, Sql("SELECT * FROM Categories WHERE Description = @p0", cat).Rows.Count)
+            Assert.Equal(0, Sql("SELECT * FROM Groups WHERE Description = 'Hikers'").Rows.Count)
+            DiaryTests.CloseMain(d, m)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AWrongKeyIsRefusedAndTheGatedJobsStayOff()
         Dim serials As New List(Of String)
         Dim register = Sub(f As Form)
