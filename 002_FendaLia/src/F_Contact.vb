@@ -372,6 +372,7 @@ Public Class F_Contact
             ' by that key from grid column 0.
             Contact.Interactions.Items.Add(I, I.GetValue("InteractionGUID").ToString)
             Contact.Interactions.Save()
+            Contact.Interactions.Refresh()
             ShowInteractions()
         End If
     End Sub
@@ -385,6 +386,7 @@ Public Class F_Contact
         F.Contact = Contact
         If F.ShowDialog = DialogResult.OK Then
             Contact.Interactions.Save()
+            Contact.Interactions.Refresh()
             ' An interaction edit also saves and reloads transactions, so the account grid shows
             ' any change F_Interaction made to them.
             Contact.Transactions.Save()
@@ -406,7 +408,7 @@ Public Class F_Contact
             ShowInteractions()
             ' The transaction stored under the same key as the interaction is removed together
             ' with it.
-            Contact.Transactions.Items.Remove(I.InteractionGUID)
+            If Contact.Transactions.Items.Contains(I.InteractionGUID) Then Contact.Transactions.Items.Remove(I.InteractionGUID)
             Contact.Transactions.Save()
             Contact.Transactions.Refresh()
             ShowTransactions()
@@ -431,6 +433,7 @@ Public Class F_Contact
             ' Transactions are keyed by TransactionGUID. Delete finds them through grid column 0.
             Contact.Transactions.Items.Add(T, T.TransactionGUID)
             Contact.Transactions.Save()
+            Contact.Transactions.Refresh()
             ShowTransactions()
         End If
     End Sub

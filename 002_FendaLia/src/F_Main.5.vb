@@ -56,7 +56,7 @@ Partial Public Class F_Main
             c.Interactions.Save()
             ' The transaction stored under the same GUID is removed as well, and each collection
             ' is saved on its own.
-            c.Transactions.Items.Remove(obj.InteractionGUID)
+            If c.Transactions.Items.Contains(obj.InteractionGUID) Then c.Transactions.Items.Remove(obj.InteractionGUID)
             c.Transactions.Save()
             LoadData("Interactions", False)
         End If
