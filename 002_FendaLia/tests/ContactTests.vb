@@ -17,15 +17,7 @@ Public Class ContactTests
     Private Sub WithMain(ByVal Job As Action(Of F_Main, Dialogs))
         Failed = Nothing
         Using d As New Dialogs
-            d.OnForm = Sub(f)
-                If TypeOf f Is F_Login Then
-                    CType(f, F_Login).txtLoginName.Text = "admin"
-                    CType(f, F_Login).txtPassword.Text = "master"
-                    CType(f, F_Login).OK_Button.PerformClick()
-                Else
-                    f.Close()
-                End If
-            End Sub
+            d.OnForm = AddressOf SmsTests.LogIn
             Dim m As New F_Main
             m.Show()
             Application.DoEvents()
@@ -84,14 +76,7 @@ Public Class ContactTests
     End Sub
 
     Private Function Rows(ByVal Sql As String, ParamArray Values() As Object) As DataTable
-        Using c As New SqlClient.SqlConnection(Db.ConnectionString("FendaLia")), a As New SqlClient.SqlDataAdapter(Sql, c)
-            For i As Integer = 0 To Values.Length - 1
-                a.SelectCommand.Parameters.AddWithValue("@p" & i, Values(i))
-            Next
-            Dim t As New DataTable
-            a.Fill(t)
-            Return t
-        End Using
+        Return DiaryTests.Sql(Sql, Values)
     End Function
 
     Private Function Column(ByVal Sql As String, ParamArray Values() As Object) As String()

@@ -38,7 +38,7 @@ Public Class SmsTests
     End Function
 
     ''' <summary>Answers the start's forms: logs in as admin and closes the others.</summary>
-    Private Shared Sub LogIn(ByVal f As Form)
+    Friend Shared Sub LogIn(ByVal f As Form)
         If TypeOf f Is F_Login Then
             CType(f, F_Login).txtLoginName.Text = "admin"
             CType(f, F_Login).txtPassword.Text = "master"
