@@ -4,7 +4,7 @@
 set -u
 cd "$(dirname "$0")"
 need=""
-for p in mono-complete xvfb xauth cups printer-driver-cups-pdf python3-aiosmtpd unixodbc libsqliteodbc; do
+for p in mono-complete xvfb xauth x11-utils cups printer-driver-cups-pdf python3-aiosmtpd unixodbc libsqliteodbc; do
   dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then
