@@ -12,6 +12,7 @@ if [ -n "$need" ]; then
 fi
 # Print preview needs a printer queue: cups with its PDF printer as the default.
 pgrep -x cupsd >/dev/null || service cups start >/dev/null 2>&1 || cupsd
+for i in 1 2 3 4 5 6 7 8 9 10; do lpstat -r >/dev/null 2>&1 && break; sleep 1; done
 lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
 lpadmin -d PDF
 dotnet build Enterprise.sln -nologo -v q || exit 1
