@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 ''' <summary>
 ''' The SQL Server stand-in with FendaLia's database made from FendaLia.sql by the OSQL stand-in, as
 ''' the start command makes it; MySettings points at it. The seed user is admin / master.
@@ -8,11 +6,7 @@ Public Class FendaLiaDb
     Inherits SqlServerStandIn
 
     Public Sub New()
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
-        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" -S {1} -U sa -P {2} -i ""{3}""",
-            Path.Combine(bin, "OSQL.exe"), Server, SaPassword, Path.Combine(bin, "FendaLia.sql")))
-        info.UseShellExecute = False
-        Process.Start(info).WaitForExit()
+        RunScript("FendaLia.sql")
         ' A first start has no settings.xml: the program says so and goes on with its defaults.
         Using d As New Dialogs
             PointSettings()

@@ -6,11 +6,7 @@ Public Class ReporterDb
     Inherits SqlServerStandIn
 
     Public Sub New()
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
-        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" -S {1} -U sa -P {2} -i ""{3}""",
-            Path.Combine(bin, "OSQL.exe"), Server, SaPassword, Path.Combine(bin, "demo.sql")))
-        info.UseShellExecute = False
-        Process.Start(info).WaitForExit()
+        RunScript("demo.sql")
     End Sub
 
     ''' <summary>Points DBEngine at a database of the stand-in.</summary>

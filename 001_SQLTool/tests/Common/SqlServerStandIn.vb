@@ -47,6 +47,15 @@ Public Class SqlServerStandIn
         End Using
     End Sub
 
+    ''' <summary>Runs a script beside the tests through the OSQL stand-in, as the start command does.</summary>
+    Protected Sub RunScript(ByVal Script As String)
+        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim info As New ProcessStartInfo("mono", String.Format("""{0}"" -S {1} -U sa -P {2} -i ""{3}""",
+            Path.Combine(bin, "OSQL.exe"), Server, SaPassword, Path.Combine(bin, Script)))
+        info.UseShellExecute = False
+        Process.Start(info).WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         SqlClient.SqlConnection.ClearAllPools()
         Try
