@@ -1,6 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Text.RegularExpressions
-
 Public Module M_Common
 
     ''' <summary>
@@ -37,10 +34,10 @@ Public Module M_Common
     ''' </summary>
     Public Sub LoadCombo(ByVal Combo As ComboBox, ByVal Category As CategoryEnum)
         Combo.Items.Clear()
-        Using cn As New SqlConnection(MySettings.ConnectionString), cmd As New SqlCommand("SELECT CodeGUID, Description FROM Codes WHERE Category = @Category ORDER BY Description", cn)
+        Using cn As New SqlClient.SqlConnection(MySettings.ConnectionString), cmd As New SqlClient.SqlCommand("SELECT CodeGUID, Description FROM Codes WHERE Category = @Category ORDER BY Description", cn)
             cmd.Parameters.AddWithValue("@Category", CInt(Category))
             cn.Open()
-            Using r As SqlDataReader = cmd.ExecuteReader()
+            Using r As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 While r.Read()
                     Combo.Items.Add(New C_Comboitem With {.Key = r(0).ToString, .Description = r(1).ToString})
                 End While
@@ -73,7 +70,7 @@ Public Module M_Common
     ''' Returns "" when the result is not 7 to 15 digits.
     ''' </summary>
     Public Function FixNumber(ByVal Number As String) As String
-        Dim n As String = Regex.Replace(Number & "", "[\s\-\(\)\./]", "")
+        Dim n As String = Text.RegularExpressions.Regex.Replace(Number & "", "[\s\-\(\)\./]", "")
         If n.StartsWith("00") Then
             n = "+" & n.Substring(2)
         ElseIf n.StartsWith("0") Then
@@ -81,7 +78,7 @@ Public Module M_Common
         ElseIf Not n.StartsWith("+") Then
             n = "+" & n
         End If
-        Return If(Regex.IsMatch(n, "^\+\d{7,15}$"), n, "")
+        Return If(Text.RegularExpressions.Regex.IsMatch(n, "^\+\d{7,15}$"), n, "")
     End Function
 
     ''' <summary>

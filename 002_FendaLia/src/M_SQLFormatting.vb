@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' Writes values as T-SQL literals. With Comma True the literal is followed by ", ", ready for the
 ''' next value of a list.
@@ -29,11 +27,11 @@ Public Module M_SQLFormatting
     End Function
 
     Public Function SQLDateOnly(ByVal Value As Date, Optional ByVal Comma As Boolean = False) As String
-        Return Quote(Value.ToString("dd MMM yyyy", CultureInfo.InvariantCulture), Comma)
+        Return Quote(Value.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture), Comma)
     End Function
 
     Public Function SQLDateTime(ByVal Value As Date, ByVal Comma As Boolean) As String
-        Return Quote(Value.ToString("dd MMM yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture), Comma)
+        Return Quote(Value.ToString("dd MMM yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture), Comma)
     End Function
 
 End Module

@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 Public Module M_Utility
 
     ''' <summary>
@@ -17,7 +15,7 @@ Public Module M_Utility
     Public Function FormatInvoiceNumber(ByVal Number As Integer, ByVal Format As Integer, ByVal Padding As Integer) As String
         Dim Prefix() As String = {"", "MM/", "MMM/", "yyyy/", "yyyy/MM/"}
         If Format < 0 OrElse Format >= Prefix.Length Then Format = 0
-        Dim Part As String = If(Format = 0, "", Now.ToString(Prefix(Format), CultureInfo.InvariantCulture))
+        Dim Part As String = If(Format = 0, "", Now.ToString(Prefix(Format), Globalization.CultureInfo.InvariantCulture))
         Return Part & Number.ToString("D" & Math.Max(Padding, 0))
     End Function
 
