@@ -199,7 +199,7 @@ Public Class F_Main
             ' Clearing first means only one kind of child is listed at a time. Showing views
             ' replaces any tables under the database, and the other way round.
             CurNode.Nodes.Clear()
-            For Each CurObject In CType(tvDB.SelectedNode.Tag, C_Database).Tables
+            For Each CurObject In CType(CurNode.Tag, C_Database).Tables
                 mnuTreeName = CurNode.Nodes.Add(CurObject.TableName, CurObject.TableName)
                 mnuTreeName.Tag = CurObject
             Next
@@ -209,7 +209,7 @@ Public Class F_Main
             Dim mnuTreeName As TreeNode
 
             CurNode.Nodes.Clear()
-            For Each CurObject In CType(tvDB.SelectedNode.Tag, C_Database).Views
+            For Each CurObject In CType(CurNode.Tag, C_Database).Views
                 mnuTreeName = CurNode.Nodes.Add(CurObject.ViewName, CurObject.ViewName)
                 mnuTreeName.Tag = CurObject
             Next
