@@ -9,7 +9,7 @@ Public Class F_Columns
         Try
             Me.Text = "Table structure: " & TableName
             ' sp_help returns several result sets, and the second one lists the columns.
-            ds = M_Common.Connection.Fetch("USE " & Database & "; EXEC sp_help [" & Replace(TableName, "]", "]]") & "];")
+            ds = M_Common.Connection.Fetch("USE [" & Replace(Database, "]", "]]") & "]; EXEC sp_help [" & Replace(TableName, "]", "]]") & "];")
             If ds Is Nothing Then
                 MessageBox.Show("Unable view table structure", "Table Structure", _
                     MessageBoxButtons.OK, MessageBoxIcon.Error)
