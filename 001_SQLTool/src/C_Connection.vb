@@ -47,9 +47,8 @@ Public Class C_Connection
                     _Databases = New Collection
                     ds = Fetch("EXEC sp_helpdb")
                     For Each dr In ds.Tables(0).Rows
-                        ' This is a substring test against the comma-separated list, and it drops
-                        ' the four system databases.
-                        If dontGetThese.Contains(dr("name").ToString) = False Then
+                        ' Whole names are compared, so only the four system databases are dropped.
+                        If Array.IndexOf(dontGetThese.Split(","c), dr("name").ToString) = -1 Then
                             db = New C_Database(dr("name").ToString)
                             _Databases.Add(db)
                         End If

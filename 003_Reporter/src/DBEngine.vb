@@ -136,8 +136,7 @@ Public Class DBEngine
         Dim conn As Object = Nothing
         Dim com As Object = Nothing
         Dim result As Object = Nothing
-        ' Names are excluded by a substring test against this single string, not by comparing
-        ' whole entries.
+        ' Whole names in this list are excluded.
         Dim lb As String = "master,model,msdb,tempdb,information_schema,cdcol,mysql"
 
         Dim ConnStr As String = BuildConnectionString(Server, Nothing, Username, Password)
@@ -148,7 +147,7 @@ Public Class DBEngine
             conn.Open()
             result = com.ExecuteReader
             Do While result.Read
-                If Not lb.Contains(result(0)) Then
+                If Array.IndexOf(lb.Split(","c), result(0)) = -1 Then
                     oReturn.Add(result(0))
                 End If
             Loop

@@ -22,13 +22,15 @@ Public Class ServerTests
 
     <Fact>
     Public Sub DatabasesAndReportViewsAreListed()
+        ' "temp" is part of the system names in master,model,msdb,tempdb,... but not one of them.
+        Db.Exec("CREATE DATABASE temp")
         Db.Exec("CREATE DATABASE Other")
         Db.Exec("CREATE TABLE T (x int)", "Other")
         Db.Exec("CREATE VIEW rqryZones AS SELECT x FROM T", "Other")
         Db.Exec("CREATE VIEW rqryAreas AS SELECT x FROM T", "Other")
         Db.Exec("CREATE VIEW Plain AS SELECT x FROM T", "Other")
         Db.Exec("CREATE TABLE rqryTable (x int)", "Other")
-        Assert.Equal("Other,ReporterDemo", String.Join(",", DBEngine.GetDatabases(Db.Server, "sa", ReporterDb.SaPassword).ToArray))
+        Assert.Equal("Other,ReporterDemo,temp", String.Join(",", DBEngine.GetDatabases(Db.Server, "sa", ReporterDb.SaPassword).ToArray))
         Db.Use("Other")
         Assert.Equal("Areas,Zones", String.Join(",", DBEngine.GetReportDataSources().ToArray))
     End Sub
