@@ -28,7 +28,7 @@ Public Class ConditionCombo
 
     ''' <summary>
     ''' Each item Key is a SQL fragment appended to DBField, with "|" replaced by the first value
-    ''' and "~" by the second. Index 0 is the blank entry, 1 is IS NULL and 2 is NOT NULL.
+    ''' and "~" by the second. Index 0 is the blank entry, 1 is IS NULL and 2 is IS NOT NULL.
     ''' ConditionString branches on these indexes, so new operators must come after index 2.
     ''' </summary>
     Public Sub Load(ByVal Language As Integer, ByVal FieldType As E_ConditionTypes, ByVal DBField As String, _
@@ -47,7 +47,7 @@ Public Class ConditionCombo
             Me.Items.Add(obj)
             obj = New C_Comboitem(" IS NULL", "is leeg")
             Me.Items.Add(obj)
-            obj = New C_Comboitem(" NOT NULL", "is nie leeg")
+            obj = New C_Comboitem(" IS NOT NULL", "is nie leeg")
             Me.Items.Add(obj)
             Select Case _Type
                 Case E_ConditionTypes.TypeDate
@@ -104,7 +104,7 @@ Public Class ConditionCombo
             obj = New C_Comboitem(" IS NULL", "Blank")
             Me.Items.Add(obj)
 
-            obj = New C_Comboitem(" NOT NULL", "Not blank")
+            obj = New C_Comboitem(" IS NOT NULL", "Not blank")
             Me.Items.Add(obj)
 
             Select Case _Type

@@ -89,7 +89,7 @@ Public Class queryItem
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" IS NULL", "is blank")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem(" NOT IS NULL", "is not blank")
+                    ci = New C_ConditionItem(" IS NOT NULL", "is not blank")
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" BETWEEN '|' AND '~'", "is between")
                     cboCondition.Items.Add(ci)
@@ -114,7 +114,7 @@ Public Class queryItem
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" IS NULL", "is blank")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem(" NOT IS NULL", "is not blank")
+                    ci = New C_ConditionItem(" IS NOT NULL", "is not blank")
                     cboCondition.Items.Add(ci)
 
                     txtNo1.Visible = True
@@ -137,7 +137,7 @@ Public Class queryItem
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" IS NULL", "is blank")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem(" NOT IS NULL", "is not blank")
+                    ci = New C_ConditionItem(" IS NOT NULL", "is not blank")
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" YEARBETWEEN '|' AND '~'", "year is between")
                     cboCondition.Items.Add(ci)

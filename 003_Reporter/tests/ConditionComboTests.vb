@@ -34,6 +34,6 @@ Public Class ConditionComboTests
         Assert.False(bAND)
         Assert.Equal("F IS NULL", Box(ConditionCombo.E_ConditionTypes.TypeString, 1, "").ConditionString(bAND))
         Assert.True(bAND)
-        Assert.Equal(" AND F NOT NULL", Box(ConditionCombo.E_ConditionTypes.TypeNumber, 2, "").ConditionString(bAND))
+        Assert.Equal(" AND F IS NOT NULL", Box(ConditionCombo.E_ConditionTypes.TypeNumber, 2, "").ConditionString(bAND))
     End Sub
 End Class

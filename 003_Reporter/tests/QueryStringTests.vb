@@ -1,7 +1,15 @@
 ''' <summary>
-''' queryItem.QueryString: each data type's conditions, and how rows join.
+''' queryItem.QueryString: each data type's conditions, and how rows join; the blank conditions run
+''' against the demonstration database.
 ''' </summary>
+<Collection("Reporter")>
 Public Class QueryStringTests
+    Private ReadOnly Db As ReporterDb
+
+    Public Sub New(ByVal Db As ReporterDb)
+        Me.Db = Db
+    End Sub
+
     ''' <summary>A queryItem row for one field, as a host makes it.</summary>
     Public Shared Function Row(ByVal Field As C_DBField, Optional ByVal UseOrJoin As Boolean = False) As queryItem
         Dim q As New queryItem
@@ -39,7 +47,8 @@ Public Class QueryStringTests
         Pick(q, 5)
         Assert.Equal(" (Surname IS NULL) ", q.QueryString(False))
         Pick(q, 6)
-        Assert.Equal(" (Surname NOT IS NULL) ", q.QueryString(False))
+        Assert.Equal(" (Surname IS NOT NULL) ", q.QueryString(False))
+        Assert.Equal("Botha,Dlamini,Naidoo,O'Brien,Smith", Db.Surnames(q.QueryString(False)))
     End Sub
 
     <Fact>
