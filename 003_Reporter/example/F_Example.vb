@@ -79,9 +79,9 @@ Public Class F_Example
         For Each c As DataColumn In t.Columns
             Dim f As C_DBField = FieldOf(c)
             Dim q As New queryItem With {.Location = New Point(110, 4 + 26 * Rows.Count)}
+            pnlRows.Controls.Add(q)
             q.Initialize(1, New ArrayList({f}))
             pnlRows.Controls.Add(New Label With {.Text = f.Description, .Location = New Point(4, q.Top + 3), .AutoSize = True})
-            pnlRows.Controls.Add(q)
             Rows.Add(q)
             cboField.Items.Add(f)
         Next
