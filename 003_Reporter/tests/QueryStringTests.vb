@@ -1,6 +1,6 @@
 ''' <summary>
-''' queryItem.QueryString: each data type's conditions, and how rows join; the blank conditions run
-''' against the demonstration database.
+''' queryItem.QueryString: each data type's conditions, and how rows join; fragments run against the
+''' demonstration database.
 ''' </summary>
 <Collection("Reporter")>
 Public Class QueryStringTests
@@ -69,6 +69,7 @@ Public Class QueryStringTests
         Assert.Equal(" (Joined = '01 Mar 2024 00:00:00.000') ", q.QueryString(False))
         Pick(q, 1, #3/1/2024#, #3/31/2024 11:00:00 PM#)
         Assert.Equal(" (Joined BETWEEN '01 Mar 2024 00:00:00.000' AND '31 Mar 2024 00:00:00.000') ", q.QueryString(False))
+        Assert.Equal("Naidoo", Db.Surnames(q.QueryString(False)))
         Pick(q, 7, "2018", "2024")
         Assert.Equal(" (YEAR(Joined) BETWEEN 2018 AND 2024) ", q.QueryString(False))
         Pick(q, 8, "3", "6")
@@ -82,8 +83,10 @@ Public Class QueryStringTests
         Dim q As queryItem = Row(New C_DBField("DOB", E_DataTypes.TypeBirthday, "Born"))
         Pick(q, 0, #3/14/1981 8:00:00 AM#)
         Assert.Equal(" ( dbo.Birthday(DOB, '14 Mar 1981 12:00:00.00', '14 Mar 1981 12:00:00.00') = 1) ", q.QueryString(False))
+        Assert.Equal("O'Brien", Db.Surnames(q.QueryString(False)))
         Pick(q, 1, #3/1/2024#, #3/31/2024#)
         Assert.Equal(" ( dbo.Birthday(DOB, '01 Mar 2024', '31 Mar 2024') = 1) ", q.QueryString(False))
+        Assert.Equal("O'Brien,Smith", Db.Surnames(q.QueryString(False)))
     End Sub
 
     <Fact>

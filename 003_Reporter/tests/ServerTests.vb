@@ -72,16 +72,4 @@ Public Class ServerTests
             Assert.Empty(d.Shown)
         End Using
     End Sub
-
-    <Fact>
-    Public Sub DateAndBirthdayFragmentsSelectTheRightRows()
-        Dim born As queryItem = QueryStringTests.Row(New C_DBField("DOB", E_DataTypes.TypeBirthday, "Born"))
-        QueryStringTests.Pick(born, 1, #3/1/2000#, #3/31/2000#)
-        Assert.Equal("O'Brien,Smith", Db.Surnames(born.QueryString(False)))
-        QueryStringTests.Pick(born, 0, #3/14/1900#)
-        Assert.Equal("O'Brien", Db.Surnames(born.QueryString(False)))
-        Dim joined As queryItem = QueryStringTests.Row(New C_DBField("Joined", E_DataTypes.TypeDate, "Joined"))
-        QueryStringTests.Pick(joined, 1, #1/1/2018#, #12/31/2022#)
-        Assert.Equal("Botha,Dlamini,O'Brien", Db.Surnames(joined.QueryString(False)))
-    End Sub
 End Class
