@@ -33,9 +33,8 @@ case "${1:-}" in
     fi
     # Print preview needs a printer queue: cups with its PDF printer.
     pgrep -x cupsd >/dev/null || service cups start >/dev/null 2>&1 || cupsd
-    # FendaLia opens its SMS error log with Notepad.exe: here that is xmessage.
-    mkdir -p "$top/data/bin" && printf '#!/bin/sh\nexec xmessage -file "$1"\n' > "$top/data/bin/Notepad.exe" && chmod +x "$top/data/bin/Notepad.exe"
-    export PATH="$top/data/bin:$PATH"
+    # FendaLia opens its SMS error log with Notepad.exe: its stand-in (stubs/Notepad) goes first on PATH.
+    export PATH="$top/stubs/Notepad/bin/Debug/net10.0:$PATH"
     bin="$top/002_FendaLia/src/bin/Debug/net48"
     # FendaLia's database, made once from its own FendaLia.sql by the OSQL stand-in.
     [ -f "$top/data/FendaLia.mdf" ] || mono "$top/stubs/OSQL/bin/Debug/net48/OSQL.exe" -S 127.0.0.1 -U sa -P "${SA_PASSWORD:-sa}" -i "$bin/FendaLia.sql"

@@ -134,7 +134,6 @@ Public Class F_Interaction
         oDoc = CType(Interaction.Documents.Items(tgDocuments(tgDocuments.Row, 0).ToString), C_Document)
         If MessageBox.Show("Ok to delete " & oDoc.Description, "Delete document", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Interaction.Documents.Items.Remove(oDoc.DocumentGUID)
-            LoadDocuments()
             If MessageBox.Show("Delete original document", "Delete document", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 Try
                     ' If the file cannot be deleted, the message is shown but the record stays
@@ -144,6 +143,7 @@ Public Class F_Interaction
                     MessageBox.Show("Unable to delete original document" & vbCrLf & ex.Message, "Delete document", MessageBoxButtons.OK)
                 End Try
             End If
+            LoadDocuments()
         End If
     End Sub
     Private Sub tgDocuments_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tgDocuments.DoubleClick

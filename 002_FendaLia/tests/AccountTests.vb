@@ -186,9 +186,10 @@ Public Class AccountTests
     End Sub
 
     <Fact>
-    Public Sub BillableItemsOfAnInteractionAddEditDelete()
+    Public Sub BillableItemsOfAnInteractionAddTwoEditAndDeleteTheLast()
         Dim code As String = "I" & Guid.NewGuid.ToString("N").Substring(0, 8), qty As Integer = 2, i As C_Interaction = NewInteraction("Itemised")
-        Dim where As String = " FROM Items WHERE InteractionGUID = '" & i.InteractionGUID & "'"
+        Dim failed As Exception = Nothing
+        Dim where As String = " FROM Items WHERE InteractionGUID = @p0"
         Using d As New Dialogs, f As F_Contact = Opened(i.ContactGUID)
             d.OnForm = Sub(x)
                            If TypeOf x Is F_Products Then
@@ -199,21 +200,27 @@ Public Class AccountTests
                                CType(x, F_Item).OK_Button.PerformClick()
                            Else
                                With CType(x, F_Interaction)
-                                   If qty = 0 Then .cmdProdDelete.PerformClick() Else If qty = 2 Then .cmdProdAdd.PerformClick() Else .cmdProdEdit.PerformClick()
+                                   .tgProds.Row = .tgProds.RowCount - 1
+                                   Try
+                                       If qty = 0 Then .cmdProdDelete.PerformClick() Else If qty = 2 Then .cmdProdAdd.PerformClick() : .cmdProdAdd.PerformClick() Else .cmdProdEdit.PerformClick()
+                                   Catch ex As Exception
+                                       failed = ex
+                                   End Try
                                    .OK_Button.PerformClick()
                                End With
                            End If
                        End Sub
             Press(f.cmdInteractionEdit)
-            Assert.Equal("38.0000|2|True", Row("SELECT UnitCost, Units, Billable" & where))
-            Assert.Equal(code, Db.Scalar("SELECT ProdCode FROM Products WHERE ProdGUID = (SELECT ProductGUID" & where & ")"))
+            Assert.Equal("2|4|38.0000|True", String.Join("|", DiaryTests.Sql("SELECT COUNT(*), SUM(Units), MIN(UnitCost), MIN(Billable)" & where, i.InteractionGUID).Rows(0).ItemArray))
+            Assert.Equal(2, CInt(DiaryTests.Sql("SELECT COUNT(*) FROM Products WHERE ProdCode = @p1 AND ProdGUID IN (SELECT ProductGUID" & where & ")", i.InteractionGUID, code).Rows(0)(0)))
             qty = 5
             Press(f.cmdInteractionEdit)
-            Assert.Equal(5, Db.Scalar("SELECT Units" & where))
+            Assert.Equal("2|7", String.Join("|", DiaryTests.Sql("SELECT COUNT(*), SUM(Units)" & where, i.InteractionGUID).Rows(0).ItemArray))
             qty = 0
             Press(f.cmdInteractionEdit)
             Assert.Equal("Delete item: Ok to delete Session", d.Shown.Single)
-            Assert.Equal(0, Count("SELECT COUNT(*)" & where))
+            Assert.Null(failed)
+            Assert.Equal("1|2", String.Join("|", DiaryTests.Sql("SELECT COUNT(*), SUM(Units)" & where, i.InteractionGUID).Rows(0).ItemArray))
         End Using
     End Sub
 

@@ -276,8 +276,11 @@ Public Class ContactTests
                 p.lbColumns.SetItemChecked(p.lbColumns.FindStringExact("FirstName"), True)
                 p.cmdOK.PerformClick()
             End Sub)
+            Dim widths = Function() {"Surname", "FirstName"}.Select(Function(c) m.Grid.Splits(0).DisplayColumns(c).Width).ToArray
+            Dim before As Integer() = widths()
             Click(m, "rbSelectColumns_Click")
             Assert.Equal({"Surname", "FirstName"}, visible())
+            Assert.Equal(before, widths())
             d.OnForm = Answer(Sub(f) PickFile(f, file))
             Click(m, "rbSaveLayout_Click")
             Assert.Equal("Save layout: Make this the default layout?", d.Shown.Single)

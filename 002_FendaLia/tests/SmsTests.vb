@@ -121,13 +121,28 @@ Public Class SmsTests
                            CType(f, F_SMS).OK_Button.PerformClick()
                        End Sub
             Assert.True(s.Edit())
-            ' The log opens in Notepad.exe, which Debian lacks: one that does nothing, first on PATH.
-            Dim tools As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Unique("notepad"))).FullName
-            File.Copy("/bin/true", Path.Combine(tools, "Notepad.exe"))
-            Environment.SetEnvironmentVariable("PATH", tools & ":" & Environment.GetEnvironmentVariable("PATH"))
-            s.SendMessagesBatch()
+            ' The log opens in Notepad.exe: its stand-in, first on PATH as the start command puts it.
+            Dim paths As String = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Notepad/bin/Debug/net10.0")) & ":" & paths)
+            Try
+                s.SendMessagesBatch()
+            Finally
+                Environment.SetEnvironmentVariable("PATH", paths)
+            End Try
             Assert.Empty(d.Shown)
         End Using
+        ' Its window shows the log; closed here through the X server (x11-utils).
+        Dim window As String = Nothing
+        For i As Integer = 1 To 100
+            Dim info As New Diagnostics.ProcessStartInfo("xwininfo", "-root -tree")
+            info.UseShellExecute = False
+            info.RedirectStandardOutput = True
+            window = Diagnostics.Process.Start(info).StandardOutput.ReadToEnd.Split(CChar(vbLf)).FirstOrDefault(Function(l) l.Contains("""SMSErrors.log - Notepad"""))
+            If window IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.NotNull(window)
+        Diagnostics.Process.Start("xkill", "-id " & window.Trim.Split(" "c)(0)).WaitForExit()
         Assert.Empty(Outbox)
         Assert.Equal("12, Invalid cell number", File.ReadAllText(Path.Combine(Application.StartupPath, "SMSErrors.log")).Trim)
         Gateway.Dispose()

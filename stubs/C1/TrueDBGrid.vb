@@ -99,6 +99,8 @@ Namespace Global.C1.Win.C1TrueDBGrid
                 Dim src = _src, ds = TryCast(_src, DataSet)
                 If ds IsNot Nothing Then src = If(ds.Tables.Contains(_member), ds.Tables(_member), If(ds.Tables.Count > 0, ds.Tables(0), Nothing))
                 If TypeOf src Is DataTable Then src = New DataView(CType(src, DataTable))
+                ' A list that tells no changes (a Collection) is shown as it stood at this bind, until the next.
+                If TypeOf src Is IList AndAlso TypeOf src IsNot IBindingList Then src = New ArrayList(CType(src, IList))
                 _bs.DataSource = src
                 For Each p As PropertyDescriptor In _bs.GetItemProperties(Nothing)
                     If GetType(IList).IsAssignableFrom(p.PropertyType) Then Continue For
@@ -121,7 +123,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
             t.Columns.Add("Name") : t.Columns.Add("Caption") : t.Columns.Add("Order", GetType(Integer))
             t.Columns.Add("Width", GetType(Integer)) : t.Columns.Add("Visible", GetType(Boolean))
             For Each c In Columns
-                t.Rows.Add(c.DataField, c.Caption, c.Col.DisplayIndex, c.Col.Width, c.Col.Visible)
+                t.Rows.Add(c.DataField, c.Caption, c.Col.DisplayIndex, c.Display.Width, c.Col.Visible)
             Next
             Return t
         End Function
@@ -130,7 +132,7 @@ Namespace Global.C1.Win.C1TrueDBGrid
             For Each r As DataRow In t.Select("", "Order")
                 Dim c = Columns.Find(Function(x) x.DataField = CStr(r("Name")))
                 If c Is Nothing Then Continue For
-                c.Caption = CStr(r("Caption")) : c.Col.Width = CInt(r("Width")) : c.Col.Visible = CBool(r("Visible"))
+                c.Caption = CStr(r("Caption")) : c.Display.Width = CInt(r("Width")) : c.Col.Visible = CBool(r("Visible"))
                 c.Col.DisplayIndex = Math.Min(CInt(r("Order")), Columns.Count - 1)
             Next
             Extend()
@@ -196,8 +198,11 @@ Namespace Global.C1.Win.C1TrueDBGrid
             Return If(v Is Nothing, row, v.Row.Table.Rows.IndexOf(v.Row))
         End Function
 
+        ' Deletes from the source too, when the grid shows a copy of it.
         Public Sub Delete(row As Integer)
+            Dim item = _bs(row)
             _bs.RemoveAt(row)
+            If _bs.List IsNot _src AndAlso TypeOf _src Is IList Then CType(_src, IList).Remove(item)
         End Sub
 
         Public Sub UpdateData()
@@ -233,14 +238,14 @@ Namespace Global.C1.Win.C1TrueDBGrid
             End Set
         End Property
 
-        ' The last shown column fills the rest of the width.
+        ' The last shown column fills the rest of the width, keeping its own width in its Tag to go back to.
         Friend Sub Extend()
             Dim last As DataGridViewColumn = Nothing
             For Each c As DataGridViewColumn In View.Columns
-                c.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet
+                If c.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill Then c.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet : c.Width = CInt(c.Tag)
                 If c.Visible AndAlso (last Is Nothing OrElse c.DisplayIndex > last.DisplayIndex) Then last = c
             Next
-            If _extend AndAlso last IsNot Nothing Then last.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            If _extend AndAlso last IsNot Nothing Then last.Tag = last.Width : last.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         End Sub
 
         Public Property ColumnFooters As Boolean
@@ -489,12 +494,13 @@ Namespace Global.C1.Win.C1TrueDBGrid
             End Set
         End Property
 
+        ' A column that fills the rest of the grid has its own width in its Tag.
         Public Property Width As Integer
             Get
-                Return DataColumn.Col.Width
+                Return If(DataColumn.Col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill, CInt(DataColumn.Col.Tag), DataColumn.Col.Width)
             End Get
             Set(value As Integer)
-                DataColumn.Col.Width = value
+                If DataColumn.Col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill Then DataColumn.Col.Tag = value Else DataColumn.Col.Width = value
             End Set
         End Property
 
