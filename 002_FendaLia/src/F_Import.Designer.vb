@@ -9,7 +9,6 @@ Partial Class F_Import
         Me.lblRows = New System.Windows.Forms.Label()
         Me.txtDSN = New System.Windows.Forms.TextBox()
         Me.cmdDSN = New System.Windows.Forms.Button()
-        Me.cmdCSV = New System.Windows.Forms.Button()
         Me.cboTable = New System.Windows.Forms.ComboBox()
         Me.cmdRead = New System.Windows.Forms.Button()
         Me.Grid = New System.Windows.Forms.DataGridView()
@@ -44,12 +43,6 @@ Partial Class F_Import
         Me.cmdDSN.Size = New Size(30, 23)
         Me.cmdDSN.TabIndex = 1
         Me.cmdDSN.Text = "..."
-        '
-        Me.cmdCSV.Location = New Point(320, 8)
-        Me.cmdCSV.Name = "cmdCSV"
-        Me.cmdCSV.Size = New Size(44, 23)
-        Me.cmdCSV.TabIndex = 1
-        Me.cmdCSV.Text = "CSV..."
         '
         Me.cboTable.Location = New Point(80, 36)
         Me.cboTable.Name = "cboTable"
@@ -102,7 +95,7 @@ Partial Class F_Import
         Me.BackColor = Color.FromArgb(164, 195, 235)
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New Size(372, 396)
-        Me.Controls.AddRange(New Control() {Me.Label1, Me.Label2, Me.lblRows, Me.txtDSN, Me.cmdDSN, Me.cmdCSV, Me.cboTable, Me.cmdRead, Me.Grid, Me.cmdImport, Me.Cancel_Button})
+        Me.Controls.AddRange(New Control() {Me.Label1, Me.Label2, Me.lblRows, Me.txtDSN, Me.cmdDSN, Me.cboTable, Me.cmdRead, Me.Grid, Me.cmdImport, Me.Cancel_Button})
         Me.MinimizeBox = False
         Me.Name = "F_Import"
         Me.ShowInTaskbar = False
@@ -118,7 +111,6 @@ Partial Class F_Import
     Friend WithEvents lblRows As System.Windows.Forms.Label
     Friend WithEvents txtDSN As System.Windows.Forms.TextBox
     Friend WithEvents cmdDSN As System.Windows.Forms.Button
-    Friend WithEvents cmdCSV As System.Windows.Forms.Button
     Friend WithEvents cboTable As System.Windows.Forms.ComboBox
     Friend WithEvents cmdRead As System.Windows.Forms.Button
     Friend WithEvents Grid As System.Windows.Forms.DataGridView

@@ -1,7 +1,6 @@
 ''' <summary>
-''' Imports contacts from a table of an ODBC data source or from a CSV file, with a column mapping
-''' onto Contacts; each row is added through C_Contact. Close returns Cancel, on which F_Main reloads
-''' the contacts.
+''' Imports contacts from a table of an ODBC data source, with a column mapping onto Contacts; each
+''' row is added through C_Contact. Close returns Cancel, on which F_Main reloads the contacts.
 ''' </summary>
 Public Class F_Import
     Private _data As New C_Data(MySettings.ConnectionString, MySettings.User, "Contacts", "ContactID")
@@ -36,32 +35,15 @@ Public Class F_Import
         F.Dispose()
     End Sub
 
-    Private Sub cmdCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCSV.Click
-        Using F As New OpenFileDialog With {.Title = "Import from a CSV file", .Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"}
-            If F.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
-            txtDSN.Text = F.FileName
-            cboTable.Items.Clear()
-            cboTable.Text = ""
-            Read(Function() C_CSV.Read(F.FileName))
-        End Using
-    End Sub
-
-    Private Sub cmdRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRead.Click
-        Read(Function()
-                 Dim t As New DataTable
-                 Using da As New Odbc.OdbcDataAdapter("SELECT * FROM " & cboTable.Text, "DSN=" & txtDSN.Text)
-                     da.Fill(t)
-                 End Using
-                 Return t
-             End Function)
-    End Sub
-
     ''' <summary>
     ''' Reads the source table and offers its columns for the mapping.
     ''' </summary>
-    Private Sub Read(ByVal Source As Func(Of DataTable))
+    Private Sub cmdRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRead.Click
         Try
-            _Source = Source()
+            _Source = New DataTable
+            Using da As New Odbc.OdbcDataAdapter("SELECT * FROM " & cboTable.Text, "DSN=" & txtDSN.Text)
+                da.Fill(_Source)
+            End Using
         Catch ex As Exception
             _Source = Nothing
             MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error)

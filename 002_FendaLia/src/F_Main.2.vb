@@ -34,6 +34,7 @@ Partial Public Class F_Main
         ' E-mail needs both a registration and the Send right; plain sending needs only the right.
         rbSendEMail.Enabled = RegInfo.isRegistered And CurrentUser(C_User.PrivilegeEnum.Send)
         rbSend.Enabled = CurrentUser(C_User.PrivilegeEnum.Send)
+        rbContactSMS.Enabled = RegInfo.isRegistered
         rgLayout.Enabled = RegInfo.isRegistered
         rbAddToGroup.Enabled = RegInfo.isRegistered
         rgTemplates.Enabled = RegInfo.isRegistered

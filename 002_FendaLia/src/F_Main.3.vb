@@ -101,7 +101,7 @@ Partial Public Class F_Main
 
             Case "Templates"
 
-                _Templates = New C_Data(M_Settings.MySettings.ConnectionString, M_Settings.MySettings.User, "Templates", "ID")
+                _Templates = New C_Data(M_Settings.MySettings.ConnectionString, M_Settings.MySettings.User, "Templates", "TemplateID")
 
                 data = _Templates
 

@@ -232,6 +232,7 @@ Partial Public Class F_Main
     Private Sub rgDeleteTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbDeleteTemplate.Click
         If MessageBox.Show("Confirm delete", "Delete template", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Grid.Delete(Grid.Row)
+            _Templates.Update(_ds)
         End If
     End Sub
 #End Region

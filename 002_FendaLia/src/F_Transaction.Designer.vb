@@ -40,7 +40,7 @@ Partial Class F_Transaction
         Me.dtDate.TabIndex = 0
         '
         Me.cboType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboType.Items.AddRange(New Object() {"Payment", "Credit note", "Debit note"})
+        Me.cboType.Items.AddRange(New Object() {"Payment"})
         Me.cboType.Location = New Point(100, 38)
         Me.cboType.Name = "cboType"
         Me.cboType.Size = New Size(110, 21)

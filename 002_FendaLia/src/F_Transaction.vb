@@ -1,7 +1,7 @@
 Public Class F_Transaction
     ''' <summary>
-    ''' The transaction to edit. Payments and credit notes are stored as positive amounts and
-    ''' debit notes as negative ones, as invoices are (a balance below zero is owed).
+    ''' The transaction to edit: a payment, stored as a positive amount (invoices are negative; a
+    ''' balance below zero is owed).
     ''' </summary>
     Public Transaction As C_Transaction
 
@@ -19,7 +19,7 @@ Public Class F_Transaction
             .Type = cboType.Text
             ' An empty document number takes the next receipt number from InvoiceNumbers.
             .DocNo = If(txtDocNo.Text = String.Empty, .GetNextDocNo, txtDocNo.Text)
-            .Total = If(cboType.Text = "Debit note", -numAmount.Value, numAmount.Value)
+            .Total = numAmount.Value
             .Subtotal = .Total
             .VAT = 0
             If Not .Save() Then Exit Sub

@@ -39,7 +39,10 @@ Public Module M_Common
             cn.Open()
             Using r As SqlClient.SqlDataReader = cmd.ExecuteReader()
                 While r.Read()
-                    Combo.Items.Add(New C_Comboitem With {.Key = r(0).ToString, .Description = r(1).ToString})
+                    Dim Item As New C_Comboitem
+                    Item.Key = r(0).ToString
+                    Item.Description = r(1).ToString
+                    Combo.Items.Add(Item)
                 End While
             End Using
         End Using

@@ -38,15 +38,14 @@ Public Class R_Statement
     Public Sub Preview(ByVal BalanceType As BalanceTypeEnum)
         Dim Doc As New R_Document("Statement", 0.12, 0.13, 0.12, 0.24, -0.13, -0.13, -0.13)
         For Each c As DataRow In _Contacts.Rows
-            Dim V = Function(n As String) If(c.Table.Columns.Contains(n), c(n).ToString, "")
-            Dim T As New C_Transactions(V("ContactGUID"))
+            Dim T As New C_Transactions(Field(c, "ContactGUID"))
             Dim Bal As Decimal = T.GetBalanceAsAt(_From.AddDays(-1))
             Dim Closing As Decimal = T.GetBalanceAsAt(_To)
             If Not Fits(Closing, BalanceType) Then Continue For
             Doc.Break()
-            Doc.Add(True, (V("Title") & " " & V("FirstName") & " " & V("Surname")).Trim)
+            Doc.Add(True, (Field(c, "Title") & " " & Field(c, "FirstName") & " " & Field(c, "Surname")).Trim)
             For Each a As String In New String() {"Company", "PAdr1", "PAdr2", "PAdr3", "PAdr4"}
-                If V(a) <> "" Then Doc.Add(False, V(a))
+                If Field(c, a) <> "" Then Doc.Add(False, Field(c, a))
             Next
             Doc.Add(False, "")
             Doc.Add(True, "Period " & _From.ToShortDateString & " to " & _To.ToShortDateString)
@@ -63,6 +62,14 @@ Public Class R_Statement
         Next
         Doc.Preview()
     End Sub
+
+    ''' <summary>
+    ''' A contact's value as text, empty where the rows have no such column.
+    ''' </summary>
+    Private Shared Function Field(ByVal Contact As DataRow, ByVal Name As String) As String
+        If Contact.Table.Columns.Contains(Name) Then Return Contact(Name).ToString
+        Return ""
+    End Function
 
 End Class
 
@@ -98,7 +105,11 @@ Friend Class R_Document
     End Sub
 
     Public Sub Preview()
-        If _Lines.TrueForAll(Function(l) l Is Nothing) Then
+        Dim Empty As Boolean = True
+        For Each Line As String() In _Lines
+            If Line IsNot Nothing Then Empty = False
+        Next
+        If Empty Then
             MessageBox.Show("Nothing to print", _Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -122,8 +133,10 @@ Friend Class R_Document
         MyBase.OnPrintPage(e)
         Dim g As Graphics = e.Graphics, m As Rectangle = e.MarginBounds, y As Single = m.Top
         Using f As New Font("Arial", 9), fb As New Font("Arial", 9, FontStyle.Bold), ft As New Font("Arial", 14, FontStyle.Bold)
-            Dim s As New StringFormat(StringFormatFlags.NoWrap) With {.Trimming = StringTrimming.EllipsisCharacter}
-            Dim sr As New StringFormat(s) With {.Alignment = StringAlignment.Far}
+            Dim s As New StringFormat(StringFormatFlags.NoWrap)
+            s.Trimming = StringTrimming.EllipsisCharacter
+            Dim sr As New StringFormat(s)
+            sr.Alignment = StringAlignment.Far
             Try
                 If IO.File.Exists(MySettings.CompanyLogo) Then
                     Using img As Image = Image.FromFile(MySettings.CompanyLogo)
@@ -163,7 +176,10 @@ Friend Class R_Document
                 _Pos += 1
             Loop
         End Using
-        e.HasMorePages = _Lines.FindIndex(_Pos, Function(l) l IsNot Nothing) >= 0
+        e.HasMorePages = False
+        For i As Integer = _Pos To _Lines.Count - 1
+            If _Lines(i) IsNot Nothing Then e.HasMorePages = True
+        Next
     End Sub
 
 End Class

@@ -310,27 +310,24 @@ Public Class AccountTests
 
     <Fact>
     Public Sub AccountTransactionsAddDeleteAndTheBalance()
-        Dim guid As String = NewContact("Paying"), kind As String = "Payment", receipt As Integer = Count("SELECT ReceiptNo FROM InvoiceNumbers")
+        Dim guid As String = NewContact("Paying"), receipt As Integer = CInt(DiaryTests.Sql("SELECT ReceiptNo FROM InvoiceNumbers").Rows(0)(0))
         Book(guid, Today.AddDays(-3), -60)
         Using d As New Dialogs, f As F_Contact = Opened(guid)
             d.OnForm = Sub(x)
-                           CType(x, F_Transaction).cboType.Text = kind
+                           CType(x, F_Transaction).cboType.Text = "Payment"
                            CType(x, F_Transaction).numAmount.Value = 25
                            CType(x, F_Transaction).OK_Button.PerformClick()
                        End Sub
             Press(f.cmdInvoiceAdd)
-            kind = "Debit note"
-            Press(f.cmdInvoiceAdd)
-            Assert.Equal(Format(-60D, "Currency"), f.tgAccount.Columns(6).FooterText)
-            Dim docs As String = FormatInvoiceNumber(receipt + 1, MySettings.InvoiceFormat, MySettings.InvoicePadding)
-            Assert.Equal("Payment|25.0000|" & docs, Row("SELECT Type, Total, DocNo FROM Transactions WHERE Type = 'Payment' AND ContactGUID = '" & guid & "'"))
-            Assert.Equal("-25.0000", Row("SELECT Total FROM Transactions WHERE Type = 'Debit note' AND ContactGUID = '" & guid & "'"))
-            f.tgAccount.Row = 2
-            Press(f.cmdInvoiceDelete)
-            Assert.Equal("Delete transaction: Ok to delete " & FormatInvoiceNumber(receipt + 2, MySettings.InvoiceFormat, MySettings.InvoicePadding), d.Shown.Single)
             Assert.Equal(Format(-35D, "Currency"), f.tgAccount.Columns(6).FooterText)
+            Dim docs As String = FormatInvoiceNumber(receipt + 1, MySettings.InvoiceFormat, MySettings.InvoicePadding)
+            Assert.Equal("Payment|25.0000|" & docs, String.Join("|", DiaryTests.Sql("SELECT Type, Total, DocNo FROM Transactions WHERE Type = @p1 AND ContactGUID = @p0", guid, "Payment").Rows(0).ItemArray))
+            f.tgAccount.Row = 1
+            Press(f.cmdInvoiceDelete)
+            Assert.Equal("Delete transaction: Ok to delete " & docs, d.Shown.Single)
+            Assert.Equal(Format(-60D, "Currency"), f.tgAccount.Columns(6).FooterText)
         End Using
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM Transactions WHERE ContactGUID = '" & guid & "'"))
+        Assert.Equal(1, CInt(DiaryTests.Sql("SELECT COUNT(*) FROM Transactions WHERE ContactGUID = @p0", guid).Rows(0)(0)))
     End Sub
 
     <Fact>

@@ -365,6 +365,8 @@ Public Class ContactTests
             Click(c, "cmdCopyMBFMM_Click")
             d.OnForm = Answer(Sub(f) PickFile(f, doc))
             Click(c, "cmdAddDoc_Click")
+            ' Without a photo the box shows a blank of a photo's size, to be clicked.
+            Assert.Equal(New Drawing.Size(72, 96), c.PicPhoto.Size)
             d.OnForm = Answer(Sub(f) PickFile(f, pic))
             Click(c, "PicPhoto_Click")
             Assert.Equal(New Drawing.Size(72, 200), c.PicPhoto.Image.Size)
@@ -396,14 +398,14 @@ Public Class ContactTests
     End Sub
 
     <Fact>
-    Public Sub ImportFromACsvFileAndAnOdbcSourceBehindRegistration()
-        Dim a As String = Unique("Csv"), b As String = Unique("Odbc")
+    Public Sub ImportFromAnOdbcSourceBehindRegistration()
+        Dim b As String = Unique("Odbc")
         Dim dir As String = Path.Combine(Path.GetTempPath, Unique("import"))
         Directory.CreateDirectory(dir)
-        Dim csv As String = Path.Combine(dir, "people.csv")
-        File.WriteAllText(csv, "Surname,FirstName,DOB,Shoe size" & vbCrLf & a & ",""Di, Jr"",1980-02-29,44" & vbCrLf)
-        ' A system data source of unixODBC: a SQLite file through Debian's libsqliteodbc.
-        File.WriteAllText(Path.Combine(dir, "odbc.ini"), "[FendaLiaImport]" & vbLf & "Driver=/usr/lib/x86_64-linux-gnu/odbc/libsqlite3odbc.so" & vbLf & "Database=" & Path.Combine(dir, "people.db") & vbLf)
+        ' A system data source of unixODBC: a SQLite file through Debian's libsqliteodbc, whose
+        ' driver is named as its package registers it.
+        File.Copy("/etc/odbcinst.ini", Path.Combine(dir, "odbcinst.ini"))
+        File.WriteAllText(Path.Combine(dir, "odbc.ini"), "[FendaLiaImport]" & vbLf & "Driver=SQLite3" & vbLf & "Database=" & Path.Combine(dir, "people.db") & vbLf)
         Environment.SetEnvironmentVariable("ODBCSYSINI", dir)
         Using c As New Odbc.OdbcConnection("DSN=FendaLiaImport"), cmd As New Odbc.OdbcCommand("CREATE TABLE people (Surname TEXT, FirstName TEXT, CellPhone TEXT)", c)
             c.Open()
@@ -419,8 +421,6 @@ Public Class ContactTests
             d.OnForm = Answer(Sub(f)
                 If TypeOf f Is F_Import Then
                     Dim i As F_Import = f
-                    i.cmdCSV.PerformClick()
-                    i.cmdImport.PerformClick()
                     i.cmdDSN.PerformClick()
                     i.cboTable.Text = "people"
                     i.cmdRead.PerformClick()
@@ -429,20 +429,14 @@ Public Class ContactTests
                 ElseIf TypeOf f Is F_DSN Then
                     CType(f, F_DSN).lstSystem.SelectedItem = "FendaLiaImport"
                     CType(f, F_DSN).OK_Button.PerformClick()
-                Else
-                    PickFile(f, csv)
                 End If
             End Sub)
             Click(m, "rbImport_Click")
-            Assert.Equal({"Import: 1 contacts imported", "Import: 1 contacts imported"}, d.Shown)
+            Assert.Equal({"Import: 1 contacts imported"}, d.Shown)
             Assert.True(m.rbEdit.Enabled And Not m.rbAddToGroup.Enabled)
-            Assert.Contains(a, Shown(m))
             Assert.Contains(b, Shown(m))
         End Sub)
         Environment.SetEnvironmentVariable("ODBCSYSINI", Nothing)
-        Dim r As DataRow = Rows("SELECT * FROM Contacts WHERE Surname = @p0", a).Rows(0)
-        Assert.Equal("Di, Jr", r("FirstName"))
-        Assert.Equal(New Date(1980, 2, 29), r("DOB"))
         Assert.Equal({"+27821234567"}, Column("SELECT CellPhone FROM Contacts WHERE Surname = @p0", b))
     End Sub
 
@@ -523,14 +517,5 @@ Public Class ContactTests
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
         Assert.Equal({""}, Column("SELECT CellPhone FROM Contacts WHERE Surname = @p0", name))
-    End Sub
-
-    <Fact>
-    Public Sub CsvFieldsInQuotes()
-        Dim file As String = Path.GetTempFileName
-        IO.File.WriteAllText(file, "Name, Remarks" & vbCrLf & """Smith, John"",""He said """"hi""""""" & vbCrLf & "Jones," & vbLf & """Two" & vbCrLf & "lines"",x")
-        Dim t As DataTable = C_CSV.Read(file)
-        Assert.Equal("Name|Remarks", String.Join("|", t.Columns.Cast(Of DataColumn)))
-        Assert.Equal({"Smith, John|He said ""hi""", "Jones|", "Two" & vbCrLf & "lines|x"}, t.AsEnumerable.Select(Function(r) String.Join("|", r.ItemArray)))
     End Sub
 End Class

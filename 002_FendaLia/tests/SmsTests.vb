@@ -99,6 +99,9 @@ Public Class SmsTests
                            CType(f, F_SMS).txtBody.Text = "Hello <<FirstName>> <<Surname>>"
                            CType(f, F_SMS).OK_Button.PerformClick()
                        End Sub
+            ' The button follows the registration; the job begins behind the check.
+            Assert.False(m.rbContactSMS.Enabled)
+            m.rbContactSMS.Enabled = True
             m.rbContactSMS.PerformClick()
             Assert.Equal("Send SMS: Messages sent: 1" & vbCrLf & "Messages failed: 0" & vbCrLf & "Credits available: 4", d.Shown.Single)
         End Using
@@ -202,6 +205,30 @@ Public Class SmsTests
         End Using
         Assert.Contains(Outbox, Function(r) r("numto") = "+27825550105" AndAlso r("data1") = "Happy birthday Ann www.smsapp.example")
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM SentItems WHERE Recipient = @p0", name & ", Ann"))
+    End Sub
+
+    <Fact>
+    Public Sub TemplateNewAndDeleteFromTheRibbonBehindRegistration()
+        Dim name As String = Unique("Template")
+        Dim m As F_Main = Main(Function(f) f.rtMessages)
+        Dim shown = Function() Enumerable.Range(0, m.Grid.RowCount).Select(Function(i) m.Grid(i, 1).ToString).ToList
+        Assert.False(m.rgTemplates.Enabled)
+        m.rgTemplates.Enabled = True
+        m.rbViewTemplates.PerformClick()
+        Using d As New Dialogs
+            d.OnForm = Sub(f)
+                           CType(f, F_Template).txtDescription.Text = name
+                           CType(f, F_Template).txtMessage.Text = "See you"
+                           CType(f, F_Template).OK_Button.PerformClick()
+                       End Sub
+            m.rbNewTemplate.PerformClick()
+            m.Grid.Row = shown().IndexOf(name)
+            m.rbDeleteTemplate.PerformClick()
+            Assert.Equal("Delete template: Confirm delete", d.Shown.Single)
+        End Using
+        m.rbViewTemplates.PerformClick()
+        Assert.DoesNotContain(name, shown())
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Templates WHERE Description = @p0", name))
     End Sub
 
     <Fact>
