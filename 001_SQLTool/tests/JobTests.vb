@@ -79,11 +79,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub ConnectFillsTheTreeAndRemembersTheServer()
-        ' "db" is part of the system names in master,tempdb,model,msdb but not one of them.
-        Srv.Exec("CREATE DATABASE db")
+        ' "temp" is part of the system names in master,tempdb,model,msdb but not one of them.
+        Srv.Exec("CREATE DATABASE temp")
         Using d As New Dialogs, F As F_Main = Connect()
             Assert.Empty(d.Shown)
-            Assert.True(F.tvDB.Nodes.ContainsKey("db"))
+            Assert.True(F.tvDB.Nodes.ContainsKey("temp"))
             Assert.False(F.tvDB.Nodes.ContainsKey("master"))
             Assert.True(F.cmdCommander.Enabled)
         End Using

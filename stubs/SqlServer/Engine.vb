@@ -98,16 +98,18 @@ Public Module Engine
     If db <> "master" AndAlso Conns.ContainsKey(db) Then Conns(db).Dispose() : Conns.Remove(db)
   End Sub
 
-  ' Schema name under which db is seen from the session's connection (attached until the batch ends).
+  ' Schema name under which db is seen from the session's connection (attached until the batch ends);
+  ' SQLite keeps the names main and temp for itself, so those two get a prefix.
   Public Function AttachDb(s As Session, db As String) As String
     Dim r = Need(db), c = Conn(s.Db)
     If r.Equals(s.Db, StringComparison.OrdinalIgnoreCase) Then Return "main"
     Conn(r)
-    If Not s.Attached.Any(Function(a) a.Item1 Is c AndAlso a.Item2 = r) Then
-      Run(c, "ATTACH DATABASE @f AS " & Q(r), "@f", DbFile(r))
-      s.Attached.Add(Tuple.Create(c, r))
+    Dim n = If(r.Equals("main", StringComparison.OrdinalIgnoreCase) OrElse r.Equals("temp", StringComparison.OrdinalIgnoreCase), "db " & r, r)
+    If Not s.Attached.Any(Function(a) a.Item1 Is c AndAlso a.Item2 = n) Then
+      Run(c, "ATTACH DATABASE @f AS " & Q(n), "@f", DbFile(r))
+      s.Attached.Add(Tuple.Create(c, n))
     End If
-    Return r
+    Return n
   End Function
   Public Sub DetachAll(s As Session)
     For Each a In s.Attached
