@@ -107,24 +107,10 @@ Public Class AccountTests
         x.cmdSelect.PerformClick()
     End Sub
 
-    Private Function Count(ByVal Sql As String) As Integer
-        Return CInt(Db.Scalar(Sql))
-    End Function
-
-    ''' <summary>The first row of a query, its columns joined by |.</summary>
-    Private Function Row(ByVal Sql As String) As String
-        Using c As New SqlClient.SqlConnection(Db.ConnectionString("FendaLia"))
-            c.Open()
-            Dim r As IDataReader = New SqlClient.SqlCommand(Sql, c).ExecuteReader()
-            r.Read()
-            Return String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) r(i).ToString))
-        End Using
-    End Function
-
     <Fact>
     Public Sub InteractionsAddEditDeleteInTheContactForm()
         Dim guid As String = NewContact("Interactor")
-        Dim where As String = " FROM Interactions WHERE ContactGUID = '" & guid & "'"
+        Dim where As String = " FROM Interactions WHERE ContactGUID = @p0"
         Using d As New Dialogs, f As F_Contact = Opened(guid)
             d.OnForm = Sub(x)
                            Dim fi As F_Interaction = CType(x, F_Interaction)
@@ -133,12 +119,12 @@ Public Class AccountTests
                            fi.OK_Button.PerformClick()
                        End Sub
             Press(f.cmdInteractionAdd)
-            Assert.Equal("+|" & CurrentUser.UserGUID.ToString & "|5678f46f-b5a4-4bdd-a7db-0ab79a82962f|" & Today.ToString, Row("SELECT Detail, AgentGUID, Type, InteractionDate" & where))
+            Assert.Equal("+|" & CurrentUser.UserGUID.ToString & "|5678f46f-b5a4-4bdd-a7db-0ab79a82962f|" & Today.ToString, String.Join("|", DiaryTests.Sql("SELECT Detail, AgentGUID, Type, InteractionDate" & where, guid).Rows(0).ItemArray))
             Press(f.cmdInteractionEdit)
-            Assert.Equal("++", Db.Scalar("SELECT Detail" & where))
+            Assert.Equal("++", DiaryTests.Sql("SELECT Detail" & where, guid).Rows(0)(0))
             Press(f.cmdInteractionDelete)
             Assert.Equal("Delete Interaction: Ok to delete ++", d.Shown.Single)
-            Assert.Equal(0, Count("SELECT COUNT(*)" & where))
+            Assert.Equal(0, CInt(DiaryTests.Sql("SELECT COUNT(*)" & where, guid).Rows(0)(0)))
         End Using
     End Sub
 
@@ -149,6 +135,7 @@ Public Class AccountTests
         Book(creditor, #3/1/2024#, 50)
         Book(square, #3/1/2024#, -20) : Book(square, #3/2/2024#, 20)
         Using d As New Dialogs, m As F_Main = Main(d, Nothing)
+            Assert.False(m.rbDebtors.Enabled)
             Press(m.rbDebtors)
             Dim rows As DataRow() = CType(m.Grid.DataSource, DataSet).Tables(0).Select("Surname IN ('Debtor', 'Creditor', 'Square')")
             Assert.Equal("Debtor|05/03/2024|100.00", String.Join("|", rows.Single()("Surname"), rows.Single()("LastDate"), rows.Single()("Balance")))
@@ -259,7 +246,7 @@ Public Class AccountTests
     <Fact>
     Public Sub DocumentsOfAnInteractionAddEditDelete()
         Dim n As Integer = 0, file As String = Path.GetTempFileName(), i As C_Interaction = NewInteraction("Documented")
-        Dim where As String = " FROM Documents WHERE InteractionGUID = '" & i.InteractionGUID & "'"
+        Dim where As String = " FROM Documents WHERE InteractionGUID = @p0"
         Using d As New Dialogs, f As F_Contact = Opened(i.ContactGUID)
             d.OnForm = Sub(x)
                            If TypeOf x Is F_Document Then
@@ -274,15 +261,15 @@ Public Class AccountTests
                            End If
                        End Sub
             Press(f.cmdInteractionEdit)
-            Assert.Equal("Scan 0|" & file & "|" & i.ContactGUID, Row("SELECT Description, Path, ContactGUID" & where))
+            Assert.Equal("Scan 0|" & file & "|" & i.ContactGUID, String.Join("|", DiaryTests.Sql("SELECT Description, Path, ContactGUID" & where, i.InteractionGUID).Rows(0).ItemArray))
             n = 1
             Press(f.cmdInteractionEdit)
-            Assert.Equal("Scan 1", Db.Scalar("SELECT Description" & where))
+            Assert.Equal("Scan 1", DiaryTests.Sql("SELECT Description" & where, i.InteractionGUID).Rows(0)(0))
             n = 2
             Press(f.cmdInteractionEdit)
             Assert.Equal({"Delete document: Ok to delete Scan 1", "Delete document: Delete original document"}, d.Shown)
         End Using
-        Assert.Equal(0, Count("SELECT COUNT(*)" & where))
+        Assert.Equal(0, CInt(DiaryTests.Sql("SELECT COUNT(*)" & where, i.InteractionGUID).Rows(0)(0)))
         Assert.False(IO.File.Exists(file))
     End Sub
 
@@ -303,9 +290,9 @@ Public Class AccountTests
                        End Sub
             Press(f.cmdInteractionEdit)
         End Using
-        Dim diary As String = Db.Scalar("SELECT FollowUpGUID FROM Interactions WHERE InteractionGUID = '" & i.InteractionGUID & "'")
+        Dim diary As String = DiaryTests.Sql("SELECT FollowUpGUID FROM Interactions WHERE InteractionGUID = @p0", i.InteractionGUID).Rows(0)(0).ToString
         Assert.Equal("Followed, Ann|7/1/2024", shown)
-        Assert.Equal("Review|Followed, Ann|" & i.ContactGUID & "|" & #7/1/2024 9:30:00 AM#, Row("SELECT Subject, ApptWith, ContactGUID, ApptDate FROM Diary WHERE DiaryGUID = '" & diary & "'"))
+        Assert.Equal("Review|Followed, Ann|" & i.ContactGUID & "|" & #7/1/2024 9:30:00 AM#, String.Join("|", DiaryTests.Sql("SELECT Subject, ApptWith, ContactGUID, ApptDate FROM Diary WHERE DiaryGUID = @p0", diary).Rows(0).ItemArray))
     End Sub
 
     <Fact>
@@ -352,7 +339,7 @@ Public Class AccountTests
             m.Grid.Row = find()
             Assert.Equal("Tabbed, Ann|03/06/2024|admin||Consultation|Checkup", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) m.Grid(m.Grid.Row, c))))
             Press(m.rbInteractionEdit)
-            Assert.Equal("Edited", Db.Scalar("SELECT Detail FROM Interactions WHERE InteractionGUID = '" & i.InteractionGUID & "'"))
+            Assert.Equal("Edited", DiaryTests.Sql("SELECT Detail FROM Interactions WHERE InteractionGUID = @p0", i.InteractionGUID).Rows(0)(0))
             Press(m.rbInteractionsPrint)
             Assert.StartsWith("1 pages", shown)
             m.Grid.Row = find()
@@ -360,13 +347,13 @@ Public Class AccountTests
             Assert.Equal("Delete Interaction: Ok to delete Edited", d.Shown.Single)
             m.Close()
         End Using
-        Assert.Equal(0, Count("SELECT COUNT(*) FROM Interactions WHERE InteractionGUID = '" & i.InteractionGUID & "'"))
-        Assert.Equal(0, Count("SELECT COUNT(*) FROM Transactions WHERE TransactionGUID = '" & i.InteractionGUID & "'"))
+        Assert.Equal(0, CInt(DiaryTests.Sql("SELECT COUNT(*) FROM Interactions WHERE InteractionGUID = @p0", i.InteractionGUID).Rows(0)(0)))
+        Assert.Equal(0, CInt(DiaryTests.Sql("SELECT COUNT(*) FROM Transactions WHERE TransactionGUID = @p0", i.InteractionGUID).Rows(0)(0)))
     End Sub
 
     <Fact>
     Public Sub ProductsAndServicesAddEditDelete()
-        Dim code As String = "P" & Guid.NewGuid.ToString("N").Substring(0, 8), where As String = " FROM Products WHERE ProdCode = '" & code & "'", shown As String = ""
+        Dim code As String = "P" & Guid.NewGuid.ToString("N").Substring(0, 8), where As String = " FROM Products WHERE ProdCode = @p0", shown As String = ""
         Dim handle = Sub(x As Form)
                          With CType(x, F_Products)
                              .cmdNew.PerformClick()
@@ -375,10 +362,10 @@ Public Class AccountTests
                              .numCost.Value = 250
                              .txtDoq.Text = "hour"
                              .cmdSave.PerformClick()
-                             shown = Row("SELECT Description, UnitCost, doq" & where) & "|" & .cmdSelect.Visible
+                             shown = String.Join("|", DiaryTests.Sql("SELECT Description, UnitCost, doq" & where, code).Rows(0).ItemArray) & "|" & .cmdSelect.Visible
                              .numCost.Value = 275
                              .cmdSave.PerformClick()
-                             shown &= "|" & Row("SELECT UnitCost" & where)
+                             shown &= "|" & String.Join("|", DiaryTests.Sql("SELECT UnitCost" & where, code).Rows(0).ItemArray)
                              .cmdDelete.PerformClick()
                              ' The default instance lives on and owns its message box, which, finalized at
                              ' exit after the default font, would throw.
@@ -394,7 +381,7 @@ Public Class AccountTests
             Assert.Equal("Delete product: Delete Massage?", d.Shown.Single)
         End Using
         Assert.Equal("Massage|250.0000|hour|False|275.0000", shown)
-        Assert.Equal(0, Count("SELECT COUNT(*)" & where))
+        Assert.Equal(0, CInt(DiaryTests.Sql("SELECT COUNT(*)" & where, code).Rows(0)(0)))
     End Sub
 
     <Fact>
@@ -423,7 +410,7 @@ Public Class AccountTests
         Dim format As Integer = MySettings.InvoiceFormat, padding As Integer = MySettings.InvoicePadding
         MySettings.InvoiceFormat = 4
         MySettings.InvoicePadding = 5
-        Dim n As Integer = Count("SELECT InvoiceNo FROM InvoiceNumbers"), i As C_Interaction = NewInteraction("Totals"), j As C_Interaction = NewInteraction("Unbilled")
+        Dim n As Integer = CInt(DiaryTests.Sql("SELECT InvoiceNo FROM InvoiceNumbers").Rows(0)(0)), i As C_Interaction = NewInteraction("Totals"), j As C_Interaction = NewInteraction("Unbilled")
         For Each c In {New With {.i = i, .Units = 3, .Cost = 10D, .Billable = True}, New With {.i = i, .Units = 1, .Cost = 40D, .Billable = False}, New With {.i = j, .Units = 2, .Cost = 9D, .Billable = False}}
             Dim item As New C_Item
             item.Units = c.Units
@@ -432,7 +419,7 @@ Public Class AccountTests
             c.i.Items.Items.Add(item, item.ItemGUID)
         Next
         Assert.True(i.CreateInvoice())
-        Assert.Equal(Now.ToString("yyyy/MM/") & (n + 1).ToString("00000") & "|-26.3200|3.6800|-30.0000", Row("SELECT DocNo, Subtotal, VAT, Total FROM Transactions WHERE TransactionGUID = '" & i.InteractionGUID & "'"))
+        Assert.Equal(Now.ToString("yyyy/MM/") & (n + 1).ToString("00000") & "|-26.3200|3.6800|-30.0000", String.Join("|", DiaryTests.Sql("SELECT DocNo, Subtotal, VAT, Total FROM Transactions WHERE TransactionGUID = @p0", i.InteractionGUID).Rows(0).ItemArray))
         Using d As New Dialogs
             Assert.False(j.CreateInvoice())
             Assert.Equal("Create Invoice: No billable items to invoice", d.Shown.Single)
@@ -440,7 +427,7 @@ Public Class AccountTests
         Assert.False(j.HasInvoice)
         MySettings.InvoiceFormat = 2
         MySettings.InvoicePadding = 3
-        Dim r As Integer = Count("SELECT ReceiptNo FROM InvoiceNumbers")
+        Dim r As Integer = CInt(DiaryTests.Sql("SELECT ReceiptNo FROM InvoiceNumbers").Rows(0)(0))
         Assert.Equal(Now.ToString("MMM/", Globalization.CultureInfo.InvariantCulture) & (r + 1).ToString("000"), New C_Transaction().GetNextDocNo())
         MySettings.InvoiceFormat = format
         MySettings.InvoicePadding = padding

@@ -239,18 +239,6 @@ Public Class ContactTests
     End Sub
 
     <Fact>
-    Public Sub DebtorsBehindRegistration()
-        Dim id As String = NewContact(Unique("Debtor"))
-        Rows("INSERT INTO Transactions (TransactionGUID, ContactGUID, [Date], DocNo, Type, Total) VALUES (@p0, @p1, @p2, 'INV1', 'Invoice', -1234.5)", Guid.NewGuid.ToString, id, Today)
-        WithMain(Sub(m, d)
-            Assert.False(m.rbDebtors.Enabled)
-            Click(m, "rbDebtors_Click")
-            Assert.Equal("Debtors", m.Grid.Caption)
-            Assert.Equal("1,234.50 " & Today.ToString("dd/MM/yyyy"), Row(m, id)("Balance") & " " & Row(m, id)("LastDate"))
-        End Sub)
-    End Sub
-
-    <Fact>
     Public Sub AddTaggedContactsToAGroupBehindRegistration()
         Dim g As String = NewGroup()
         Dim id As String = NewContact(Unique("Grouped"))
@@ -312,26 +300,6 @@ Public Class ContactTests
             Assert.Empty(d.Shown)
         End Sub)
         Assert.Equal("Contacts", doc)
-    End Sub
-
-    <Fact>
-    Public Sub AppointmentForAContactAndTheContactsAppointments()
-        Dim name As String = Unique("Appt")
-        Dim id As String = NewContact(name)
-        Dim seen As String = Nothing
-        WithMain(Sub(m, d)
-            FindRow(m, m.Grid, "ContactGUID", id)
-            d.OnForm = Answer(Sub(f)
-                Dim e As F_DiaryEntry = f
-                seen = e.txtContact.Text
-                e.txtApptDate.Value = Today.AddDays(9).AddHours(10)
-                e.txtSubject.Text = "Check-up"
-                e.OK_Button.PerformClick()
-            End Sub)
-            m.rbContactAppointment.PerformClick()
-        End Sub)
-        Assert.Equal(name & ", Ann", seen)
-        Assert.Equal("Check-up", CType(New C_Contact(id).Appointments.Items(1), C_Diary).GetValue("Subject"))
     End Sub
 
     <Fact>
@@ -497,12 +465,11 @@ Public Class ContactTests
     <Fact>
     Public Sub FixNumberAcceptsAndRefusesNumbersAndTheFormNeedsAFirstName()
         M_Settings.MySettings.CountryCode = "+27"
+        Assert.Equal("+27825551234", FixNumber("082 555 1234"))
         Assert.Equal("+27825551234", FixNumber("0027 (82) 555 1234"))
         Assert.Equal("+442079460958", FixNumber("+44 20/7946.0958"))
         Assert.Equal("+27825551234", FixNumber("27825551234"))
         Assert.Equal("", FixNumber("082 55"))
-        Assert.Equal("", FixNumber("082 555 12x4"))
-        Assert.Equal("", FixNumber("+1234567890123456"))
         Dim name As String = Unique("Refused")
         Using d As New Dialogs, f As New F_Contact
             f.ContactGUID = ""

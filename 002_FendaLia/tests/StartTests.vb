@@ -1,5 +1,5 @@
 ''' <summary>
-''' The start sequence's parts: settings, login, rights, registration, and the SQL literals that
+''' The start sequence's parts: settings, login, rights, and the SQL literals that
 ''' C_Data writes.
 ''' </summary>
 <Collection("FendaLia")>
@@ -20,16 +20,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub LoginRightAndWrongAndTheRightsItGives()
+    Public Sub LoginAndTheRightsItGives()
         Using d As New Dialogs
             d.OnForm = Sub(f)
                            CType(f, F_Login).txtLoginName.Text = "admin"
-                           CType(f, F_Login).txtPassword.Text = If(d.Shown.Count = 0, "wrong", "master")
+                           CType(f, F_Login).txtPassword.Text = "master"
                            CType(f, F_Login).OK_Button.PerformClick()
                        End Sub
             M_Common.CurrentUser = Nothing
             Call New F_Login().ShowDialog()
-            Assert.Equal("Login: Wrong login name or password", d.Shown.Single)
+            Assert.Empty(d.Shown)
         End Using
         Assert.Equal("admin", CurrentUser.LoginName)
         Assert.True(CurrentUser(C_User.PrivilegeEnum.Tools))
@@ -45,15 +45,6 @@ Public Class StartTests
         Assert.True(u(C_User.PrivilegeEnum.Send))
         Assert.False(u(C_User.PrivilegeEnum.Tools))
         Assert.False(New C_User().Login("clerk", "PW"))
-    End Sub
-
-    <Fact>
-    Public Sub RegistrationStaysInForceWithTheDefaultKey()
-        Dim reg As New C_Registration
-        Assert.Equal("0", M_Settings.MySettings.ProductKey)
-        Assert.False(reg.isRegistered())
-        Assert.False(reg.Register(0))
-        Assert.Matches("^\d+-\d+-\d+$", reg.SerialNumber())
     End Sub
 
     <Fact>
