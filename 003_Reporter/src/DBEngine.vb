@@ -20,10 +20,10 @@ Public Class DBEngine
         Try
             Dim ConnStr As String = String.Empty
             ' Database defaults to Master when Nothing is passed, so GetDatabases can connect
-            ' before a database is chosen. The key names written here are the ones the extract
-            ' functions below look for.
-            ConnStr = String.Format("Server={0};Database={1};User ID={2};Password={3};Trusted_Connection=false;Persist Security Info=False", _
-                                    Server, IIf(Database Is Nothing, "Master", Database), Username, Password)
+            ' before a database is chosen. The builder quotes a value that holds ";" or spaces,
+            ' and the extract functions below read the values back through it.
+            ConnStr = New SqlConnectionStringBuilder With {.DataSource = Server, .InitialCatalog = IIf(Database Is Nothing, "Master", Database), _
+                                    .UserID = Username, .Password = Password, .IntegratedSecurity = False, .PersistSecurityInfo = False}.ConnectionString
             Return ConnStr
         Catch ex As Exception
             Return String.Empty
@@ -33,57 +33,28 @@ Public Class DBEngine
     Public Shared Function Server() As String
         ' Extract Server from connection string
         Dim sRes As String = String.Empty
-        ' Segments are split on ";" and the prefix match is case-sensitive, so "server=" is not
-        ' found. The first matching segment wins.
-        For Each Item As String In ConnectionString.Split(";")
-            If Item.StartsWith("Server=") Then
-                ' Everything after the first "=" is kept, so a value that itself contains "="
-                ' stays whole.
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            End If
-        Next
+        ' The builder reads Server or any of its synonyms, such as Data Source.
+        sRes = New SqlConnectionStringBuilder(ConnectionString).DataSource
         Return sRes
     End Function
 
     ''' <summary>
-    ''' This accepts User, Uid and User ID, whichever segment appears first.
+    ''' This accepts User, Uid and User ID.
     ''' </summary>
     Public Shared Function Username() As String
         ' Extract user from connection string
         Dim sRes As String = String.Empty
-        For Each Item As String In ConnectionString.Split(";")
-            If Item.StartsWith("User=") Then
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            ElseIf Item.StartsWith("Uid=") Then
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            ElseIf Item.StartsWith("User ID=") Then
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            End If
-        Next
+        sRes = New SqlConnectionStringBuilder(ConnectionString).UserID
         Return sRes
     End Function
 
     ''' <summary>
-    ''' This accepts Password or Pwd, whichever segment appears first.
+    ''' This accepts Password or Pwd.
     ''' </summary>
     Public Shared Function Password() As String
         ' Extract password from connection string
         Dim sRes As String = String.Empty
-        For Each Item As String In ConnectionString.Split(";")
-            If Item.StartsWith("Password=") Then
-                ' Extract password from connection string
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            ElseIf Item.StartsWith("Pwd=") Then
-                ' Extract password from connection string
-                sRes = Item.Substring(Item.IndexOf("=") + 1)
-                Exit For
-            End If
-        Next
+        sRes = New SqlConnectionStringBuilder(ConnectionString).Password
         Return sRes
     End Function
 
@@ -91,12 +62,7 @@ Public Class DBEngine
         ' Extract database name from connection string
         Dim sRes As String = String.Empty
         Try
-            For Each Item As String In ConnectionString.Split(";")
-                If Item.StartsWith("Database=") Then
-                    sRes = Item.Substring(Item.IndexOf("=") + 1)
-                    Exit For
-                End If
-            Next
+            sRes = New SqlConnectionStringBuilder(ConnectionString).InitialCatalog
         Catch ex As Exception
             sRes = String.Empty
         End Try

@@ -12,11 +12,12 @@ Public Class DBEngineTests
         End Using
         Assert.True(File.Exists(settings))
 
-        Dim cs As String = DBEngine.BuildConnectionString("127.0.0.1,1533", "Demo", "report", "p=w")
+        Dim cs As String = DBEngine.BuildConnectionString("127.0.0.1,1533", "Demo", "report", " p=w;x")
         DBEngine.ConnectionString = cs
         DBEngine.Save()
         DBEngine.ConnectionString = String.Empty
         DBEngine.Load()
         Assert.Equal(cs, DBEngine.ConnectionString)
+        Assert.Equal(" p=w;x", DBEngine.Password)
     End Sub
 End Class
