@@ -198,9 +198,9 @@ Public Class ConditionCombo
                             sRes = _DBField & Me.SelectedItem.Key.Replace("|", Val(sText).ToString).Replace("~", Val(sParam).ToString)
                         End If
                         ' If sText is not a date, CType throws and the outer Catch returns an
-                        ' empty string. Dates are formatted with the current culture's abbreviated
-                        ' month name.
-                        If _Type = E_ConditionTypes.TypeDate Then
+                        ' empty string. Dates and birthdays are formatted with the current culture's
+                        ' abbreviated month name.
+                        If _Type = E_ConditionTypes.TypeDate OrElse _Type = E_ConditionTypes.TypeBirtday Then
                             Dim Dat1 As Date = CType(sText, Date)
                             Dim Dat2 As New Date
                             Try
@@ -210,15 +210,17 @@ Public Class ConditionCombo
                             End Try
                             sRes = _DBField & Me.SelectedItem.Key.Replace("|", Dat1.ToString("dd MMM yyyy"))
                             ' New Date, the default value, means the second value was empty or did
-                            ' not parse.
+                            ' not parse, and a range without it gives no condition.
                             If Dat2 <> New Date Then
                                 sRes = sRes.Replace("~", Dat2.ToString("dd MMM yyyy"))
+                            ElseIf Me.SelectedItem.Key.Contains("~") Then
+                                sRes = String.Empty
                             End If
                         End If
                         If bAND AndAlso sRes <> String.Empty Then
                             sRes = " AND " & sRes
                         End If
-                        bAND = True
+                        If sRes <> String.Empty Then bAND = True
                     End If
                 Case Else
                     ' Indexes 1 and 2 need no value, so they produce a condition even when the
