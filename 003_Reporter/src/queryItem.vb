@@ -206,9 +206,13 @@ Public Class queryItem
                     dtDate1.Visible = True
                     lblAnd.Visible = True
                     dtDate2.Visible = True
+                    txtNo1.Visible = False
+                    txtNo2.Visible = False
                 ElseIf cboCondition.SelectedIndex = 7 Or _
                     cboCondition.SelectedIndex = 8 Or cboCondition.SelectedIndex = 9 Then
                     txtText.Visible = False
+                    dtDate1.Visible = False
+                    dtDate2.Visible = False
                     lblAnd.Visible = True
                     txtNo1.Visible = True
                     txtNo2.Visible = True
@@ -217,6 +221,8 @@ Public Class queryItem
                     dtDate1.Visible = True
                     lblAnd.Visible = False
                     dtDate2.Visible = False
+                    txtNo1.Visible = False
+                    txtNo2.Visible = False
                 End If
             Case E_DataTypes.TypeBirthday
                 cboPickList.Visible = False

@@ -65,17 +65,26 @@ Public Class QueryStringTests
     <Fact>
     Public Sub DateConditionsDropTheTimeAndRangesCompareParts()
         Dim q As queryItem = Row(New C_DBField("Joined", E_DataTypes.TypeDate, "Joined"))
-        Pick(q, 0, #3/1/2024 3:45:00 PM#)
-        Assert.Equal(" (Joined = '01 Mar 2024 00:00:00.000') ", q.QueryString(False))
-        Pick(q, 1, #3/1/2024#, #3/31/2024 11:00:00 PM#)
-        Assert.Equal(" (Joined BETWEEN '01 Mar 2024 00:00:00.000' AND '31 Mar 2024 00:00:00.000') ", q.QueryString(False))
-        Assert.Equal("Naidoo", Db.Surnames(q.QueryString(False)))
-        Pick(q, 7, "2018", "2024")
-        Assert.Equal(" (YEAR(Joined) BETWEEN 2018 AND 2024) ", q.QueryString(False))
-        Pick(q, 8, "3", "6")
-        Assert.Equal(" (Month(Joined) BETWEEN 3 AND 6) ", q.QueryString(False))
-        Pick(q, 9, "1", "15")
-        Assert.Equal(" (Day(Joined) BETWEEN 1 AND 15) ", q.QueryString(False))
+        ' The inputs that the chosen condition shows on the row.
+        Dim Shown = Function() String.Join(",", {"dtDate1", "lblAnd", "dtDate2", "txtNo1", "txtNo2"}.Where(Function(n) q.Controls(n).Visible))
+        Using f As New Form
+            f.Controls.Add(q)
+            f.Show()
+            Pick(q, 0, #3/1/2024 3:45:00 PM#)
+            Assert.Equal(" (Joined = '01 Mar 2024 00:00:00.000') ", q.QueryString(False))
+            Pick(q, 1, #3/1/2024#, #3/31/2024 11:00:00 PM#)
+            Assert.Equal(" (Joined BETWEEN '01 Mar 2024 00:00:00.000' AND '31 Mar 2024 00:00:00.000') ", q.QueryString(False))
+            Assert.Equal("Naidoo", Db.Surnames(q.QueryString(False)))
+            Pick(q, 7, "2018", "2024")
+            Assert.Equal(" (YEAR(Joined) BETWEEN 2018 AND 2024) ", q.QueryString(False))
+            Assert.Equal("lblAnd,txtNo1,txtNo2", Shown())
+            Pick(q, 8, "3", "6")
+            Assert.Equal(" (Month(Joined) BETWEEN 3 AND 6) ", q.QueryString(False))
+            Pick(q, 9, "1", "15")
+            Assert.Equal(" (Day(Joined) BETWEEN 1 AND 15) ", q.QueryString(False))
+            Pick(q, 3)
+            Assert.Equal("dtDate1", Shown())
+        End Using
     End Sub
 
     <Fact>
