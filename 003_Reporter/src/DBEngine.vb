@@ -150,9 +150,9 @@ Public Class DBEngine
             ConnectionString = BuildConnectionString(dr("Server"), dr("Database"), dr("Username"), dr("Password"))
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Loading DBEngine", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ' Any load failure, including a missing file, rewrites the settings file from the
-            ' current ConnectionString, which is empty at first start.
-            Save()
+            ' A missing file is written from the current ConnectionString, which is empty at
+            ' first start. A file that exists but does not read is left as it is.
+            If Not File.Exists(SettingsFile) Then Save()
         End Try
     End Sub
 
