@@ -22,8 +22,14 @@ Public Class DBEngine
             ' Database defaults to Master when Nothing is passed, so GetDatabases can connect
             ' before a database is chosen. The builder quotes a value that holds ";" or spaces,
             ' and the extract functions below read the values back through it.
-            ConnStr = New SqlConnectionStringBuilder With {.DataSource = Server, .InitialCatalog = IIf(Database Is Nothing, "Master", Database), _
-                                    .UserID = Username, .Password = Password, .IntegratedSecurity = False, .PersistSecurityInfo = False}.ConnectionString
+            Dim Builder As New SqlConnectionStringBuilder
+            Builder.DataSource = Server
+            Builder.InitialCatalog = IIf(Database Is Nothing, "Master", Database)
+            Builder.UserID = Username
+            Builder.Password = Password
+            Builder.IntegratedSecurity = False
+            Builder.PersistSecurityInfo = False
+            ConnStr = Builder.ConnectionString
             Return ConnStr
         Catch ex As Exception
             Return String.Empty
