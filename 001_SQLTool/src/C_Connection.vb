@@ -214,15 +214,16 @@ Public Class C_Connection
                 ' batch are still there in the next.
                 _Con.Open()
                 Dim sread As New StreamReader(Filename)
-                While Not sread.EndOfStream
+                ' The end of the file ends the last batch as a GO line does.
+                While Not sread.EndOfStream OrElse SQL.ToString.Trim <> String.Empty
                     ' Lets the window repaint between lines while a long script runs.
                     Application.DoEvents()
-                    Dim line As String = sread.ReadLine().ToString
+                    Dim line As String = If(sread.EndOfStream, "GO", sread.ReadLine().ToString)
                     line = line.Replace(vbTab, " ")
                     line = line.Trim
-                    ' A batch ends only at a line that is exactly GO, in any case, after tabs
-                    ' become spaces and the line is trimmed. A line such as "GO 5" is added to the
-                    ' SQL instead.
+                    ' Besides the end of the file, a batch ends only at a line that is exactly GO,
+                    ' in any case, after tabs become spaces and the line is trimmed. A line such as
+                    ' "GO 5" is added to the SQL instead.
                     If line.ToString.ToUpper = "GO" Then
                         Application.DoEvents()
                         cmd.CommandText = SQL.ToString
@@ -231,7 +232,8 @@ Public Class C_Connection
                         Catch ex As Exception
                             ' linenumber counts every line read from 1, blank and comment lines
                             ' included. The number logged is the line of the GO that ended the
-                            ' failing batch.
+                            ' failing batch, or the line after the last for the batch that the end
+                            ' of the file ended.
                             writer.WriteLine("Error at line: " & linenumber & " - " & ex.Message)
                             writer.WriteLine(SQL)
                             writer.WriteLine()
@@ -252,9 +254,9 @@ Public Class C_Connection
                         End Try
                     ElseIf line.StartsWith("--") = False Then
                         Application.DoEvents()
-                        ' The leading space keeps the last word of one line from joining the first
-                        ' word of the next.
-                        SQL.Append(" " & line)
+                        ' The leading line break keeps the last word of one line from joining the
+                        ' first word of the next, and ends a -- comment with its line.
+                        SQL.Append(vbCrLf & line)
                         errmsg = New StringBuilder(line)
                     End If
                     linenumber += 1

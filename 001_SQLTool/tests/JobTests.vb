@@ -222,16 +222,18 @@ Public Class JobTests
         Dim log As String = My.Computer.FileSystem.SpecialDirectories.Desktop & "\ScriptErrors.log"
         Dim script As String = Path.Combine(Srv.DataDir, "s.sql")
         File.WriteAllText(script, "USE Script" & vbLf & "GO" & vbLf & "INSERT INTO Nowhere VALUES (1)" & vbLf & vbTab & "go " & vbLf &
-            "INSERT INTO Items (Name) VALUES ('Cup')" & vbLf & "GO 2" & vbLf & "GO" & vbLf)
+            "INSERT INTO Items (Name) VALUES ('Cup')" & vbLf & "GO 2" & vbLf & "GO" & vbLf & "INSERT INTO Nowhere VALUES (2)" & vbLf)
         Using d As New Dialogs, F As F_Main = Connect()
             d.OnForm = Answers(script)
             F.cmdRunScript.PerformClick()
-            Assert.Equal("Run script: Script completed with 2 errors" & vbNewLine & "See ScriptErrors.log on your desktop", d.Shown.Last)
+            Assert.Equal("Run script: Script completed with 3 errors" & vbNewLine & "See ScriptErrors.log on your desktop", d.Shown.Last)
             Dim text As String = File.ReadAllText(log)
             Assert.Contains("Error at line: 4 - Invalid object name 'Nowhere'.", text)
             Assert.Contains("Error at line: 7 - ", text)
+            ' The batch after the last GO ends with the file.
+            Assert.Contains("Error at line: 9 - Invalid object name 'Nowhere'.", text)
 
-            File.WriteAllText(script, "USE Script" & vbLf & "GO" & vbLf & "INSERT INTO Items (Name) VALUES ('Cup')" & vbLf & "GO" & vbLf)
+            File.WriteAllText(script, "USE Script" & vbLf & "GO" & vbLf & "INSERT INTO Items (Name) -- one more" & vbLf & "VALUES ('Cup')" & vbLf & "GO" & vbLf)
             d.OnForm = Answers(script)
             F.cmdRunScript.PerformClick()
             Assert.Equal("Run script: Script completed without errors", d.Shown.Last)
