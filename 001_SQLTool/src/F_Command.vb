@@ -42,8 +42,9 @@ Public Class F_Command
         Dim sb As New System.Text.StringBuilder
         Dim sbTemp As System.Text.StringBuilder
         Try
-            ' Adds a final GO so the last batch also runs.
-            If Not txtCommand.Text.ToUpper.Trim.EndsWith("GO") Then
+            ' Adds a final GO so the last batch also runs, unless the last line that is not blank
+            ' is one.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(txtCommand.Text, "(^|\n)\s*GO\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
 
                 txtCommand.Text = txtCommand.Text & vbCrLf & "GO"
             End If
@@ -56,9 +57,9 @@ Public Class F_Command
                 sbTemp = New System.Text.StringBuilder(Line)
                 sbTemp.Replace(vbTab, " ")
 
-                ' Only a line that is exactly GO, in any case, splits the script. "GO " or "GO 5"
-                ' stays in the batch.
-                If sbTemp.ToString.ToUpper = "GO" Then
+                ' Only a line that is GO, in any case and with any spaces around it, splits the
+                ' script. "GO 5" stays in the batch.
+                If sbTemp.ToString.Trim.ToUpper = "GO" Then
                     ' Execute statements so far
                     Application.DoEvents()
                     ' Only the first result set is bound to the grid.
@@ -86,8 +87,8 @@ Public Class F_Command
                     ' Add to script
                     If Not sbTemp.ToString.StartsWith("--") Then
                         Application.DoEvents()
-                        ' Lines are joined with a space, not a line break.
-                        sb.Append(" " & sbTemp.ToString)
+                        ' Lines are joined with a line break, so a -- comment ends with its line.
+                        sb.Append(vbCrLf & sbTemp.ToString)
                     End If
                 End If
 

@@ -202,13 +202,16 @@ Public Class JobTests
             d.OnForm = Sub(x)
                            Dim c As F_Command = CType(x, F_Command)
                            c.txtCommand.Text = "INSERT INTO Items (Name, Price) VALUES ('Ink', 4)" & vbCrLf & "GO" & vbCrLf &
-                               "-- a comment" & vbCrLf & "SELECT Name FROM Items" & vbCrLf & "ORDER BY Name"
+                               "-- a comment" & vbCrLf & "SELECT Name FROM Items -- by name" & vbCrLf & "ORDER BY Name" & vbCrLf & "GO "
                            c.cmdGO.PerformClick()
                            dt = c.Grid.DataSource
+                           ' The last statement ends in the letters GO and is no GO line.
+                           c.txtCommand.Text = "CREATE TABLE Cargo (Name nvarchar(50))" & vbCrLf & "GO" & vbCrLf & "DROP TABLE Cargo"
+                           c.cmdGO.PerformClick()
                            c.Close()
                        End Sub
             F.cmdCommander.PerformClick()
-            Assert.Equal(New String() {"SQL Script: Executed OK"}, d.Shown.ToArray())
+            Assert.Equal(Enumerable.Repeat("SQL Script: Executed OK", 3), d.Shown)
             Assert.Equal("Ink", dt.Rows(0)("Name"))
             Assert.Equal("Pen", dt.Rows(1)("Name"))
         End Using
