@@ -108,7 +108,7 @@ Public Class F_Main
             M_Common.Connection.ConnectToServer(cboServers.Text)
         End If
 
-        ' Database commands stay off until getDatabases has filled the tree.
+        ' Database commands stay off until a database is selected in the tree.
         CommandState(False, M_Common.Connection.isConnected)
         getDatabases()
 
@@ -134,7 +134,7 @@ Public Class F_Main
                 mnuTreeName = tvDB.Nodes.Add(CurDatabase.DatabaseName, CurDatabase.DatabaseName)
                 mnuTreeName.Tag = CurDatabase
             Next
-            CommandState(tvDB.Nodes.Count > 0, M_Common.Connection.isConnected)
+            CommandState(tvDB.SelectedNode IsNot Nothing, M_Common.Connection.isConnected)
         End If
 
         ' The context menu is attached only when at least one database is listed.
@@ -186,6 +186,8 @@ Public Class F_Main
     Private Sub mnuTree_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTreeTables.Click, mnuTreeViews.Click
         Dim CurNode As TreeNode = Nothing
 
+        ' A right-click does not select a node, so the menu may open while none is selected.
+        If tvDB.SelectedNode Is Nothing Then Exit Sub
         If tvDB.SelectedNode.Level = 0 Then
             CurNode = tvDB.SelectedNode
         Else

@@ -86,6 +86,11 @@ Public Class JobTests
             Assert.True(F.tvDB.Nodes.ContainsKey("temp"))
             Assert.False(F.tvDB.Nodes.ContainsKey("master"))
             Assert.True(F.cmdCommander.Enabled)
+            ' Until a database is selected, its commands stay off and the tree menu does nothing.
+            Assert.False(F.cmdInfo.Enabled OrElse F.link.Enabled)
+            F.mnuTreeTables.PerformClick()
+            Pick(F, "temp")
+            Assert.True(F.cmdInfo.Enabled AndAlso F.link.Enabled)
         End Using
         ' The next start reads the saved settings and offers the server again.
         M_Common.Settings = New C_Settings
