@@ -10,8 +10,8 @@ Public Class C_Database
     Private _LogFileName As String
     Private _Size As String
     Private _Status As String
-    Private _Tables As Collection
-    Private _Views As Collection
+    Private _Tables As New Collection
+    Private _Views As New Collection
 
     Public Sub New(ByVal DatabaseName As String)
         _DatabaseName = DatabaseName
@@ -22,7 +22,7 @@ Public Class C_Database
             ' Doubling "]" keeps a name that contains it inside the bracket quotes. With a name,
             ' sp_helpdb returns two result sets: the database row, then one row per file.
             ds = M_Common.Connection.Fetch("EXEC sp_helpDB [" & Replace(_DatabaseName, "]", "]]") & "]")
-            ' On this path _Tables and _Views stay Nothing.
+            ' On this path _Tables and _Views stay empty.
             If ds Is Nothing Then
                 _Size = CStr(0)
                 _DataFileName = String.Empty
@@ -125,8 +125,7 @@ Public Class C_Database
             sb.Append("Datafile filename: " & vbTab & _DataFileName & vbCrLf)
             sb.Append("Logfile filename:  " & vbTab & _LogFileName & vbCrLf)
 
-            ' Needs the constructor to have reached the object queries, because otherwise _Tables
-            ' is Nothing.
+            ' Counts 0 when the constructor did not reach the object queries.
             sb.Append("# of tables:  " & vbTab & _Tables.Count & _
                        vbCrLf)
 
