@@ -20,7 +20,7 @@ Public Class F_Command
         Try
             Me.Text = "SQL Commander - Database: " & _DB.DatabaseName
             ' Connect to the new database
-            oCon.ConnectionString = M_Common.Connection.ConnectionString.Replace("master", _DB.DatabaseName)
+            oCon.ConnectionString = M_Common.Connection.ConnectionString.Replace("Database=master", "Database=" & _DB.DatabaseName)
             oCon.ConnectToDB()
         Catch ex As Exception
             MessageBox.Show("Please select a database", "SQL Script", MessageBoxButtons.OK, _

@@ -418,9 +418,9 @@ Public Class F_Main
 
 
     Private Sub link_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles link.LinkClicked
-        ' String.Replace is case-sensitive and replaces every occurrence of "master" in the
-        ' connection string, not only the database name.
-        Clipboard.SetText(M_Common.Connection.ConnectionString.Replace("master", CurrentDB.DatabaseName))
+        ' Only the database that the connection string names is replaced, so a server, login or
+        ' password that holds the word master keeps it.
+        Clipboard.SetText(M_Common.Connection.ConnectionString.Replace("Database=master", "Database=" & CurrentDB.DatabaseName))
     End Sub
 
 

@@ -21,14 +21,14 @@ Public Class JobTests
         Srv.Exec("CREATE VIEW Cheap AS SELECT Name FROM Items WHERE Price < 10", Name)
     End Sub
 
-    ''' <summary>Opens F_Main and connects as sa through its Connect button.</summary>
-    Private Function Connect() As F_Main
+    ''' <summary>Opens F_Main and connects as sa, or as the login given, through its Connect button.</summary>
+    Private Function Connect(Optional ByVal Login As String = "sa", Optional ByVal Password As String = SqlServerStandIn.SaPassword) As F_Main
         Dim F As New F_Main
         F.Show()
         F.cboServers.Text = Srv.Server
         F.optSQL.Checked = True
-        F.txtUsername.Text = "sa"
-        F.txtPassword.Text = SqlServerStandIn.SaPassword
+        F.txtUsername.Text = Login
+        F.txtPassword.Text = Password
         F.cmdConnect.PerformClick()
         Return F
     End Function
@@ -252,7 +252,9 @@ Public Class JobTests
     <Fact>
     Public Sub CopyConnectionStringNamesTheSelectedDatabase()
         Srv.Exec("CREATE DATABASE Linked")
-        Using d As New Dialogs, F As F_Main = Connect()
+        ' The word master in the login's name stays as it is in the copied connection string.
+        Srv.Exec("CREATE LOGIN webmaster WITH PASSWORD = 'Web-1'")
+        Using d As New Dialogs, F As F_Main = Connect("webmaster", "Web-1")
             Pick(F, "Linked")
             GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
                 F.link, {New LinkLabelLinkClickedEventArgs(F.link.Links(0))})
