@@ -206,6 +206,7 @@ Public Class JobTests
             Pick(F, "Cmd")
             d.OnForm = Sub(x)
                            Dim c As F_Command = CType(x, F_Command)
+                           ' A -- comment ends with its line, and the last GO line has a space after it.
                            c.txtCommand.Text = "INSERT INTO Items (Name, Price) VALUES ('Ink', 4)" & vbCrLf & "GO" & vbCrLf &
                                "-- a comment" & vbCrLf & "SELECT Name FROM Items -- by name" & vbCrLf & "ORDER BY Name" & vbCrLf & "GO "
                            c.cmdGO.PerformClick()
