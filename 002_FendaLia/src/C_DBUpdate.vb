@@ -54,6 +54,15 @@ Public Class C_DBUpdate
                 End If
             Loop
 
+            ' The last batch needs no GO after it.
+            If scriptSB.ToString.Trim <> "" Then
+                cmd.CommandText = scriptSB.ToString
+                Try
+                    cmd.ExecuteNonQuery()
+                Catch
+                End Try
+            End If
+
             Update = True
 
         Catch ex As Exception

@@ -109,28 +109,42 @@ Public Class C_Data
 
         Dim Dr As DataRow
         Dim dt As DataTable
+        Dim Written As Boolean
+        Dim FirstError As String = ""
 
         Update = True
 
         _LastError = ""
 
         For Each dt In ds.Tables
-            For Each Dr In dt.Rows
+            ' A copy of the rows, as accepting a deleted row removes it from the table.
+            Dim Rows(dt.Rows.Count - 1) As DataRow
+            dt.Rows.CopyTo(Rows, 0)
+            For Each Dr In Rows
+                Written = True
                 If Dr.RowState = DataRowState.Modified Then
-                    Update = UpdateRow(Dr)
+                    Written = UpdateRow(Dr)
                 ElseIf Dr.RowState = DataRowState.Added Then
-                    Update = InsertRow(Dr)
+                    Written = InsertRow(Dr)
                 ElseIf Dr.RowState = DataRowState.Deleted Then
                     ' The current values of a deleted row cannot be read. Restoring the row lets
                     ' DeleteRow read the key, and DeleteRow then marks it deleted again.
                     Dr.RejectChanges()
-                    Update = DeleteRow(Dr)
+                    Written = DeleteRow(Dr)
+                End If
+                ' Clears the row state once the row is written; a deleted row leaves the table here.
+                ' A row that failed keeps its change for the next Update, and the first failure
+                ' decides the result and LastError.
+                If Written Then
+                    Dr.AcceptChanges()
+                ElseIf Update Then
+                    Update = False
+                    FirstError = _LastError
                 End If
             Next
-            ' Clears the row states once the rows are written. Deleted rows are removed from the
-            ' table here.
-            dt.AcceptChanges()
         Next
+
+        _LastError = FirstError
 
     End Function
 
@@ -163,8 +177,11 @@ Public Class C_Data
             _LastError = Err.Description
             Return False
         Finally
-            oCon.Close()
-            oCon.Dispose()
+            ' GetConnection leaves oCon as Nothing when the server cannot be reached.
+            If oCon IsNot Nothing Then
+                oCon.Close()
+                oCon.Dispose()
+            End If
             oCon = Nothing
         End Try
 
@@ -198,8 +215,10 @@ Public Class C_Data
             _LastError = Err.Description
             Exit Function
         Finally
-            oCon.Close()
-            oCon.Dispose()
+            If oCon IsNot Nothing Then
+                oCon.Close()
+                oCon.Dispose()
+            End If
             oCon = Nothing
         End Try
 
@@ -231,8 +250,10 @@ Public Class C_Data
             _LastError = Err.Description
             Exit Function
         Finally
-            oCon.Close()
-            oCon.Dispose()
+            If oCon IsNot Nothing Then
+                oCon.Close()
+                oCon.Dispose()
+            End If
             oCon = Nothing
         End Try
 
@@ -259,7 +280,8 @@ Public Class C_Data
 
         For i = 0 To Row.Table.Columns.Count - 1
             Try
-                If Row(i, DataRowVersion.Original).ToString <> Row(i, DataRowVersion.Current).ToString Then
+                ' A byte array's text is its type name, so a new array counts as a change.
+                If Row(i, DataRowVersion.Original).ToString <> Row(i, DataRowVersion.Current).ToString OrElse (TypeOf Row(i) Is Byte() AndAlso Row(i, DataRowVersion.Original) IsNot Row(i)) Then
                     Updates = Updates & Row.Table.Columns(i).ColumnName & " = "
                     ' DBNull and empty strings both give "", so a cleared string column is stored
                     ' as NULL.
@@ -276,7 +298,7 @@ Public Class C_Data
                                 oCmd.Parameters.AddWithValue("@p" & i, Row(i).ToString)
 
                             Case "Decimal", "Double", "Int16", "Int32", "Int64", "Single", "UInt16", "UInt32", "UInt64"
-                                Updates = Updates & Row(i).ToString & ", "
+                                Updates = Updates & SQLNumber(Row(i), True)
 
                             Case "Boolean"
                                 If Row(i).ToString = "False" Then
@@ -286,10 +308,10 @@ Public Class C_Data
                                 End If
 
                             Case "Byte", "Byte[]"
-                                Updates = Updates & Row(i).ToString & ", "
+                                Updates = Updates & SQLBinary(Row(i), True)
 
                             Case "TimeSpan"
-                                Updates = Updates & SQLDate(CDate(Row(i)), True)
+                                Updates = Updates & SQLTime(Row(i), True)
 
                             Case "DateTime"
                                 Updates = Updates & SQLDate(CDate(Row(i)), True)
@@ -326,8 +348,10 @@ Public Class C_Data
                 _LastError = Err.Description
                 Return False
             Finally
-                oCon.Close()
-                oCon.Dispose()
+                If oCon IsNot Nothing Then
+                    oCon.Close()
+                    oCon.Dispose()
+                End If
                 oCon = Nothing
             End Try
         End If
@@ -365,7 +389,7 @@ Public Class C_Data
                             oCmd.Parameters.AddWithValue("@p" & i, Row(i).ToString)
 
                         Case "Decimal", "Double", "Int16", "Int32", "Int64", "Single", "UInt16", "UInt32", "UInt64"
-                            Values = Values & Row(i).ToString & ", "
+                            Values = Values & SQLNumber(Row(i), True)
 
                         Case "Boolean"
                             If Row(i).ToString = "False" Then
@@ -375,9 +399,12 @@ Public Class C_Data
                             End If
 
                         Case "Byte", "Byte[]"
-                            Values = Values & Row(i).ToString & ", "
+                            Values = Values & SQLBinary(Row(i), True)
 
-                        Case "DateTime", "TimeSpan"
+                        Case "TimeSpan"
+                            Values = Values & SQLTime(Row(i), True)
+
+                        Case "DateTime"
                             ' A DateTime equal to Nothing is DateTime.MinValue, which is treated
                             ' as no date and stored as NULL.
                             If CDate(Row(i)) = Nothing Then 'Blank date
@@ -410,8 +437,10 @@ Public Class C_Data
             _LastError = Err.Description
             Return False
         Finally
-            oCon.Close()
-            oCon.Dispose()
+            If oCon IsNot Nothing Then
+                oCon.Close()
+                oCon.Dispose()
+            End If
             oCon = Nothing
         End Try
 
@@ -447,8 +476,10 @@ Public Class C_Data
             DeleteRow = False
             Exit Function
         Finally
-            oCon.Close()
-            oCon.Dispose()
+            If oCon IsNot Nothing Then
+                oCon.Close()
+                oCon.Dispose()
+            End If
             oCon = Nothing
         End Try
 

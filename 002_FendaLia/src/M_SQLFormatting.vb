@@ -34,4 +34,26 @@ Public Module M_SQLFormatting
         Return Quote(Value.ToString("dd MMM yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture), Comma)
     End Function
 
+    ''' <summary>
+    ''' Invariant text, so a decimal comma never reaches the SQL.
+    ''' </summary>
+    Public Function SQLNumber(ByVal Value As Object, Optional ByVal Comma As Boolean = False) As String
+        Return Convert.ToString(Value, Globalization.CultureInfo.InvariantCulture) & If(Comma, ", ", "")
+    End Function
+
+    ''' <summary>
+    ''' A byte array as a 0x hex literal; a single byte as its number.
+    ''' </summary>
+    Public Function SQLBinary(ByVal Value As Object, Optional ByVal Comma As Boolean = False) As String
+        If Not TypeOf Value Is Byte() Then Return SQLNumber(Value, Comma)
+        Return "0x" & BitConverter.ToString(CType(Value, Byte())).Replace("-", "") & If(Comma, ", ", "")
+    End Function
+
+    ''' <summary>
+    ''' A time of day as hh:mm:ss with its fraction.
+    ''' </summary>
+    Public Function SQLTime(ByVal Value As TimeSpan, Optional ByVal Comma As Boolean = False) As String
+        Return Quote(Value.ToString("hh\:mm\:ss\.fffffff", Globalization.CultureInfo.InvariantCulture), Comma)
+    End Function
+
 End Module

@@ -59,4 +59,50 @@ Public Class StartTests
         ' The command was logged with SQLDateTime's literal.
         Assert.Equal(Now.Date, CDate(Db.Scalar("SELECT MAX(EntryTime) FROM LOGS")).Date)
     End Sub
+
+    <Fact>
+    Public Sub UpdateWritesEachColumnTypeAndKeepsTheRowsThatFail()
+        Db.Scalar("CREATE TABLE Kinds (K nvarchar(10) NOT NULL PRIMARY KEY, Amount decimal(9,2), Bytes varbinary(8), Span time)")
+        Dim data As New C_Data(M_Settings.MySettings.ConnectionString, "admin", "Kinds", "K"), culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim ds As DataSet = data.Fetch("SELECT * FROM Kinds WHERE 1=0"), t As DataTable = ds.Tables(0), ok As Boolean, failed As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            t.Rows.Add("a", 1.5D, New Byte() {1, 171}, New TimeSpan(0, 9, 30, 15, 250))
+            Assert.True(data.Update(ds), data.LastError)
+            t.Rows(0)("Amount") = 2.25D
+            t.Rows(0)("Bytes") = New Byte() {255}
+            t.Rows(0)("Span") = New TimeSpan(17, 5, 0)
+            t.Rows.Add("a", 7D)
+            t.Rows.Add("b", 3D)
+            ok = data.Update(ds)
+            failed = data.LastError
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        ' The second "a" fails on its key: the result and the error are its own, and it stays to be written.
+        Assert.False(ok)
+        Assert.NotEqual("", failed)
+        Assert.Equal({DataRowState.Unchanged, DataRowState.Added, DataRowState.Unchanged}, t.Rows.Cast(Of DataRow).Select(Function(r) r.RowState))
+        Dim rows As DataRowCollection = data.Fetch("SELECT * FROM Kinds ORDER BY K").Tables(0).Rows
+        Assert.Equal("a|2.25|17:05:00|b|3.00", String.Join("|", rows(0)("K"), rows(0)("Amount"), rows(0)("Span"), rows(1)("K"), rows(1)("Amount")))
+        Assert.Equal(New Byte() {255}, rows(0)("Bytes"))
+        ' A server out of reach fails the update and keeps the change.
+        data.Connectionstring = "Data Source=127.0.0.1,1;Initial Catalog=FendaLia;User ID=sa;Password=x;Connect Timeout=2"
+        t.Rows(2)("Amount") = 4D
+        Assert.False(data.Update(ds))
+        Assert.Equal(DataRowState.Modified, t.Rows(2).RowState)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateScriptRunsAtStartToItsLastBatch()
+        Dim script As String = Path.Combine(Application.StartupPath, "DBUpdate.sql"), name As String = "Upd" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        File.WriteAllText(script, "INSERT INTO Categories (Description) VALUES ('" & name & "')" & vbCrLf & "GO" & vbCrLf & vbTab & "-- no GO after the last batch" & vbCrLf &
+                          "INSERT INTO Categories (Description)" & vbCrLf & "VALUES ('" & name & "')" & vbCrLf)
+        Using d As New Dialogs
+            d.OnForm = AddressOf SmsTests.LogIn
+            Call New F_Main().Dispose()
+        End Using
+        Assert.Equal(2, CInt(DiaryTests.Sql("SELECT COUNT(*) FROM Categories WHERE Description = @p0", name).Rows(0)(0)))
+        Assert.False(File.Exists(script))
+    End Sub
 End Class

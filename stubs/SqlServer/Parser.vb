@@ -40,6 +40,10 @@ Public Class Parser
           End If
         Loop
         k = If(c = "'"c, "s"c, "q"c) : t = sb.ToString()
+      ElseIf c = "0"c AndAlso p + 1 < n AndAlso Char.ToUpperInvariant(sql(p + 1)) = "X"c Then
+        p += 2
+        While p < n AndAlso Uri.IsHexDigit(sql(p)) : p += 1 : End While
+        k = "b"c : t = sql.Substring(st + 2, p - st - 2)
       ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso p + 1 < n AndAlso Char.IsDigit(sql(p + 1))) Then
         While p < n AndAlso (Char.IsDigit(sql(p)) OrElse sql(p) = "."c) : p += 1 : End While
         Dim m = Regex.Match(sql.Substring(p), "^[eE][-+]?\d+")
@@ -723,6 +727,10 @@ Public Class Parser
         h = If(t.U.Contains("E"), "float", If(t.T.Contains("."), "decimal(38," & (t.T.Length - t.T.IndexOf("."c) - 1) & ")",
           If(t.T.Length > 9 AndAlso CDec(t.T) > Integer.MaxValue, "bigint", "int")))
         Return t.T
+      Case "b"c
+        ' A binary literal: 0x and its hex digits, padded to whole bytes as SQL Server does.
+        h = "varbinary(" & Math.Max(1, (t.T.Length + 1) \ 2) & ")"
+        Return "X'" & If(t.T.Length Mod 2 = 1, "0", "") & t.T & "'"
       Case "s"c
         h = "varchar(" & Math.Max(1, t.T.Length) & ")"
         Return Lit(Fn.DateLiteral(t.T))

@@ -236,6 +236,7 @@ Public Class Session
         Case "datetime", "smalldatetime", "date", "datetime2" : W(&H6F, 8)
         Case "uniqueidentifier" : W(&H24, 16)
         Case "varbinary", "binary", "image" : W(&HA5) : W16(8000)
+        Case "time" : W(&H29, 7)
         Case Else : W(&HE7) : W16(If(ml(c) > 4000, &HFFFF, ml(c) * 2)) : W(Coll)
       End Select
       W(BV(r.Names(c)))
@@ -276,6 +277,9 @@ Public Class Session
         W(8) : W32((d.Date - New DateTime(1900, 1, 1)).Days) : W32(CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3)))
       Case "uniqueidentifier"
         If v Is Nothing Then W(0) Else W(16) : W(Guid.Parse(CStr(cv("uniqueidentifier"))).ToByteArray())
+      Case "time"
+        ' TIMEN of scale 7: five bytes of 100-nanosecond units since midnight.
+        If v Is Nothing Then W(0) Else W(5) : W(BitConverter.GetBytes(TimeSpan.Parse(CStr(cv("nvarchar")), CultureInfo.InvariantCulture).Ticks).Take(5).ToArray())
       Case "varbinary", "binary", "image"
         Dim b = If(TypeOf v Is Byte(), CType(v, Byte()), Encoding.UTF8.GetBytes(CStr(If(v, ""))))
         If v Is Nothing Then W16(&HFFFF) Else W16(b.Length) : W(b)
