@@ -63,7 +63,7 @@ Public Class C_Invoice
         Return DataTable
     End Function
     ''' <summary>
-    ''' Sums every item, billable or not; with no items it returns 0.
+    ''' Sums the loaded items, which are the billable ones only; with no items it returns 0.
     ''' </summary>
     Public Function GetInvoiceValue() As Decimal
         For Each i As C_Item In Items.Items
@@ -71,8 +71,9 @@ Public Class C_Invoice
         Next
     End Function
     Public Function GetVAT() As Decimal
-        ' With VAT at 14 and a value of 114.00 this gives 14.00.
-        GetVAT = CDec(Math.Round(CDbl(GetInvoiceValue) / (100 + CDbl(VAT)) * VAT, 2))
+        ' The VAT field holds the amount, so the 14% rate that CreateInvoice takes applies: a value
+        ' of 114.00 gives 14.00.
+        GetVAT = CDec(Math.Round(CDbl(GetInvoiceValue) / 114 * 14, 2))
     End Function
     Public Function GetexVatValue() As Decimal
         ' For example 114.00 - 14.00 = 100.00.

@@ -50,9 +50,9 @@ Public Class C_InvoiceItems
         Dim oItem As C_Item
         Dim dr As DataRow
         For Each dr In _dt.Rows
-            ' Each item is a new C_Item with its own fresh row, and the fetched values are copied
-            ' into it. It does not share the fetched row.
-            oItem = New C_Item
+            ' Each item is loaded as its stored row, so that Save updates it; the fetched values are
+            ' copied into it as well.
+            oItem = New C_Item(dr("ItemGUID").ToString)
             With oItem
                 .ItemGUID = dr("ItemGUID").ToString
                 .InteractionGUID = dr("InteractionGUID").ToString
@@ -62,7 +62,8 @@ Public Class C_InvoiceItems
                 .Units = dr("Units")
                 .Billable = dr("Billable")
             End With
-            _Items.Add(oItem)
+            ' Keyed by ItemGUID, so that Save can match rows with Contains.
+            _Items.Add(oItem, oItem.ItemGUID)
         Next
     End Sub
 

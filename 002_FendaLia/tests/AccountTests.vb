@@ -413,13 +413,16 @@ Public Class AccountTests
         Dim n As Integer = CInt(DiaryTests.Sql("SELECT InvoiceNo FROM InvoiceNumbers").Rows(0)(0)), i As C_Interaction = NewInteraction("Totals"), j As C_Interaction = NewInteraction("Unbilled")
         For Each c In {New With {.i = i, .Units = 3, .Cost = 10D, .Billable = True}, New With {.i = i, .Units = 1, .Cost = 40D, .Billable = False}, New With {.i = j, .Units = 2, .Cost = 9D, .Billable = False}}
             Dim item As New C_Item
+            item.InteractionGUID = c.i.InteractionGUID
             item.Units = c.Units
             item.Unitcost = c.Cost
             item.Billable = c.Billable
             c.i.Items.Items.Add(item, item.ItemGUID)
         Next
+        Assert.True(i.Save())
         Assert.True(i.CreateInvoice())
         Assert.Equal(Now.ToString("yyyy/MM/") & (n + 1).ToString("00000") & "|-26.3200|3.6800|-30.0000", String.Join("|", DiaryTests.Sql("SELECT DocNo, Subtotal, VAT, Total FROM Transactions WHERE TransactionGUID = @p0", i.InteractionGUID).Rows(0).ItemArray))
+        Assert.Equal("30.00|3.68|26.32", String.Join("|", i.Invoice.GetInvoiceValue.ToString("0.00"), i.Invoice.GetVAT, i.Invoice.GetexVatValue.ToString("0.00")))
         Using d As New Dialogs
             Assert.False(j.CreateInvoice())
             Assert.Equal("Create Invoice: No billable items to invoice", d.Shown.Single)
