@@ -81,7 +81,8 @@ Public Class C_MessageBank
 
 
         Catch ex As Exception
-            MsgBox("Beeg mistake")
+            ' The caller gets the error, not a half-built message.
+            Throw
 
         End Try
     End Sub
@@ -97,6 +98,8 @@ Public Class C_MessageBank
             _dr("Message") = _Message
 
             _dt.Rows.Add(_dr)
+            ' The row now exists, so a later Save edits it.
+            _Action = ActionEnum.Edit
 
         ElseIf _Action = ActionEnum.Edit Then
             ' Editing changes only SeqNo and Message; the category and GUID stay as loaded.
@@ -109,7 +112,7 @@ Public Class C_MessageBank
     End Sub
 
     Public Sub Delete()
-        ' Needs _dr, which is set only by loading an existing message or by Save in Add mode.
+        ' Needs _dr, which is set only by loading an existing message or by its first Save.
         _dr.Delete()
         _data.Update(_ds)
     End Sub

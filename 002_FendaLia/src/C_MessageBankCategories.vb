@@ -12,7 +12,7 @@ Public Class C_MessageBankCategories
 
     ''' <summary>
     ''' Loads an existing category and every message in it. Any failure, including a GUID with no
-    ''' row, is caught here and only reported with a message box.
+    ''' row, goes to the caller.
     ''' </summary>
     Sub New(ByVal CategoryGUID As String)
         Try
@@ -50,7 +50,8 @@ Public Class C_MessageBankCategories
             Next
 
         Catch ex As Exception
-            MsgBox("Beeg mistake")
+            ' The caller gets the error, not a half-built category.
+            Throw
         End Try
     End Sub
 
@@ -100,12 +101,14 @@ Public Class C_MessageBankCategories
     Sub Save()
 
         ' Only an Add-mode instance creates a row; Edit-mode changes the row loaded in the
-        ' constructor.
+        ' constructor or made by the first Save.
         If _Action = ActionEnum.Add Then
             _dr = _dt.NewRow
             _dr.Item("CategoryGUID") = New Guid(_CategoryGUID)
             _dr.Item("CategoryName") = _CategoryName
             _dt.Rows.Add(_dr)
+            ' The row now exists, so a later Save edits it.
+            _Action = ActionEnum.Edit
         ElseIf _Action = ActionEnum.Edit Then
             _dr.Item("CategoryName") = _CategoryName
         End If

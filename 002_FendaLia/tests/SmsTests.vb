@@ -272,6 +272,26 @@ Public Class SmsTests
     End Sub
 
     <Fact>
+    Public Sub MessageBankCategorySavedAgainEditsItsRowsAndAMissingOneIsAnError()
+        Dim c As New C_MessageBankCategories, name As String = Unique("Twice")
+        c.CategoryName = name & "?"
+        c.Save()
+        Dim m As New C_MessageBank(Nothing, c.CategoryGUID)
+        m.Message = "One"
+        c.Messages.Add(m)
+        c.Save()
+        c.CategoryName = name
+        m.Message = "Two"
+        c.Save()
+        Assert.Equal(name, Scalar("SELECT CategoryName FROM MessageBankCategories WHERE CategoryGUID = @p0", New Guid(c.CategoryGUID)))
+        Assert.Equal("Two", Scalar("SELECT Message FROM MessageBank WHERE CategoryGUID = @p0", New Guid(c.CategoryGUID)))
+        Using d As New Dialogs
+            Assert.ThrowsAny(Of Exception)(Function() New C_MessageBankCategories(Guid.NewGuid.ToString))
+            Assert.ThrowsAny(Of Exception)(Function() New C_MessageBank(Guid.NewGuid.ToString, Nothing))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SentLogIsFilteredPrintedAndCleared()
         Dim text As String = Unique("Log ")
         Gateway.Control("account", "user", "shop", "credits", "1")
