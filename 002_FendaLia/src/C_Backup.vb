@@ -13,14 +13,14 @@ Public Class C_Backup
                 Return False
             End If
 
-            Dim SqlConn As New SqlConnection
-            SqlConn.ConnectionString = M_Settings.MySettings.ConnectionString
-            SqlConn.Open()
-            Dim SqlCmd As New SqlCommand
-            SqlCmd.Connection = SqlConn
-            SqlCmd.CommandText = "BACKUP DATABASE [FendaLia] TO  DISK = @Path WITH NOFORMAT, NOINIT,  NAME = N'FendaLia-Full Database Backup', SKIP, NOREWIND, NOUNLOAD,  STATS = 10"
-            SqlCmd.Parameters.AddWithValue("@Path", FolderDlg.SelectedPath & "\FendaLia.bak")
-            SqlCmd.ExecuteNonQuery()
+            Using SqlConn As New SqlConnection, SqlCmd As New SqlCommand
+                SqlConn.ConnectionString = M_Settings.MySettings.ConnectionString
+                SqlConn.Open()
+                SqlCmd.Connection = SqlConn
+                SqlCmd.CommandText = "BACKUP DATABASE [FendaLia] TO  DISK = @Path WITH NOFORMAT, NOINIT,  NAME = N'FendaLia-Full Database Backup', SKIP, NOREWIND, NOUNLOAD,  STATS = 10"
+                SqlCmd.Parameters.AddWithValue("@Path", FolderDlg.SelectedPath & "\FendaLia.bak")
+                SqlCmd.ExecuteNonQuery()
+            End Using
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Make backup", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -115,7 +115,9 @@ Public Class C_Diary
 
     Public Property ApptDate() As DateTime
         Get
-            ' Converting through the short date string drops the time of day.
+            ' Converting through the short date string drops the time of day. No date reads as
+            ' Nothing, as SetValue stores Nothing as no date.
+            If IsDBNull(GetValue("ApptDate")) Then Return Nothing
             Return GetValue("ApptDate").ToShortDateString
         End Get
         Set(ByVal value As DateTime)

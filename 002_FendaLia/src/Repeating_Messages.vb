@@ -14,7 +14,7 @@ Public Class C_RepeatingMessages
     Private _ds As New DataSet
     Private _dt As DataTable
     Private _dr As DataRow
-    Public Default ReadOnly Property Item(MessageID As Integer) As C_RepeatingMessage
+    Public Default ReadOnly Property Item(MessageID As Guid) As C_RepeatingMessage
         Get
             Return _Items(MessageID.ToString)
         End Get
