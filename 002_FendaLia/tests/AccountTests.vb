@@ -414,6 +414,7 @@ Public Class AccountTests
         For Each c In {New With {.i = i, .Units = 3, .Cost = 10D, .Billable = True}, New With {.i = i, .Units = 1, .Cost = 40D, .Billable = False}, New With {.i = j, .Units = 2, .Cost = 9D, .Billable = False}}
             Dim item As New C_Item
             item.InteractionGUID = c.i.InteractionGUID
+            item.ProductGUID = Guid.NewGuid.ToString
             item.Units = c.Units
             item.Unitcost = c.Cost
             item.Billable = c.Billable

@@ -82,7 +82,7 @@ Public Class StartTests
         ' The second "a" fails on its key: the result and the error are its own, and it stays to be written.
         Assert.False(ok)
         Assert.NotEqual("", failed)
-        Assert.Equal({DataRowState.Unchanged, DataRowState.Added, DataRowState.Unchanged}, t.Rows.Cast(Of DataRow).Select(Function(r) r.RowState))
+        Assert.Equal("Unchanged|Added|Unchanged", String.Join("|", t.Rows.Cast(Of DataRow).Select(Function(r) r.RowState)))
         Dim rows As DataRowCollection = data.Fetch("SELECT * FROM Kinds ORDER BY K").Tables(0).Rows
         Assert.Equal("a|2.25|17:05:00|b|3.00", String.Join("|", rows(0)("K"), rows(0)("Amount"), rows(0)("Span"), rows(1)("K"), rows(1)("Amount")))
         Assert.Equal(New Byte() {255}, rows(0)("Bytes"))
