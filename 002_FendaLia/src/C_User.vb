@@ -72,7 +72,8 @@ Public Class C_User
         _dt = _ds.Tables(0)
         _UserGUID = Guid.NewGuid
         _LoginName = String.Empty
-        _Password = _Coder.Encrypt("master")
+        ' No password until one is set: an unguessable one keeps the account closed.
+        _Password = _Coder.Encrypt(Guid.NewGuid.ToString)
         _Permissions = New String("0"c, 100)
         _State = StateEnum.Insert
     End Sub
@@ -142,6 +143,8 @@ Public Class C_User
         End Select
         Try
             If _data.Update(_ds) = True Then
+                ' A saved new user is edited from now on, not inserted again.
+                If _State = StateEnum.Insert Then _State = StateEnum.Edit
                 Return True
             Else
                 MessageBox.Show(_data.LastError, "Save user", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -154,6 +157,8 @@ Public Class C_User
     End Function
 
     Public Function Delete() As Boolean
+        ' Only a loaded user has a row to delete.
+        If _State <> StateEnum.Edit Then Return False
         _State = StateEnum.Delete
         Return Save()
     End Function
