@@ -50,6 +50,8 @@ Public Class F_Codes
     Private Sub cmdEdit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEdit.Click
         Dim NewItem As String
         Dim Code As C_Code
+        ' Nothing is selected when the category has no codes.
+        If lstCodes.SelectedItem Is Nothing Then Exit Sub
         ' Each item is a DataRowView because the list is bound to a DataTable.
         NewItem = InputBox("Enter new description", "FendaLia", CType(lstCodes.SelectedItem, DataRowView).Item("Description"))
         If NewItem <> String.Empty And NewItem <> CType(lstCodes.SelectedItem, DataRowView).Item("Description") Then
@@ -69,6 +71,7 @@ Public Class F_Codes
         Dim DA As C_Data
         Dim CodeGUID As String
         Dim SQL As String
+        If lstCodes.SelectedItem Is Nothing Then Exit Sub
         ' Quotes are doubled because the value goes inside SQL string literals, so a'b becomes
         ' a''b.
         CodeGUID = Replace(lstCodes.SelectedValue.ToString, "'", "''")

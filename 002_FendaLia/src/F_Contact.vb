@@ -303,8 +303,7 @@ Public Class F_Contact
 
         M = New C_RepeatingMessage
         M.MessageGUID = Guid.NewGuid
-        ' New Guid throws FormatException if ContactGUID is not a GUID string, for example on an
-        ' unsaved contact.
+        ' A new, unsaved contact has its GUID from C_Contact's constructor, so this parses too.
         M.ContactGUID = New Guid(Me.Contact.GetValue("ContactGUID").ToString())
         ' For example, Surname "Smith" and FirstName "John" give "Smith, John".
         M.RecipientName = Contact.GetValue("Surname") & ", " & Contact.GetValue("FirstName")
@@ -342,6 +341,8 @@ Public Class F_Contact
         Dim M As C_RepeatingMessage
         Dim GMessageGUID As New Guid
 
+        ' Row is -1 when nothing is selected, as in the delete handler.
+        If tgMessages.Row = -1 Then Exit Sub
         ' Column 0 of the messages grid holds the message GUID.
         GMessageGUID = tgMessages(tgMessages.Row, 0)
         M = New C_RepeatingMessage(GMessageGUID)
@@ -592,6 +593,8 @@ Public Class F_Contact
                 BMPpic = New Bitmap(CInt(BMPpicBIGPhoto.Width * ScaleFactor), CInt(BMPpicBIGPhoto.Height * ScaleFactor))
                 g = Graphics.FromImage(BMPpic)
                 g.DrawImage(BMPpicBIGPhoto, 0, 0, BMPpic.Width + 1, BMPpic.Height + 1)
+                g.Dispose()
+                BMPpicBIGPhoto.Dispose()
                 PicPhoto.Image = BMPpic
             End If
         Catch ex As Exception

@@ -8,6 +8,7 @@ Public Class F_Interaction
     Friend Interaction As C_Interaction
     Friend Contact As C_Contact
     Friend Mode As ModeEnum
+    Private Errors As New ErrorProvider
 
 #Region "Form"
     ''' <summary>
@@ -78,6 +79,7 @@ Public Class F_Interaction
         Dim frmI As F_Item
         Dim item As C_Item
 
+        If Interaction.Items.Items.Count = 0 Then Exit Sub
         frmI = New F_Item
         ' Needs a current grid row. The item is the same object held in the collection, so after
         ' editing only a grid reload is needed.
@@ -91,6 +93,7 @@ Public Class F_Interaction
     End Sub
     Private Sub cmdProdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProdDelete.Click
         Dim item As C_Item
+        If Interaction.Items.Items.Count = 0 Then Exit Sub
         item = CType(Interaction.Items.Items(tgProds(tgProds.Row, 0).ToString), C_Item)
         If MessageBox.Show("Ok to delete " & item.ProductName, "Delete item", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Interaction.Items.Items.Remove(tgProds(tgProds.Row, 0).ToString)
@@ -118,6 +121,7 @@ Public Class F_Interaction
         Dim frmD As F_Document
         Dim doc As C_Document
 
+        If Interaction.Documents.Items.Count = 0 Then Exit Sub
         frmD = New F_Document
         doc = CType(Interaction.Documents.Items(tgDocuments(tgDocuments.Row, 0).ToString), C_Document)
 
@@ -131,6 +135,7 @@ Public Class F_Interaction
         Dim oDoc As C_Document
         ' The record is removed before the file question is asked. Answering No, the default,
         ' keeps the file on disk.
+        If Interaction.Documents.Items.Count = 0 Then Exit Sub
         oDoc = CType(Interaction.Documents.Items(tgDocuments(tgDocuments.Row, 0).ToString), C_Document)
         If MessageBox.Show("Ok to delete " & oDoc.Description, "Delete document", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Interaction.Documents.Items.Remove(oDoc.DocumentGUID)
@@ -147,6 +152,7 @@ Public Class F_Interaction
         End If
     End Sub
     Private Sub tgDocuments_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tgDocuments.DoubleClick
+        If Interaction.Documents.Items.Count = 0 Then Exit Sub
         Interaction.Documents.Items(tgDocuments(tgDocuments.Row, 0).ToString).View()
     End Sub
 #End Region
@@ -311,28 +317,29 @@ Public Class F_Interaction
 #End Region
 #Region "Validation"
     ''' <summary>
-    ''' Every check runs, so all empty fields are flagged at once, each with its own ErrorProvider.
+    ''' Every check runs, so all empty fields are flagged at once; the flags of the last check are cleared first.
     ''' </summary>
     Private Function ValidData() As Boolean
         Dim valid As Boolean = True
+        Errors.Clear()
 
         If Me.txtContact.Text = String.Empty Then
-            Dim ep1 As New ErrorProvider
+            Dim ep1 As ErrorProvider = Errors
             ep1.SetError(Me.txtContact, "Required")
             valid = False
         End If
         If cboAgent.SelectedIndex = -1 Then
-            Dim ep2 As New ErrorProvider
+            Dim ep2 As ErrorProvider = Errors
             ep2.SetError(Me.cboAgent, "Required")
             valid = False
         End If
         If Me.cboType.SelectedIndex = -1 Then
-            Dim ep3 As New ErrorProvider
+            Dim ep3 As ErrorProvider = Errors
             ep3.SetError(Me.cboType, "Required")
             valid = False
         End If
         If Me.txtDetail.Text = String.Empty Then
-            Dim ep4 As New ErrorProvider
+            Dim ep4 As ErrorProvider = Errors
             ep4.SetError(Me.txtDetail, "Required")
             valid = False
         End If

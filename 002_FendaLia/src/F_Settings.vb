@@ -36,36 +36,13 @@ Public Class F_Settings
 
         'check for duplicate user fields
 
-        If (txtUser1.Text = txtUser2.Text Or txtUser1.Text = txtUser3.Text Or txtUser1.Text = txtUser4.Text Or txtUser1.Text = txtUser5.Text _
-            Or txtUser1.Text = txtUser6.Text Or txtUser1.Text = txtUser7.Text Or txtUser1.Text = txtUser8.Text _
-            Or txtUser1.Text = txtUser9.Text Or txtUser1.Text = txtUser10.Text _
-            Or txtUser1.Text = txtUser11.Text Or txtUser1.Text = txtUser12.Text Or txtUser2.Text = txtUser3.Text _
-            Or txtUser2.Text = txtUser4.Text Or txtUser2.Text = txtUser5.Text Or txtUser2.Text = txtUser6.Text _
-            Or txtUser2.Text = txtUser7.Text Or txtUser2.Text = txtUser8.Text _
-            Or txtUser2.Text = txtUser9.Text Or txtUser2.Text = txtUser10.Text _
-            Or txtUser2.Text = txtUser11.Text Or txtUser2.Text = txtUser12.Text Or txtUser3.Text = txtUser4.Text _
-            Or txtUser3.Text = txtUser5.Text Or txtUser3.Text = txtUser6.Text _
-            Or txtUser3.Text = txtUser7.Text Or txtUser3.Text = txtUser8.Text _
-            Or txtUser3.Text = txtUser9.Text _
-            Or txtUser3.Text = txtUser10.Text Or txtUser3.Text = txtUser11.Text Or txtUser3.Text = txtUser12.Text _
-            Or txtUser4.Text = txtUser5.Text Or txtUser4.Text = txtUser6.Text _
-            Or txtUser4.Text = txtUser7.Text Or txtUser4.Text = txtUser8.Text _
-            Or txtUser4.Text = txtUser9.Text _
-            Or txtUser4.Text = txtUser10.Text Or txtUser4.Text = txtUser11.Text Or txtUser4.Text = txtUser12.Text _
-            Or txtUser5.Text = txtUser6.Text Or txtUser5.Text = txtUser7.Text Or txtUser5.Text = txtUser8.Text _
-            Or txtUser5.Text = txtUser9.Text Or txtUser5.Text = txtUser10.Text Or txtUser5.Text = txtUser11.Text _
-            Or txtUser5.Text = txtUser12.Text Or txtUser6.Text = txtUser7.Text Or txtUser6.Text = txtUser8.Text _
-            Or txtUser6.Text = txtUser9.Text Or txtUser6.Text = txtUser10.Text Or txtUser6.Text = txtUser11.Text _
-            Or txtUser6.Text = txtUser12.Text Or txtUser7.Text = txtUser8.Text Or txtUser7.Text = txtUser9.Text _
-            Or txtUser7.Text = txtUser10.Text Or txtUser7.Text = txtUser11.Text Or txtUser7.Text = txtUser12.Text _
-            Or txtUser8.Text = txtUser9.Text Or txtUser8.Text = txtUser10.Text Or txtUser8.Text = txtUser11.Text _
-            Or txtUser8.Text = txtUser12.Text Or txtUser9.Text = txtUser10.Text Or txtUser9.Text = txtUser11.Text Or txtUser9.Text = txtUser12.Text _
-            Or txtUser10.Text = txtUser11.Text Or txtUser10.Text = txtUser12.Text _
-            Or txtUser11.Text = txtUser12.Text) Then
+        ' An empty caption shows its default label, so only captions that are filled in must differ.
+        Dim captions = From t In {txtUser1, txtUser2, txtUser3, txtUser4, txtUser5, txtUser6, txtUser7, txtUser8, txtUser9, txtUser10, txtUser11, txtUser12}
+                       Where t.Text <> String.Empty Select t.Text
+        If captions.Count <> captions.Distinct.Count Then
 
-            ' Two empty captions count as equal, so leaving more than one field blank also stops
-            ' here. Returning keeps the dialog open; the values assigned above stay in MySettings,
-            ' but Save has not run.
+            ' Returning keeps the dialog open; the values assigned above stay in MySettings, but
+            ' Save has not run.
             MessageBox.Show("User defined field labels must all be different", "Settings", MessageBoxButtons.OK, _
                         MessageBoxIcon.Warning)
             Exit Sub

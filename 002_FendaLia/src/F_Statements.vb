@@ -16,6 +16,11 @@ Public Class F_Statements
             BalanceType = R_Statement.BalanceTypeEnum.DebitOnly
         End If
 
+        ' A cleared date box holds a null value, which is no date.
+        If dtFrom.Value Is DBNull.Value OrElse dtTo.Value Is DBNull.Value Then
+            MessageBox.Show("Please enter both dates", "Statements", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Statement = New R_Statement(Datasource, CDate(dtFrom.Value), CDate(dtTo.Value))
 
         Statement.Preview(BalanceType)

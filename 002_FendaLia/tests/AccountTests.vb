@@ -156,6 +156,13 @@ Public Class AccountTests
                              Return
                          End If
                          CType(x, F_Statements).dtFrom.Value = #3/1/2024#
+                         ' A cleared date is asked for again.
+                         CType(x, F_Statements).dtTo.Text = ""
+                         Try
+                             CType(x, F_Statements).cmdOK.PerformClick()
+                         Catch ex As InvalidCastException
+                             x.Close()
+                         End Try
                          CType(x, F_Statements).dtTo.Value = #3/31/2024#
                          CType(x, F_Statements).cmdOK.PerformClick()
                      End Sub
@@ -165,6 +172,7 @@ Public Class AccountTests
             Next
             Press(m.rbAccountsPrint)
             m.Close()
+            Assert.Equal("Statements: Please enter both dates", d.Shown.Single)
         End Using
         Assert.Equal("1 pages" & vbLf & "--" & vbLf & "Ann StmtOwe" & vbLf & "1 Main Road" & vbLf & vbLf & "Period 3/1/2024 to 3/31/2024" & vbLf &
                      "Date|Document|Type|Detail|Debit|Credit|Balance" & vbLf & "|||Opening balance|||-114.00" & vbLf &
@@ -189,7 +197,7 @@ Public Class AccountTests
                                With CType(x, F_Interaction)
                                    .tgProds.Row = .tgProds.RowCount - 1
                                    Try
-                                       If qty = 0 Then .cmdProdDelete.PerformClick() Else If qty = 2 Then .cmdProdAdd.PerformClick() : .cmdProdAdd.PerformClick() Else .cmdProdEdit.PerformClick()
+                                       If qty = 0 Then .cmdProdDelete.PerformClick() Else If qty = 2 Then .cmdProdEdit.PerformClick() : .cmdProdDelete.PerformClick() : .cmdDocEdit.PerformClick() : .cmdDocDelete.PerformClick() : .cmdProdAdd.PerformClick() : .cmdProdAdd.PerformClick() Else .cmdProdEdit.PerformClick()
                                    Catch ex As Exception
                                        failed = ex
                                    End Try

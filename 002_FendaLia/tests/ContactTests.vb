@@ -362,6 +362,8 @@ Public Class ContactTests
             Assert.Equal({"Changed"}, Column(sql, id))
             Click(c, "cmdDeleteMessage_Click")
             Assert.Empty(Column(sql, id))
+            ' With no message left, Edit does nothing.
+            Click(c, "cmdEditMessage_Click")
         End Sub)
     End Sub
 
