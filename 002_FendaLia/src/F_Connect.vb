@@ -104,7 +104,12 @@ Public Class F_Connect
                     ' database named a]b is queried as [a]]b].
                     oDa = New SqlClient.SqlDataAdapter("SELECT name FROM [" & oRow("name").ToString.Replace("]", "]]") & "].dbo.sysobjects", oCon)
                     oDsDb.Clear()
-                    oDa.Fill(oDsDb, "TABLES")
+                    Try
+                        oDa.Fill(oDsDb, "TABLES")
+                    Catch ex As SqlClient.SqlException
+                        ' A database that is offline or closed to this login is not listed; the scan goes on.
+                        Continue For
+                    End Try
                     Dim oRowDb As DataRow
                     For Each oRowDb In oDsDb.Tables("TABLES").Rows
                         ' A database is listed only if it holds an object named exactly SMSInbox.

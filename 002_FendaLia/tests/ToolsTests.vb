@@ -37,6 +37,14 @@ Public Class ToolsTests
                            listed.AddRange(From r As DataRowView In c.lstCodes.Items Select s = r("Description").ToString)
                            c.lstCodes.SelectedIndex = c.lstCodes.FindStringExact("Professor")
                            c.cmdDelete.PerformClick()
+                           ' With nothing selected, Edit and Delete do nothing.
+                           c.lstCodes.SelectedIndex = -1
+                           Try
+                               c.cmdEdit.PerformClick()
+                               c.cmdDelete.PerformClick()
+                           Catch ex As NullReferenceException
+                               listed.Add("Thrown")
+                           End Try
                            c.cmdClose.PerformClick()
                        End Sub
             m.rbEditCodes.PerformClick()
@@ -45,6 +53,7 @@ Public Class ToolsTests
         End Using
         Assert.Contains("Professor", listed)
         Assert.DoesNotContain("Prof", listed)
+        Assert.DoesNotContain("Thrown", listed)
         Assert.Equal(0, Sql("SELECT * FROM Codes WHERE Description LIKE @p0", "Prof%").Rows.Count)
     End Sub
 
@@ -149,7 +158,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub SettingsAndTheInvoiceNumberResetAreKept()
-        Dim keep As C_Settings = M_Settings.MySettings, was() As Object = {keep.CompanyName, keep.SMTPHost, keep.InvoiceFormat, keep.InvoicePadding, keep.User12}
+        Dim keep As C_Settings = M_Settings.MySettings, was() As Object = {keep.CompanyName, keep.SMTPHost, keep.InvoiceFormat, keep.InvoicePadding, keep.User12, keep.User10, keep.User11}
         Dim invoiceNo As Object = Sql("SELECT InvoiceNo FROM InvoiceNumbers").Rows(0)(0)
         Dim inputs As New Queue(Of String)({"abc", "700"}), caption As String = "Size " & Guid.NewGuid.ToString("N")
         Using d As New Dialogs
@@ -167,6 +176,9 @@ Public Class ToolsTests
                            t.txtUser12.Text = t.txtUser1.Text
                            t.OK_Button.PerformClick()
                            t.txtUser12.Text = caption
+                           ' Empty captions show their default labels, so two of them are no duplicate.
+                           t.txtUser10.Text = ""
+                           t.txtUser11.Text = ""
                            t.OK_Button.PerformClick()
                            If t.Visible Then t.Cancel_Button.PerformClick()
                        End Sub
@@ -184,9 +196,11 @@ Public Class ToolsTests
         Assert.Equal(6, s.InvoicePadding)
         Assert.Equal(caption, s.User12)
         Assert.Equal(keep.User1, s.User1)
+        Assert.Equal("User defined field 11", s.User11)
         Assert.Equal(Db.ConnectionString("FendaLia"), s.ConnectionString)
         ' Back as they were, for the other tests.
         keep.CompanyName = was(0) : keep.SMTPHost = was(1) : keep.InvoiceFormat = was(2) : keep.InvoicePadding = was(3) : keep.User12 = was(4)
+        keep.User10 = was(5) : keep.User11 = was(6)
         keep.Save()
         Sql("UPDATE InvoiceNumbers SET InvoiceNo = @p0", invoiceNo)
     End Sub
@@ -243,6 +257,9 @@ Public Class ToolsTests
     Public Sub ConnectListsTheDatabasesThatHoldSMSInbox()
         Dim keep As String = M_Settings.MySettings.ConnectionString
         Dim listed As New List(Of String)
+        ' An offline database, scanned before FendaLia, is passed over.
+        Db.Exec("CREATE DATABASE Archive")
+        Db.Exec("ALTER DATABASE Archive SET OFFLINE")
         Using d As New Dialogs
             d.OnForm = Sub(f)
                            Dim c As F_Connect = CType(f, F_Connect)
@@ -253,9 +270,12 @@ Public Class ToolsTests
                            c.cmdConnect.PerformClick()
                            listed.AddRange(c.cboDatabases.Items.Cast(Of String))
                            c.OK_Button.PerformClick()
+                           If c.Visible Then c.Close()
                        End Sub
             Assert.Equal(DialogResult.OK, New F_Connect().ShowDialog())
         End Using
+        Db.Exec("ALTER DATABASE Archive SET ONLINE")
+        Db.Exec("DROP DATABASE Archive")
         Assert.Equal({"FendaLia"}, listed)
         Assert.Equal(String.Format("Server={0};Database=FendaLia;Trusted_Connection=false;User ID=sa;Password={1};Persist Security Info=False",
                                    Db.Server, SqlServerStandIn.SaPassword), New C_Settings().ConnectionString)

@@ -101,7 +101,7 @@ Public Module Engine
   ' Schema name under which db is seen from the session's connection (attached until the batch ends);
   ' SQLite keeps the names main and temp for itself, so those two get a prefix.
   Public Function AttachDb(s As Session, db As String) As String
-    Dim r = Need(db), c = Conn(s.Db)
+    Dim r = Online(Need(db)), c = Conn(s.Db)
     If r.Equals(s.Db, StringComparison.OrdinalIgnoreCase) Then Return "main"
     Conn(r)
     Dim n = If(r.Equals("main", StringComparison.OrdinalIgnoreCase) OrElse r.Equals("temp", StringComparison.OrdinalIgnoreCase), "db " & r, r)
@@ -121,8 +121,20 @@ Public Module Engine
     s.Attached.Clear()
   End Sub
 
+  ' Databases set OFFLINE (kept until the stand-in stops): USE and queries into them fail with error 942.
+  Private ReadOnly Offline As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+  Public Sub SetOffline(s As Session, n As String, off As Boolean)
+    Dim r = Need(n)
+    If off Then Close(r) : Offline.Add(r) Else Offline.Remove(r)
+    s.SendDone()
+  End Sub
+  Private Function Online(n As String) As String
+    If Offline.Contains(n) Then Throw New SqlErr(942, "Database '" & n & "' cannot be opened because it is offline.", 14)
+    Return n
+  End Function
+
   Public Sub UseDb(s As Session, n As String)
-    Dim r = Need(n), old = s.Db
+    Dim r = Online(Need(n)), old = s.Db
     s.Db = r : s.EnvDb(r, old) : s.SendDone()
   End Sub
 

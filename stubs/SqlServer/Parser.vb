@@ -391,7 +391,18 @@ Public Class Parser
   End Function
 
   Private Function AlterStmt() As Action
-    i += 1 : Exp("TABLE")
+    i += 1
+    If Acc("DATABASE") Then
+      ' ALTER DATABASE name SET OFFLINE | ONLINE [WITH ...]
+      Dim n = Ident() : Exp("SET")
+      Dim off = Acc("OFFLINE")
+      If Not off Then Exp("ONLINE")
+      If Acc("WITH") Then
+        While Not AtStmtEnd() : i += 1 : End While
+      End If
+      Return Sub() Engine.SetOffline(s, n, off)
+    End If
+    Exp("TABLE")
     Dim tr = TableRef(Parts()), sqls As New List(Of String)
     If Acc("WITH") Then i += 1
     If Acc("CHECK", "NOCHECK") Then Exp("CONSTRAINT") : Ident() : Return Nothing
