@@ -37,9 +37,15 @@ Public Class F_Settings
         'check for duplicate user fields
 
         ' An empty caption shows its default label, so only captions that are filled in must differ.
-        Dim captions = From t In {txtUser1, txtUser2, txtUser3, txtUser4, txtUser5, txtUser6, txtUser7, txtUser8, txtUser9, txtUser10, txtUser11, txtUser12}
-                       Where t.Text <> String.Empty Select t.Text
-        If captions.Count <> captions.Distinct.Count Then
+        Dim Captions As New List(Of String)
+        Dim Duplicate As Boolean = False
+        For Each t As TextBox In New TextBox() {txtUser1, txtUser2, txtUser3, txtUser4, txtUser5, txtUser6, txtUser7, txtUser8, txtUser9, txtUser10, txtUser11, txtUser12}
+            If t.Text <> String.Empty Then
+                If Captions.Contains(t.Text) Then Duplicate = True
+                Captions.Add(t.Text)
+            End If
+        Next
+        If Duplicate Then
 
             ' Returning keeps the dialog open; the values assigned above stay in MySettings, but
             ' Save has not run.
