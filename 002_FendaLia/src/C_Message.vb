@@ -96,7 +96,7 @@ Public Class C_Message
         ' images.
         Dim sHtml As String = evHtm.body.outerHTML
 
-        Dim dtWaiting As DateTime = Now.AddMinutes(1)
+        Dim dtWaiting As DateTime = Now.AddHours(1)
 
         intCount = 0
 
@@ -166,13 +166,13 @@ Public Class C_Message
                 intCount += 1
 
                 ' After MessagesPerHour sends, waits while pumping UI events until dtWaiting
-                ' passes, then opens a new one-minute window.
+                ' passes, then opens a new one-hour window.
                 If intCount >= MySettings.MessagesPerHour Then
                     Do While dtWaiting > Now
-                        CType(TheForm.Controls("lblWait"), Label).Text = "Waiting " & Format(dtWaiting.AddHours(1).Subtract(Now).Minutes, "00") & ":" & Format(dtWaiting.AddHours(1).Subtract(Now).Seconds, "00")
+                        CType(TheForm.Controls("lblWait"), Label).Text = "Waiting " & Format(dtWaiting.Subtract(Now).Minutes, "00") & ":" & Format(dtWaiting.Subtract(Now).Seconds, "00")
                         Application.DoEvents()
                     Loop
-                    dtWaiting = Now.AddMinutes(1)
+                    dtWaiting = Now.AddHours(1)
                     intCount = 0
 
                 End If

@@ -31,8 +31,8 @@ Public Class C_MyMobile
         arrXML.Append("<return_entries_failed_status>" + "True" + "</return_entries_failed_status>")
         ' Date and time use fixed formats, dd/MMM/yyyy and 24-hour HH:mm, whatever the machine's
         ' culture.
-        arrXML.Append("<default_date>" + SendTime.ToString("dd/MMM/yyyy") + "</default_date>")
-        arrXML.Append("<default_time>" + SendTime.ToString("HH:mm") + "</default_time>")
+        arrXML.Append("<default_date>" + SendTime.ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture) + "</default_date>")
+        arrXML.Append("<default_time>" + SendTime.ToString("HH:mm", Globalization.CultureInfo.InvariantCulture) + "</default_time>")
         arrXML.Append("</settings>")
         arrXML.Append("<entries>")
         arrXML.Append("<numto>" & Address & "</numto>")

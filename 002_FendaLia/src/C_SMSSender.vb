@@ -189,10 +189,10 @@ Public Class C_SMSSender
             dr("return_entries_success_status") = "true"
             dr("return_entries_failed_status") = "true"
             dr("default_senderid") = "Repliable"
-            ' The gateway takes date and time as separate strings. MMM gives the current culture's
-            ' abbreviated month name.
-            dr("default_date") = _SendDate.ToString("dd/MMM/yyyy")
-            dr("default_time") = _SendDate.ToString("HH:mm")
+            ' The gateway takes date and time as separate strings, in fixed formats whatever the
+            ' machine's culture.
+            dr("default_date") = _SendDate.ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            dr("default_time") = _SendDate.ToString("HH:mm", Globalization.CultureInfo.InvariantCulture)
             dr("default_data1") = ""
             dr("default_data2") = ""
             dr("default_flash") = "false"
@@ -211,6 +211,7 @@ Public Class C_SMSSender
                 If row("SendSMS") = False Then
                     Continue For
                 End If
+                _Total += 1
 
                 Dim msg As New StringBuilder(_Message)
                 Dim oMessage As New C_SMSMessage
@@ -276,8 +277,8 @@ Public Class C_SMSSender
             Try
 
 
-                ' Exceptions from sending or reading the reply are swallowed by the inner Catch
-                ' and never reach Results.
+                ' Exceptions from sending or reading the reply become a Results entry in the inner
+                ' Catch.
                 ds = mm.SendDataSet(ds)
 
                 Dim dtEntriesFailed As DataTable = ds.Tables("entries_failed")
@@ -285,9 +286,14 @@ Public Class C_SMSSender
                 Dim dtSendInfo As DataTable = ds.Tables("send_info")
                 Dim dtCallResult As DataTable = ds.Tables("call_result")
 
-                ' A "False" call result leaves the inner Try with no summary shown and no result
-                ' added.
+                ' A "False" call result leaves the inner Try with no summary shown; the gateway's
+                ' error is added to Results.
                 If dtCallResult.Rows(0)("result").ToString = "False" Then
+                    Dim r As New C_SMSResultMessage
+                    r.CellNumber = String.Empty
+                    r.Message = String.Empty
+                    r.ErrMsg = dtCallResult.Rows(0)("error").ToString
+                    _Results.Add(r)
                     Exit Try
                 End If
 
@@ -298,6 +304,7 @@ Public Class C_SMSSender
                 MessageBox.Show(sInfo.ToString, "Send SMS", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 For Each dr In dtEntriesSuccess.Rows
+                    _Sent += 1
                     If SaveToDB Then
                         ' The second column of the reply row is used as the Messages key, so it
                         ' must hold the ContactGUID.
@@ -315,7 +322,11 @@ Public Class C_SMSSender
                 Next
 
             Catch ex As Exception
-
+                Dim r As New C_SMSResultMessage
+                r.CellNumber = String.Empty
+                r.Message = String.Empty
+                r.ErrMsg = ex.Message
+                _Results.Add(r)
             End Try
 
         Catch ex As Exception

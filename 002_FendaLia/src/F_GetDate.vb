@@ -6,8 +6,7 @@ Imports System.Globalization
 Public Class F_GetDate
 
     ''' <summary>
-    ''' Only set in calendar_DateChanged; if that event never fires, SendDate stays
-    ''' DateTime.MinValue.
+    ''' Set in calendar_DateChanged, and from the calendar's selection when OK is clicked.
     ''' </summary>
     Private _date As DateTime
 
@@ -18,6 +17,7 @@ Public Class F_GetDate
     End Property
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me._date = calendar.SelectionStart
         ' Needed because OK_Button has no DialogResult of its own.
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

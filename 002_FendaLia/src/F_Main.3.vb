@@ -76,7 +76,7 @@ Partial Public Class F_Main
                 stmt.Append("dbo.Codes l ON i.Type = l.CodeGUID LEFT OUTER JOIN ")
                 stmt.Append("dbo.Diary d ON i.FollowupGUID = d.DiaryGUID LEFT OUTER JOIN ")
                 stmt.Append("dbo.Users u ON i.AgentGUID = u.UserGUID ")
-                stmt.Append("ORDER BY Date")
+                stmt.Append("ORDER BY i.InteractionDate")
 
 
                 Sql = stmt.ToString

@@ -220,9 +220,7 @@ Partial Public Class F_Main
     Private Sub rbEditTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbEditTemplate.Click
         Dim F As New F_Template
         F.Text = "Edit template"
-        ' The bookmark is used directly as an index into the table's rows. This holds only while
-        ' the bookmark equals the row's position in _ds.Tables(0).
-        Dim DR As DataRow = _ds.Tables(0).Rows(Grid.RowBookmark(Grid.Row))
+        Dim DR As DataRow = Grid(Grid.RowBookmark(Grid.Row)).Row
         F.TemplateID = DR.Field(Of Integer)("TemplateID")
         If F.ShowDialog = DialogResult.OK Then
             LoadData("Templates")
@@ -247,8 +245,6 @@ Partial Public Class F_Main
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Send message", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.DialogResult = Windows.Forms.DialogResult.Abort
-            Me.Close()
         End Try
     End Sub
 
@@ -258,9 +254,9 @@ Partial Public Class F_Main
     Private Sub rbMBView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbMBView.Click
         DisableAll()
         LoadData("MessageBankCategories")
-        rbNewTemplate.Enabled = True
-        rbEditTemplate.Enabled = True
-        rbDeleteTemplate.Enabled = True
+        rbMBAdd.Enabled = True
+        rbMBEdit.Enabled = True
+        rbMBDelete.Enabled = True
     End Sub
 
     Private Sub rbMBAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbMBAdd.Click

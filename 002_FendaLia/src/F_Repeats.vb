@@ -39,6 +39,9 @@ Public Class F_Repeats
         Dim r As C_Recipient
 
         Try
+            ' Off while the loop runs, so a second click cannot send the ticked messages again; the
+            ' form closes at the end.
+            cmdSend.Enabled = False
             pBar.Value = 0
             pBar.Minimum = 0
             pBar.Maximum = Repeats.Items.Count

@@ -55,7 +55,8 @@ Public Class F_Wishes
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.Cursor = Cursors.WaitCursor
         Send()
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        ' Send sets Abort when it fails; that result stands.
+        If Me.DialogResult <> Windows.Forms.DialogResult.Abort Then Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Cursor = Cursors.Default
         Me.Close()
     End Sub
@@ -82,10 +83,12 @@ Public Class F_Wishes
                 With New C_Message
                     .Type = C_Messaging.MessageTypeEnum.SMS
                     .Body = Me.txtBody.Text
-                    ' Takes the birth month and day in the current year at the chosen hour; DOB
-                    ' 1980-03-14 with hour 9 gives 14 March this year at 09:00. A 29 February DOB
-                    ' rolls to 1 March in a non-leap year.
-                    .SendTime = CDate(DateSerial(Year(Now), Month(CDate(dr("DOB"))), Microsoft.VisualBasic.Day(CDate(dr("DOB")))) & " " & TimeSerial(CInt(Me.txtTime.Value), 0, 0))
+                    ' Takes the birth month and day in the range's year at the chosen hour; DOB
+                    ' 1980-03-14 with hour 9 gives 14 March at 09:00. A day before the range's start
+                    ' falls in the next year, as 2 January in a range from late December. A 29
+                    ' February DOB rolls to 1 March in a non-leap year.
+                    .SendTime = CDate(DateSerial(Year(CDate(Me.dtStart.Value)), Month(CDate(dr("DOB"))), Microsoft.VisualBasic.Day(CDate(dr("DOB")))) & " " & TimeSerial(CInt(Me.txtTime.Value), 0, 0))
+                    If .SendTime < CDate(Me.dtStart.Value).Date Then .SendTime = .SendTime.AddYears(1)
                     ' A time already past is moved forward an hour at a time until it is later
                     ' than Now; 08:00 today checked at 10:30 becomes 11:00.
                     Do Until .SendTime > Now

@@ -79,10 +79,10 @@ Public Class AccountTests
     End Function
 
     ''' <summary>A saved interaction of a new contact (agent admin, type Consultation).</summary>
-    Private Shared Function NewInteraction(ByVal Surname As String) As C_Interaction
+    Private Shared Function NewInteraction(ByVal Surname As String, Optional ByVal At As Date = #6/3/2024#) As C_Interaction
         Dim i As New C_Interaction
         i.SetValue("ContactGUID", NewContact(Surname))
-        i.SetValue("InteractionDate", #6/3/2024#)
+        i.SetValue("InteractionDate", At)
         i.SetValue("AgentGUID", CurrentUser.UserGUID)
         i.SetValue("Type", New Guid("5678f46f-b5a4-4bdd-a7db-0ab79a82962f"))
         i.SetValue("Detail", "Checkup")
@@ -328,6 +328,7 @@ Public Class AccountTests
     <Fact>
     Public Sub InteractionsTabListEditPrintDelete()
         Dim i As C_Interaction = NewInteraction("Tabbed"), shown As String = Nothing
+        Dim january As C_Interaction = NewInteraction("Tabbed in January", #1/10/2024#)
         Dim t As New C_Transaction
         t.TransactionGUID = i.InteractionGUID
         t.ContactGUID = i.ContactGUID
@@ -344,6 +345,8 @@ Public Class AccountTests
         Using d As New Dialogs, m As F_Main = Main(d, handle)
             m.rtInteractions.Selected = True
             Dim find = Function() Enumerable.Range(0, m.Grid.RowCount).First(Function(r) m.Grid(r, 0).ToString = i.InteractionGUID)
+            ' The list runs by date, not by the text of the day's number.
+            Assert.True(Enumerable.Range(0, m.Grid.RowCount).First(Function(r) m.Grid(r, 0).ToString = january.InteractionGUID) < find())
             m.Grid.Row = find()
             Assert.Equal("Tabbed, Ann|03/06/2024|admin||Consultation|Checkup", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) m.Grid(m.Grid.Row, c))))
             Press(m.rbInteractionEdit)

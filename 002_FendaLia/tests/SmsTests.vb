@@ -48,13 +48,13 @@ Public Class SmsTests
         End If
     End Sub
 
-    Private Function NewContact(ByVal Surname As String, ByVal Cell As String, Optional ByVal Sms As Boolean = True) As C_Contact
+    Private Function NewContact(ByVal Surname As String, ByVal Cell As String, Optional ByVal Sms As Boolean = True, Optional ByVal DOB As Date = Nothing) As C_Contact
         Dim c As New C_Contact
         c.SetValue("Surname", Surname)
         c.SetValue("FirstName", "Ann")
         c.SetValue("CellPhone", Cell)
         c.SetValue("sendSMS", Sms)
-        c.SetValue("DOB", New Date(1980, Now.Month, Now.Day))
+        c.SetValue("DOB", If(DOB = Nothing, New Date(1980, Now.Month, Now.Day), DOB))
         Assert.True(c.Save())
         Return c
     End Function
@@ -82,6 +82,17 @@ Public Class SmsTests
     Private Function Outbox() As DataRow()
         Return Gateway.State.Tables("outbox").Select()
     End Function
+
+    ''' <summary>Runs Action with the thread's culture set to Name, as on a machine set up so.</summary>
+    Friend Shared Sub InCulture(ByVal Name As String, ByVal Action As Action)
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Name)
+        Try
+            Action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ContactSmsSendsToTheTaggedContactsInOneBatch()
@@ -147,7 +158,40 @@ Public Class SmsTests
         Assert.NotNull(window)
         Diagnostics.Process.Start("xkill", "-id " & window.Trim.Split(" "c)(0)).WaitForExit()
         Assert.Empty(Outbox)
-        Assert.Equal("12, Invalid cell number", File.ReadAllText(Path.Combine(Application.StartupPath, "SMSErrors.log")).Trim)
+        ' The gateway's refusal is logged after the bad number; both count as failed.
+        Assert.Equal("12, Invalid cell number" & vbCrLf & ", Insufficient credits", File.ReadAllText(Path.Combine(Application.StartupPath, "SMSErrors.log")).Trim)
+        Assert.Equal({2, 0, 2}, {s.Total, s.Sent, s.Failed})
+        Dim prepared = Function(Cell As String) As C_SMSSender
+                           Dim b As New C_SMSSender(Query("SELECT ContactGUID, sendSMS, CellPhone FROM Contacts WHERE Surname = @p0 AND CellPhone LIKE @p1", name, Cell), "CellPhone", "")
+                           Using d As New Dialogs
+                               d.OnForm = Sub(f)
+                                              CType(f, F_SMS).txtBody.Text = "Hi"
+                                              CType(f, F_SMS).OK_Button.PerformClick()
+                                          End Sub
+                               Assert.True(b.Edit())
+                           End Using
+                           Return b
+                       End Function
+        ' With credits the good number goes out at the dialog's date, in the gateway's format
+        ' whatever the culture.
+        Gateway.Control("account", "user", "shop", "credits", "5")
+        s = prepared("%")
+        Using d As New Dialogs
+            InCulture("de-DE", AddressOf s.SendMessagesBatch)
+            Assert.StartsWith("Send SMS: Messages sent: 1", d.Shown.Single)
+        End Using
+        Assert.Equal(Today.ToString("dd/MMM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00", Outbox.Single()("sendtime"))
+        Assert.Equal({2, 1, 1}, {s.Total, s.Sent, s.Failed})
+        ' A gateway lost once the batch has begun (here by a message that its loop's events take)
+        ' is reported in Results.
+        s = prepared("+%")
+        Using d As New Dialogs, post As New Control
+            post.CreateControl()
+            post.BeginInvoke(New Action(AddressOf Gateway.Dispose))
+            s.SendMessagesBatch()
+            Assert.Equal("Unable to send SMS: Connection error", d.Shown.Single)
+        End Using
+        Assert.Single(s.Results)
         Gateway.Dispose()
         s.SendMessagesBatch()
         Assert.Equal("Unable to connect to SMS service", s.Results.Cast(Of C_SMSResultMessage).Last.ErrMsg)
@@ -158,7 +202,7 @@ Public Class SmsTests
         Dim mm As New C_MyMobile
         Assert.Equal("Insufficient credits", mm.Send("+27825550104", "Hi", Now))
         Gateway.Control("account", "user", "shop", "credits", "3")
-        Assert.Equal("OK", mm.Send("+27825550104", New String("x"c, 150), New Date(2030, 1, 2, 14, 5, 0)))
+        InCulture("de-DE", Sub() Assert.Equal("OK", mm.Send("+27825550104", New String("x"c, 150), New Date(2030, 1, 2, 14, 5, 0))))
         Dim sent As DataRow = Outbox.Single
         Assert.Equal(New String("x"c, 140) & " www.smsapp.example", sent("data1"))
         Assert.Equal("02/Jan/2030 14:05", sent("sendtime"))
@@ -205,6 +249,22 @@ Public Class SmsTests
         End Using
         Assert.Contains(Outbox, Function(r) r("numto") = "+27825550105" AndAlso r("data1") = "Happy birthday Ann www.smsapp.example")
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM SentItems WHERE Recipient = @p0", name & ", Ann"))
+        ' Over New Year a January birthday goes out on its day in the new year.
+        NewContact(Unique("January"), "+27825550110", DOB:=New Date(1980, 1, 2))
+        Gateway.Control("account", "user", "shop", "credits", "1000")
+        Using d As New Dialogs
+            d.OnForm = Sub(f)
+                           If TypeOf f Is F_Wishes Then
+                               CType(f, F_Wishes).dtStart.Value = New Date(Today.Year, 12, 28)
+                               CType(f, F_Wishes).dtEnd.Value = New Date(Today.Year + 1, 1, 5)
+                               CType(f, F_Wishes).OK_Button.PerformClick()
+                           Else
+                               f.Close()
+                           End If
+                       End Sub
+            m.rbWishes.PerformClick()
+        End Using
+        Assert.Equal(New Date(Today.Year + 1, 1, 2, 8, 0, 0).ToString("dd/MMM/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture), Outbox.Single(Function(r) r("numto") = "+27825550110")("sendtime"))
     End Sub
 
     <Fact>
@@ -229,6 +289,10 @@ Public Class SmsTests
         m.rbViewTemplates.PerformClick()
         Assert.DoesNotContain(name, shown())
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM Templates WHERE Description = @p0", name))
+        ' The message bank's view leaves the template buttons off.
+        m.rgMessageBank.Enabled = True
+        m.rbMBView.PerformClick()
+        Assert.False(m.rbEditTemplate.Enabled)
     End Sub
 
     <Fact>
@@ -338,6 +402,15 @@ Public Class SmsTests
     End Sub
 
     <Fact>
+    Public Sub SendDateIsTheDateShownInTheCalendar()
+        Using d As New Dialogs, f As New F_GetDate
+            d.OnForm = Sub(x) CType(x, F_GetDate).OK_Button.PerformClick()
+            Assert.Equal(DialogResult.OK, f.ShowDialog())
+            Assert.Equal(Today, f.SendDate)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BalanceComesFromTheGateway()
         Gateway.Control("account", "user", "shop", "credits", "42")
         Dim m As F_Main = Main(Function(f) f.rtTools)
@@ -370,12 +443,15 @@ Public Class SmsTests
                                For Each due As C_RepeatingMessage In CType(f, F_Repeats).Repeats.Items
                                    due.Tag = due.MessageGUID = r.MessageGUID
                                Next
+                               ' A second click, queued while the loop pumps events, sends nothing more.
+                               f.BeginInvoke(New Action(AddressOf CType(f, F_Repeats).cmdSend.PerformClick))
                                CType(f, F_Repeats).cmdSend.PerformClick()
                            Else
                                LogIn(f)
                            End If
                        End Sub
-            Dim m As New F_Main
+            ' The program's own instance, which the sending code reports its progress on.
+            Dim m As F_Main = FendaLia.My.MyProject.Forms.F_Main
             m.Show()
             Application.DoEvents()
             Assert.StartsWith("Repeating messages: 1 of ", d.Shown.Single)
