@@ -87,17 +87,17 @@ Public Class F_DiaryEntry
             Diary.SetValue("CellNumber", txtNumber.Text)
             Diary.SetValue("Message", txtMessage.Text)
 
-            ' Only this transport queues the reminder now, timed for ReminderDate; otherwise Sent
-            ' is left unchanged.
-            If M_Settings.MySettings.SMSTransport = C_Messaging.SMSTransportEnum.MyMobile Then
+            ' Only this transport queues the reminder now, timed for ReminderDate, and only once:
+            ' a reminder already sent is not queued again. Otherwise Sent is left unchanged.
+            If M_Settings.MySettings.SMSTransport = C_Messaging.SMSTransportEnum.MyMobile AndAlso Not True.Equals(Diary.GetValue("Sent")) Then
                 Dim msg As New C_Message
                 msg.Body = Diary.GetValue("Message")
                 Dim reci As New C_Recipient(-1, Diary.GetValue("ApptWith"), Diary.GetValue("CellNumber"))
                 msg.Recipients.Add(reci)
                 msg.SendTime = Diary.GetValue("ReminderDate")
-                msg.Send(Nothing, True)
-                ' Set before Save so the sent flag is stored with the entry.
-                Diary.SetValue("Sent", 1)
+                ' Set before Save so the sent flag is stored with the entry, and only when the
+                ' message went out.
+                If msg.Send(Nothing, True) > 0 Then Diary.SetValue("Sent", 1)
             End If
         Else
             ' Clearing CellNumber is what LoadData reads back as "no reminder".

@@ -21,7 +21,7 @@ Public Class F_Reminders
             Me._Diary = New C_Data(MySettings.ConnectionString, MySettings.User, "Diary", "DiaryGUID")
             _sql = "SELECT DiaryGUID, Pick, ReminderDate as [Due on], ApptDate AS [Date], ApptWith AS [With], Subject FROM Diary"
             ' The range is inclusive, from midnight of Date1 to 23:59 of Date2.
-            Dim _tmpWhere As String = " WHERE Sent = 0 AND ReminderDate >= '" & Me.Date1.ToString("dd MMM yyyy") & " 00:00' AND ReminderDate <= '" & Me.Date2.ToString("dd MMM yyyy") & " 23:59'"
+            Dim _tmpWhere As String = " WHERE Sent = 0 AND ReminderDate >= '" & Me.Date1.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00' AND ReminderDate <= '" & Me.Date2.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture) & " 23:59'"
             _sql &= _tmpWhere & " ORDER BY ApptDate ASC"
             _ds = Me._Diary.Fetch(_sql)
 
@@ -61,8 +61,9 @@ Public Class F_Reminders
 
             Me.OK_Button.Enabled = RegInfo.isRegistered()
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(If(_ds Is Nothing, _Diary.LastError, ex.Message), "Reminders", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Close()
         End Try
     End Sub
 
@@ -90,10 +91,11 @@ Public Class F_Reminders
             _msg.Body = _row("Message")
             _recipient = New C_Recipient(-1, _row("ApptWith"), _row("CellNumber"))
             _msg.Recipients.Add(_recipient)
-            _msg.Send(Nothing, True)
-            _row("Sent") = 1
+            ' Only a message that went out is flagged as sent.
+            If _msg.Send(Nothing, True) > 0 Then _row("Sent") = 1
+            ' Saved after each send, so a later failure cannot leave a sent reminder unflagged.
+            _Diary.Update(_ds)
         Next
-        ' Sent flags reach the database only through this update after the loop.
         _Diary.Update(_ds)
     End Sub
 End Class

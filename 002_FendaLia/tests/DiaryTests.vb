@@ -284,6 +284,58 @@ Public Class DiaryTests
     End Sub
 
     <Fact>
+    Public Sub RemindersFormUnderAnotherCultureWithAFailingSendAndWithoutItsDatabase()
+        Dim due As Date = Today.AddDays(1).AddHours(8)
+        Dim id As String = Appointment("Due abroad", Today.AddDays(5), due)
+        ' A row with no "with" makes its send throw.
+        Sql("INSERT INTO Diary (DiaryGUID, Subject, ReminderDate, CellNumber, Message) VALUES (@p0, @p1, @p2, @p3, @p4)",
+            System.Guid.NewGuid.ToString, "Due from nobody", due, "+27821234568", "Hello")
+        Using g As New MyMobileStandIn("abroad", "pw"), d As New Dialogs
+            g.Control("account", "user", "abroad", "credits", "5")
+            Using f As New F_Reminders With {.Date1 = Now, .Date2 = Now.AddDays(2)}
+                SmsTests.InCulture("de-DE", AddressOf f.Show)
+                Assert.Empty(d.Shown)
+                Assert.Contains("Due abroad", Subjects(CType(f.Grid.DataSource, DataSet).Tables(0)))
+                For i As Integer = 0 To f.Grid.RowCount - 1
+                    If {"Due abroad", "Due from nobody"}.Contains(f.Grid(i, 5).ToString) Then f.Grid(i, 1) = True
+                Next
+                ' Sending them is for a registered copy; the job begins behind the check. The
+                ' reminder sent before the throw stays flagged as sent.
+                f.OK_Button.Enabled = True
+                Assert.ThrowsAny(Of InvalidCastException)(Sub() f.OK_Button.PerformClick())
+            End Using
+            Assert.Equal("Remember Due abroad", g.State().Tables("outbox").Rows.Cast(Of DataRow).Single()("data1").ToString.Replace(" www.smsapp.example", ""))
+            Assert.True(CBool(Sql("SELECT Sent FROM Diary WHERE DiaryGUID = @p0", id).Rows(0)(0)))
+            ' One that the gateway refuses stays due.
+            Sql("DELETE FROM Diary WHERE Subject = @p0", "Due from nobody")
+            Dim refused As String = Appointment("Due but refused", Today.AddDays(5), due)
+            g.Control("account", "user", "abroad", "credits", "0")
+            Using f As New F_Reminders With {.Date1 = Now, .Date2 = Now.AddDays(2)}
+                f.Show()
+                For i As Integer = 0 To f.Grid.RowCount - 1
+                    If f.Grid(i, 5).ToString = "Due but refused" Then f.Grid(i, 1) = True
+                Next
+                f.OK_Button.Enabled = True
+                f.OK_Button.PerformClick()
+            End Using
+            Assert.False(CBool(Sql("SELECT Sent FROM Diary WHERE DiaryGUID = @p0", refused).Rows(0)(0)))
+            ' Without its database the form says why and closes.
+            Dim cs As String = M_Settings.MySettings.ConnectionString
+            M_Settings.MySettings.ConnectionString = Db.ConnectionString("Nowhere")
+            Try
+                Using f As New F_Reminders With {.Date1 = Now, .Date2 = Now.AddDays(2)}
+                    f.Show()
+                    Assert.StartsWith("Reminders: ", d.Shown.Single)
+                    Assert.False(f.Visible)
+                End Using
+            Finally
+                M_Settings.MySettings.ConnectionString = cs
+            End Try
+        End Using
+        Sql("DELETE FROM Diary WHERE Subject = @p0 OR Subject = @p1", "Due from nobody", "Due but refused")
+    End Sub
+
+    <Fact>
     Public Sub ReminderOnAnAppointmentWithATemplate()
         Sql("INSERT INTO Templates (Description, Message) VALUES (@p0, @p1)", "Diary template", "See you soon")
         Dim transport As C_Messaging.SMSTransportEnum = M_Settings.MySettings.SMSTransport
@@ -328,7 +380,6 @@ Public Class DiaryTests
     Public Sub ReminderIsQueuedAtTheGatewayForItsTime()
         Dim at As Date = Today.AddDays(7).AddHours(9)
         Using g As New MyMobileStandIn("diary", "pw")
-            g.Control("account", "user", "diary", "credits", "5")
             Using d As New Dialogs
                 Dim m As F_Main = OpenMain(d)
                 m.rtDiary.Selected = True
@@ -342,6 +393,21 @@ Public Class DiaryTests
                                Enter(f, "Queued reminder", "Mr Queue")
                            End Sub
                 m.rbAddDiary.PerformClick()
+                ' Refused for want of credits, it is not flagged as sent; saved again with credits
+                ' it goes out, and saved once more, with new notes only, it is not queued again.
+                Assert.False(CBool(Sql("SELECT Sent FROM Diary WHERE Subject = @p0", "Queued reminder").Rows(0)(0)))
+                g.Control("account", "user", "diary", "credits", "5")
+                d.OnForm = Sub(f)
+                               Dim e As F_DiaryEntry = TryCast(f, F_DiaryEntry)
+                               If e Is Nothing Then f.Close() : Return
+                               e.txtNotes.Text = "Bring the forms"
+                               e.OK_Button.PerformClick()
+                           End Sub
+                For n As Integer = 1 To 2
+                    SelectInSchedule(m, Sql("SELECT DiaryGUID FROM Diary WHERE Subject = @p0", "Queued reminder").Rows(0)(0).ToString)
+                    m.rbEditDiary.PerformClick()
+                Next
+                Assert.Equal("Bring the forms", Sql("SELECT Notes FROM Diary WHERE Subject = @p0", "Queued reminder").Rows(0)(0))
                 CloseMain(d, m)
             End Using
             Dim sent As DataRow = g.State().Tables("outbox").Rows.Cast(Of DataRow).Single(Function(r) r("data1").ToString.StartsWith("Queued for you"))
