@@ -44,21 +44,21 @@ Public Class StartTests
             Assert.True(clerk.Save())
             Dim u As New C_User
             Assert.True(u.Login("clerk", "pw"))
-        Assert.True(u(C_User.PrivilegeEnum.Send))
-        Assert.False(u(C_User.PrivilegeEnum.Tools))
-        Assert.False(New C_User().Login("clerk", "PW"))
-        ' A user saved without a password gets no known one.
-        Dim nopw As New C_User
-        nopw.LoginName = "nopw"
-        nopw.Grant(C_User.PrivilegeEnum.Login)
-        Assert.True(nopw.Save())
-        Assert.False(New C_User().Login("nopw", "master"))
-        ' Only a stored user is deleted: not a new one, nor one whose login failed.
-        Assert.False(New C_User().Delete())
-        Dim wrong As New C_User
-        Assert.False(wrong.Login("clerk", "PW"))
-        Assert.False(wrong.Delete())
-        Assert.True(u.Login("clerk", "pw"))
+            Assert.True(u(C_User.PrivilegeEnum.Send))
+            Assert.False(u(C_User.PrivilegeEnum.Tools))
+            Assert.False(New C_User().Login("clerk", "PW"))
+            ' A user saved without a password gets no known one.
+            Dim nopw As New C_User
+            nopw.LoginName = "nopw"
+            nopw.Grant(C_User.PrivilegeEnum.Login)
+            Assert.True(nopw.Save())
+            Assert.False(New C_User().Login("nopw", "master"))
+            ' Only a stored user is deleted: not a new one, nor one whose login failed.
+            Assert.False(New C_User().Delete())
+            Dim wrong As New C_User
+            Assert.False(wrong.Login("clerk", "PW"))
+            Assert.False(wrong.Delete())
+            Assert.True(u.Login("clerk", "pw"))
         End Using
     End Sub
 
