@@ -148,7 +148,7 @@ Partial Public Class F_Main
                 Else
 
                     Sql = "SELECT DiaryGUID, ApptDate AS [Date], ApptWith AS [With], Subject FROM Diary " & _
-                          " WHERE ApptDate >= '" & Format(_DateFilter, "dd MMM yyyy") & "' AND ApptDate <= '" & Format(_DateFilter.AddDays(1), "dd MMM yyyy") & "' ORDER BY ApptDate ASC"
+                          " WHERE ApptDate >= '" & _DateFilter.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture) & "' AND ApptDate <= '" & _DateFilter.AddDays(1).ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture) & "' ORDER BY ApptDate ASC"
 
 
                 End If

@@ -102,8 +102,9 @@ Public Class DiaryTests
             Assert.Equal("Appointments", m.Grid.Caption)
             Assert.Contains("View next morning", Subjects(CType(m.Grid.DataSource, DataSet).Tables(0)))
 
-            ' Picking a day moves the schedule there and lists that day's appointments only.
-            Raise(m.calDiary, "OnDateSelected", New DateRangeEventArgs(day, day))
+            ' Picking a day moves the schedule there and lists that day's appointments only,
+            ' whatever the culture's month names.
+            SmsTests.InCulture("fr-FR", Sub() Raise(m.calDiary, "OnDateSelected", New DateRangeEventArgs(day, day)))
             Assert.Equal(day, m.Schedule.CurrentDate)
             Dim listed As List(Of String) = Subjects(CType(m.Grid.DataSource, DataSet).Tables(0))
             Assert.Contains("View on the day", listed)
