@@ -17,13 +17,14 @@ Public Class C_DBUpdate
             cmd.Connection = oCon
             oCon.Open()
 
-            Do While sr.EndOfStream = False
+            ' The end of the file ends the last batch as a GO line does.
+            Do While sr.EndOfStream = False OrElse scriptSB.ToString.Trim <> ""
                 ' Keeps the form responsive while a long script runs.
                 Application.DoEvents()
 
                 ' Tabs become spaces and the line is trimmed, so a "GO" surrounded by whitespace
                 ' is still recognised.
-                Dim line As String = sr.ReadLine.ToString
+                Dim line As String = If(sr.EndOfStream, "GO", sr.ReadLine.ToString)
                 line = line.Replace(ControlChars.Tab, " ")
                 line = line.Trim
 
@@ -53,15 +54,6 @@ Public Class C_DBUpdate
 
                 End If
             Loop
-
-            ' The last batch needs no GO after it.
-            If scriptSB.ToString.Trim <> "" Then
-                cmd.CommandText = scriptSB.ToString
-                Try
-                    cmd.ExecuteNonQuery()
-                Catch
-                End Try
-            End If
 
             Update = True
 
