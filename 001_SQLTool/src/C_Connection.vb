@@ -218,13 +218,13 @@ Public Class C_Connection
                 While Not sread.EndOfStream OrElse SQL.ToString.Trim <> String.Empty
                     ' Lets the window repaint between lines while a long script runs.
                     Application.DoEvents()
-                    Dim line As String = If(sread.EndOfStream, "GO", sread.ReadLine().ToString)
+                    Dim line As String = If(sread.EndOfStream, "GO", sread.ReadLine())
                     line = line.Replace(vbTab, " ")
                     line = line.Trim
                     ' Besides the end of the file, a batch ends only at a line that is exactly GO,
                     ' in any case, after tabs become spaces and the line is trimmed. A line such as
                     ' "GO 5" is added to the SQL instead.
-                    If line.ToString.ToUpper = "GO" Then
+                    If line.ToUpper = "GO" Then
                         Application.DoEvents()
                         cmd.CommandText = SQL.ToString
                         Try

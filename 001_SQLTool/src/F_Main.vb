@@ -123,7 +123,7 @@ Public Class F_Main
             CommandState(False, M_Common.Connection.isConnected)
         Else
             Dim CurDatabase As C_Database
-            Dim mnuTreeName As TreeNode
+            Dim NewNode As TreeNode
 
 
             tvDB.Nodes.Clear()
@@ -131,8 +131,8 @@ Public Class F_Main
             For Each CurDatabase In M_Common.Connection.Databases
                 ' The database name serves as both node key and text. Tag holds the C_Database
                 ' that selection and the tree menu read back.
-                mnuTreeName = tvDB.Nodes.Add(CurDatabase.DatabaseName, CurDatabase.DatabaseName)
-                mnuTreeName.Tag = CurDatabase
+                NewNode = tvDB.Nodes.Add(CurDatabase.DatabaseName, CurDatabase.DatabaseName)
+                NewNode.Tag = CurDatabase
             Next
             CommandState(tvDB.SelectedNode IsNot Nothing, M_Common.Connection.isConnected)
         End If
@@ -196,24 +196,24 @@ Public Class F_Main
 
         If sender Is mnuTreeTables Then
             Dim CurObject As C_Table
-            Dim mnuTreeName As TreeNode
+            Dim NewNode As TreeNode
 
             ' Clearing first means only one kind of child is listed at a time. Showing views
             ' replaces any tables under the database, and the other way round.
             CurNode.Nodes.Clear()
             For Each CurObject In CType(CurNode.Tag, C_Database).Tables
-                mnuTreeName = CurNode.Nodes.Add(CurObject.TableName, CurObject.TableName)
-                mnuTreeName.Tag = CurObject
+                NewNode = CurNode.Nodes.Add(CurObject.TableName, CurObject.TableName)
+                NewNode.Tag = CurObject
             Next
             CurNode.Expand()
         ElseIf sender Is mnuTreeViews Then
             Dim CurObject As C_View
-            Dim mnuTreeName As TreeNode
+            Dim NewNode As TreeNode
 
             CurNode.Nodes.Clear()
             For Each CurObject In CType(CurNode.Tag, C_Database).Views
-                mnuTreeName = CurNode.Nodes.Add(CurObject.ViewName, CurObject.ViewName)
-                mnuTreeName.Tag = CurObject
+                NewNode = CurNode.Nodes.Add(CurObject.ViewName, CurObject.ViewName)
+                NewNode.Tag = CurObject
             Next
             CurNode.Expand()
         End If
