@@ -18,7 +18,6 @@ Public Class DBEngine
                                                  ByVal Username As String, ByVal Password As String) As String
         ' Assemble connection string to server and database
         Try
-            Dim ConnStr As String = String.Empty
             ' Database defaults to Master when Nothing is passed, so GetDatabases can connect
             ' before a database is chosen. The builder quotes a value that holds ";" or spaces,
             ' and the extract functions below read the values back through it.
@@ -29,8 +28,7 @@ Public Class DBEngine
             Builder.Password = Password
             Builder.IntegratedSecurity = False
             Builder.PersistSecurityInfo = False
-            ConnStr = Builder.ConnectionString
-            Return ConnStr
+            Return Builder.ConnectionString
         Catch ex As Exception
             Return String.Empty
         End Try
@@ -38,10 +36,8 @@ Public Class DBEngine
 
     Public Shared Function Server() As String
         ' Extract Server from connection string
-        Dim sRes As String = String.Empty
         ' The builder reads Server or any of its synonyms, such as Data Source.
-        sRes = New SqlConnectionStringBuilder(ConnectionString).DataSource
-        Return sRes
+        Return New SqlConnectionStringBuilder(ConnectionString).DataSource
     End Function
 
     ''' <summary>
@@ -49,9 +45,7 @@ Public Class DBEngine
     ''' </summary>
     Public Shared Function Username() As String
         ' Extract user from connection string
-        Dim sRes As String = String.Empty
-        sRes = New SqlConnectionStringBuilder(ConnectionString).UserID
-        Return sRes
+        Return New SqlConnectionStringBuilder(ConnectionString).UserID
     End Function
 
     ''' <summary>
@@ -59,9 +53,7 @@ Public Class DBEngine
     ''' </summary>
     Public Shared Function Password() As String
         ' Extract password from connection string
-        Dim sRes As String = String.Empty
-        sRes = New SqlConnectionStringBuilder(ConnectionString).Password
-        Return sRes
+        Return New SqlConnectionStringBuilder(ConnectionString).Password
     End Function
 
     Public Shared Function DatabaseName() As String
@@ -168,31 +160,31 @@ Public Class DBEngine
             ' The old file is removed before the new one is written. If the write below fails, no
             ' settings file remains.
             File.Delete(SettingsFile)
-            Dim oDS As New XmlDocument
-            With oDS
+            Dim oDoc As New XmlDocument
+            With oDoc
 
-                Dim [oN] As XmlElement = .CreateElement("DBEngine")
+                Dim oRoot As XmlElement = .CreateElement("DBEngine")
                 ' A new document has no DocumentElement, so InsertAfter with a Nothing reference
                 ' inserts the element first, making it the root.
-                oDS.InsertAfter([oN], oDS.DocumentElement)
+                oDoc.InsertAfter(oRoot, oDoc.DocumentElement)
 
                 Dim oE As XmlElement = .CreateElement("Server")
                 ' The values are read back from ConnectionString, so Save stores only what Load or
                 ' BuildConnectionString last assigned.
                 oE.InnerText = DBEngine.Server
-                [oN].AppendChild(oE)
+                oRoot.AppendChild(oE)
 
                 oE = .CreateElement("Username")
                 oE.InnerText = DBEngine.Username
-                [oN].AppendChild(oE)
+                oRoot.AppendChild(oE)
 
                 oE = .CreateElement("Password")
                 oE.InnerText = DBEngine.Password
-                [oN].AppendChild(oE)
+                oRoot.AppendChild(oE)
 
                 oE = .CreateElement("Database")
                 oE.InnerText = DBEngine.DatabaseName
-                [oN].AppendChild(oE)
+                oRoot.AppendChild(oE)
 
                 .Save(SettingsFile)
             End With

@@ -102,15 +102,15 @@ Public Class queryItem
                     dtDate2.Visible = False
                     cboPickList.Visible = False
                 Case E_DataTypes.TypeNumeric
-                    ci = New C_ConditionItem("" & " = |", "is equal to")
+                    ci = New C_ConditionItem(" = |", "is equal to")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem("" & " <> |", "is not equal to")
+                    ci = New C_ConditionItem(" <> |", "is not equal to")
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" BETWEEN '|' AND '~'", "is between")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem("" & " > |", "is more than")
+                    ci = New C_ConditionItem(" > |", "is more than")
                     cboCondition.Items.Add(ci)
-                    ci = New C_ConditionItem("" & " < |", "is less than")
+                    ci = New C_ConditionItem(" < |", "is less than")
                     cboCondition.Items.Add(ci)
                     ci = New C_ConditionItem(" IS NULL", "is blank")
                     cboCondition.Items.Add(ci)
