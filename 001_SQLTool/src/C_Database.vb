@@ -24,7 +24,7 @@ Public Class C_Database
             ds = M_Common.Connection.Fetch("EXEC sp_helpDB [" & Replace(_DatabaseName, "]", "]]") & "]")
             ' On this path _Tables and _Views stay empty.
             If ds Is Nothing Then
-                _Size = CStr(0)
+                _Size = "0"
                 _DataFileName = String.Empty
                 _LogFileName = String.Empty
                 _Status = "ERROR"
@@ -69,10 +69,9 @@ Public Class C_Database
         Catch ex As Exception
             ' Values already read are replaced, but any tables and views already added stay in the
             ' collections.
-            _Size = CStr(0)
+            _Size = "0"
             _DataFileName = String.Empty
             _LogFileName = String.Empty
-            _Size = CStr(0)
             _Status = "ERROR"
         End Try
     End Sub
