@@ -109,8 +109,7 @@ Module Program
             Case "Reply_STR_STR"
                 text = If(account Is Nothing, Failed("Invalid username or password"), Replies(account, XElement.Parse(arg("XMLString").Value)))
             Case "Send_STR_STR"
-                Dim ds As DataSet = Send(account, XElement.Parse(arg("XMLString").Value))
-                text = ds.GetXml()
+                text = Send(account, XElement.Parse(arg("XMLString").Value)).GetXml()
             Case "Send_DS_DS"
                 Dim ds As DataSet = Send(account, arg("XMLData"))
                 Return Envelope(method, Sub(w)
