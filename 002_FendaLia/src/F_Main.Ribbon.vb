@@ -227,7 +227,7 @@ Partial Public Class F_Main
         End If
         F = Nothing
     End Sub
-    Private Sub rgDeleteTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbDeleteTemplate.Click
+    Private Sub rbDeleteTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbDeleteTemplate.Click
         If MessageBox.Show("Confirm delete", "Delete template", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Grid.Delete(Grid.Row)
             _Templates.Update(_ds)
