@@ -24,13 +24,13 @@ Public Class C_DBUpdate
 
                 ' Tabs become spaces and the line is trimmed, so a "GO" surrounded by whitespace
                 ' is still recognised.
-                Dim line As String = If(sr.EndOfStream, "GO", sr.ReadLine.ToString)
+                Dim line As String = If(sr.EndOfStream, "GO", sr.ReadLine)
                 line = line.Replace(ControlChars.Tab, " ")
                 line = line.Trim
 
                 ' GO is the batch separator used by SQL Server scripts. It is not T-SQL, so each
                 ' batch is sent as its own command.
-                If line.ToString.ToUpper = "GO" Then
+                If line.ToUpper = "GO" Then
                     Application.DoEvents()
 
                     cmd.CommandText = scriptSB.ToString

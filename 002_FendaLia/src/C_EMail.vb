@@ -29,7 +29,7 @@ Public Class C_EMail
             If oHTML.body.outerText = String.Empty Then
                 eMessage.Body = "Unable to display message content"
             Else
-                eMessage.Body = oHTML.body.outerText.ToString
+                eMessage.Body = oHTML.body.outerText
             End If
 
             Dim htmlView As AlternateView = AlternateView.CreateAlternateViewFromString(oHTML.body.outerHTML.Trim, Nothing, "text/html")

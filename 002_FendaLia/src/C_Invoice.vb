@@ -13,7 +13,7 @@ Public Class C_Invoice
         Set(value As String)
             Me.TransactionGUID = value
             ' Setting the GUID replaces Items with the collection for that GUID.
-            Items = New C_InvoiceItems(TransactionGUID.ToString)
+            Items = New C_InvoiceItems(TransactionGUID)
         End Set
     End Property
 
@@ -24,12 +24,12 @@ Public Class C_Invoice
         _data.Exec("Update InvoiceNumbers SET InvoiceNo = " & Invoiceno, False)
         DocNo = M_Utility.FormatInvoiceNumber(Invoiceno, M_Settings.MySettings.InvoiceFormat, M_Settings.MySettings.InvoicePadding)
         'Instantiate items collection
-        Items = New C_InvoiceItems(TransactionGUID.ToString)
+        Items = New C_InvoiceItems(TransactionGUID)
     End Sub
 
     Public Sub New(ByVal InvoiceGUID As String)
         MyBase.new(InvoiceGUID)
-        Items = New C_InvoiceItems(InvoiceGUID.ToString)
+        Items = New C_InvoiceItems(InvoiceGUID)
     End Sub
 
     ''' <summary>

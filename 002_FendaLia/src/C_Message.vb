@@ -142,7 +142,7 @@ Public Class C_Message
 
                 Dim oEMail As New C_EMail
 
-                Dim sStatus As String = oEMail.SendMessage(oRecipient.Address, Subject, CType(evHtm, IHTMLDocument2), Attachments, images)
+                Dim sStatus As String = oEMail.SendMessage(oRecipient.Address, Subject, evHtm, Attachments, images)
 
                 If sStatus = "OK" Then
                     Dim dr As DataRow

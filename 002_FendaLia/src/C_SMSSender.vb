@@ -252,11 +252,11 @@ Public Class C_SMSSender
                 Try
                     ' The collection is keyed by ContactGUID. A second row for the same contact
                     ' throws on Add and is logged, so each contact gets at most one message.
-                    Messages.Add(oMessage, oMessage.ContactGUID.ToString)
+                    Messages.Add(oMessage, oMessage.ContactGUID)
                 Catch ex As Exception
                     Dim r As New C_SMSResultMessage
                     r.CellNumber = oMessage.Recipient
-                    r.Message = ex.Message & "- " & oMessage.ContactGUID.ToString
+                    r.Message = ex.Message & "- " & oMessage.ContactGUID
                     r.ErrMsg = ex.Message
                     _Results.Add(r)
                     Continue For
