@@ -59,24 +59,22 @@ Public Class C_Messaging
             Dim sSQL As String = "SELECT * FROM SMSInbox WHERE 1=0"
             Dim ds As DataSet = da.Fetch(sSQL)
 
-            Dim oM As Message
             Dim m As Message
             Dim dr As DataRow
             For Each m In oMes
-                oM = m
                 dr = ds.Tables(0).NewRow
-                dr.Item("Number") = oM.Number
-                dr.Item("Message") = oM.Message
-                dr.Item("smsDate") = oM.MessageDate
+                dr.Item("Number") = m.Number
+                dr.Item("Message") = m.Message
+                dr.Item("smsDate") = m.MessageDate
                 ds.Tables(0).Rows.Add(dr)
 
                 Try
                     ' Only a reply that is exactly STOP, in any case and with no spaces, opts the
                     ' contact out.
-                    If oM.Message.ToUpper = "STOP" Then
+                    If m.Message.ToUpper = "STOP" Then
                         Dim oCo As New C_Contact
                         ' Contacts are matched on the gateway number with a leading "+".
-                        If oCo.FindByMobileNumber("+" & oM.Number) Then
+                        If oCo.FindByMobileNumber("+" & m.Number) Then
                             oCo.SetValue("sendSMS", 0)
                             oCo.Save()
                         End If

@@ -125,8 +125,7 @@ Public Class C_SMSSender
 
         Dim textEditor As String = "Notepad.exe"
         Dim arguments As String = """" + textFile + """"
-        Dim pid As Process
-        pid = Process.Start(textEditor, arguments)
+        Process.Start(textEditor, arguments)
     End Sub
 
     ''' <summary>

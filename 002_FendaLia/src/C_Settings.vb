@@ -228,7 +228,6 @@ Public Class C_Settings
         Dim ds As New DataSet
         Dim dt As DataTable
         Dim dr As DataRow
-        Dim I As Integer
 
         Try
             ds.ReadXml(xmlFile)
@@ -239,7 +238,6 @@ Public Class C_Settings
             ' shown. A setting added here therefore fails on any file saved before that setting
             ' existed.
             dr = dt.Rows(0)
-            I = 0
             ' This assigns the backing field directly, so the text stays in its stored, encrypted
             ' form.
             _ConnectionString = dr("ConnectionString")
