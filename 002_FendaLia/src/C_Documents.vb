@@ -47,8 +47,8 @@ Public Class C_Documents
         _data.Update(_ds)
 
         'Save any changes to existing documents
-        For Each group As C_Document In _Items
-            group.Save()
+        For Each doc As C_Document In _Items
+            doc.Save()
         Next
 
 

@@ -15,9 +15,9 @@ Public Class C_EMail
             eMessage.Priority = MailPriority.Normal
 
             'Attachments
-            For Each fOK As String In Attachments
-                If fOK <> "" Then
-                    Dim eAttachment As New Attachment(fOK)
+            For Each fileName As String In Attachments
+                If fileName <> "" Then
+                    Dim eAttachment As New Attachment(fileName)
                     eMessage.Attachments.Add(eAttachment)
                 End If
             Next

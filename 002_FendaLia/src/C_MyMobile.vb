@@ -87,7 +87,7 @@ Public Class C_MyMobile
         arrXML.Append("</settings>")
         arrXML.Append("</reply>")
 
-        Dim X1 As String = ""
+        Dim sResult As String = ""
         Dim sSMSapi As New MyMobileAPI_FIX
 
         If M_Settings.MySettings.ProxyURL <> String.Empty Then
@@ -96,14 +96,14 @@ Public Class C_MyMobile
             sSMSApi.Proxy = oPR
         End If
 
-        X1 = sSMSApi.Reply_STR_STR( _
+        sResult = sSMSApi.Reply_STR_STR( _
             M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword, _
             arrXML.ToString)
         sSMSApi = Nothing
 
-        If (GetResult(X1) = "True") Then
+        If (GetResult(sResult) = "True") Then
             Dim objXMLReader As XmlNodeReader
-            objXMLReader = New XmlNodeReader(ToXMLDoc(X1))
+            objXMLReader = New XmlNodeReader(ToXMLDoc(sResult))
 
             oMes = New C_Messaging.Message
 
@@ -159,7 +159,7 @@ Public Class C_MyMobile
     ''' </summary>
     Function GetSMSCredits() As Decimal
         Dim iCredits As Decimal
-        Dim X1 As String
+        Dim sResult As String
         Dim sSMSapi As MyMobileAPI_FIX
 
         Try
@@ -170,15 +170,15 @@ Public Class C_MyMobile
                 sSMSApi.Proxy = oPR
             End If
 
-            X1 = sSMSapi.Credits_STR( _
+            sResult = sSMSapi.Credits_STR( _
                 M_Settings.MySettings.MyMobileUser, M_Settings.MySettings.MyMobilePassword)
             sSMSApi = Nothing
 
-            If (GetResult(X1) = "True") Then
-                iCredits = GetCredits(X1)
+            If (GetResult(sResult) = "True") Then
+                iCredits = GetCredits(sResult)
                 Return iCredits
             Else
-                Return GetError(X1)
+                Return GetError(sResult)
             End If
 
         Catch ex As Exception
