@@ -44,7 +44,7 @@ Public Class C_Messaging
     ''' Only the MyMobile transport fetches replies; any other transport returns Nothing and stores
     ''' nothing.
     ''' </summary>
-    Function GetSMSINbox() As Collection
+    Function GetSMSInbox() As Collection
         Dim oMes As Collection = Nothing
 
         Select Case _Transport

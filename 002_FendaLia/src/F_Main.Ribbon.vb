@@ -172,7 +172,7 @@ Partial Public Class F_Main
         Dim SMS As New C_Messaging
         Me.Cursor = Cursors.WaitCursor
         ' The inbox is fetched before LoadData, so the grid reflects whatever this call retrieved.
-        SMS.GetSMSINbox()
+        SMS.GetSMSInbox()
         Me.Cursor = Cursors.Default
         LoadData("SMSInbox")
         SMS = Nothing
