@@ -6,14 +6,14 @@ Public Class F_Document
     ''' <summary>
     ''' Document must be set before the form is shown; its title and path fill the fields here.
     ''' </summary>
-    Private Sub F_Item_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub F_Document_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtDescription.Text = Document.Description
         lblPath.Text = Document.Path
 
     End Sub
 
-    Private Sub cmdProdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
+    Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
 
         Using Dg As New OpenFileDialog
             With Dg

@@ -104,15 +104,15 @@ Public Class F_Interaction
 #Region "Documents"
     Private Sub cmdDocAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDocAdd.Click
         Dim frmD As F_Document
-        Dim dtm As C_Document
+        Dim doc As C_Document
         frmD = New F_Document
-        dtm = New C_Document
-        dtm.InteractionGUID = Interaction.InteractionGUID
-        dtm.ContactGUID = Interaction.ContactGUID.ToString
+        doc = New C_Document
+        doc.InteractionGUID = Interaction.InteractionGUID
+        doc.ContactGUID = Interaction.ContactGUID.ToString
 
-        frmD.Document = dtm
+        frmD.Document = doc
         If frmD.ShowDialog() = DialogResult.OK Then
-            Interaction.Documents.Items.Add(dtm, dtm.DocumentGUID)
+            Interaction.Documents.Items.Add(doc, doc.DocumentGUID)
             LoadDocuments()
         End If
         frmD.Dispose()

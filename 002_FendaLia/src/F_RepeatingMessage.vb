@@ -5,7 +5,7 @@
 Public Class F_RepeatingMessage
     Public Message As C_RepeatingMessage
 
-    Private Sub F_Template_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub F_RepeatingMessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.numPeriod.Value = Message.Period
         Me.dtStart.Value = Message.NextDate
         Me.txtDescription.Text = Message.Subject
