@@ -29,7 +29,7 @@ Partial Class F_Document
         Me.OK_Button = New System.Windows.Forms.Button
         Me.Cancel_Button = New System.Windows.Forms.Button
         Me.txtDescription = New System.Windows.Forms.TextBox
-        Me.txtView = New System.Windows.Forms.Button
+        Me.cmdView = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'cmdBrowse
@@ -100,14 +100,14 @@ Partial Class F_Document
         Me.txtDescription.Size = New System.Drawing.Size(379, 20)
         Me.txtDescription.TabIndex = 21
         '
-        'txtView
+        'cmdView
         '
-        Me.txtView.Location = New System.Drawing.Point(169, 64)
-        Me.txtView.Name = "txtView"
-        Me.txtView.Size = New System.Drawing.Size(85, 28)
-        Me.txtView.TabIndex = 22
-        Me.txtView.Text = "View"
-        Me.txtView.UseVisualStyleBackColor = True
+        Me.cmdView.Location = New System.Drawing.Point(169, 64)
+        Me.cmdView.Name = "cmdView"
+        Me.cmdView.Size = New System.Drawing.Size(85, 28)
+        Me.cmdView.TabIndex = 22
+        Me.cmdView.Text = "View"
+        Me.cmdView.UseVisualStyleBackColor = True
         '
         'F_Document
         '
@@ -115,7 +115,7 @@ Partial Class F_Document
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(164, Byte), Integer), CType(CType(195, Byte), Integer), CType(CType(235, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(575, 105)
-        Me.Controls.Add(Me.txtView)
+        Me.Controls.Add(Me.cmdView)
         Me.Controls.Add(Me.txtDescription)
         Me.Controls.Add(Me.cmdBrowse)
         Me.Controls.Add(Me.Label4)
@@ -137,6 +137,6 @@ Partial Class F_Document
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents txtDescription As System.Windows.Forms.TextBox
-    Friend WithEvents txtView As System.Windows.Forms.Button
+    Friend WithEvents cmdView As System.Windows.Forms.Button
 
 End Class
