@@ -72,7 +72,7 @@ Public Class F_EMail
          Dim attach As String
 
          For Each attach In lbAttachments.Items
-            msg.Attachments.Add(attach.ToString)
+            msg.Attachments.Add(attach)
          Next
 
          ' Send is text merges..

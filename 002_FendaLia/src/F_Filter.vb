@@ -117,10 +117,10 @@ Public Class F_Filter
         ' Combo1 gets no leading operator, so it must be the first group in the block. Example
         ' with OR: " AND ((ContactGUID IN ...) OR (ContactGUID IN ...))".
         sb.Append(BuildWhereActivities(Combo1.Text, ""))
-        sb.Append(BuildWhereActivities(Combo2.Text, lOperator.ToString))
-        sb.Append(BuildWhereActivities(Combo3.Text, lOperator.ToString))
-        sb.Append(BuildWhereActivities(Combo4.Text, lOperator.ToString))
-        sb.Append(BuildWhereActivities(Combo5.Text, lOperator.ToString))
+        sb.Append(BuildWhereActivities(Combo2.Text, lOperator))
+        sb.Append(BuildWhereActivities(Combo3.Text, lOperator))
+        sb.Append(BuildWhereActivities(Combo4.Text, lOperator))
+        sb.Append(BuildWhereActivities(Combo5.Text, lOperator))
 
         ' If no group combo had text, sb still equals the prefix plus "(" and the group block is
         ' left out.

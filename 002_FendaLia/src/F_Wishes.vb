@@ -26,7 +26,7 @@ Public Class F_Wishes
         ' "0 = 1" matches no rows but still returns the column schema, so the merge list gets
         ' every column, including the user-field aliases.
         Dim sql As String = sqlMain.ToString & " 0 = 1"
-        _ds = _dc.Fetch(sql.ToString)
+        _ds = _dc.Fetch(sql)
         _dt = _ds.Tables(0)
         Me.cboMerge.Items.Clear()
         For Each col As DataColumn In _dt.Columns
@@ -73,7 +73,7 @@ Public Class F_Wishes
         Dim nNumSent As Integer
         Try
             Dim sql As String = sqlMain.ToString & " dbo.Birthday(DOB, " & SQLDate(CType(Me.dtStart.Value, Date), False) & ", " & SQLDate(CType(Me.dtEnd.Value, Date), False) & ") = 1"
-            _ds = _dc.Fetch(sql.ToString)
+            _ds = _dc.Fetch(sql)
             _dt = _ds.Tables(0)
             If _dt.Rows.Count = 0 Then
                 MessageBox.Show("No messages to send", "Send message", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -143,7 +143,7 @@ Public Class F_Wishes
     Private Sub CountRecs()
         Try
             Dim sql As String = sqlMain.ToString & " dbo.Birthday(DOB, " & SQLDate(CType(Me.dtStart.Value, Date), False) & ", " & SQLDate(CType(Me.dtEnd.Value, Date), False) & ") = 1"
-            Dim ds As DataSet = _dc.Fetch(sql.ToString)
+            Dim ds As DataSet = _dc.Fetch(sql)
             Me.lblRecordCount.Text = String.Format("{0} messages will be sent", ds.Tables(0).Rows.Count)
         Catch ex As Exception
             ' Any failure of the count query, such as an unset date, shows zero.
