@@ -324,23 +324,19 @@ Public Class F_Interaction
         Errors.Clear()
 
         If Me.txtContact.Text = String.Empty Then
-            Dim ep1 As ErrorProvider = Errors
-            ep1.SetError(Me.txtContact, "Required")
+            Errors.SetError(Me.txtContact, "Required")
             valid = False
         End If
         If cboAgent.SelectedIndex = -1 Then
-            Dim ep2 As ErrorProvider = Errors
-            ep2.SetError(Me.cboAgent, "Required")
+            Errors.SetError(Me.cboAgent, "Required")
             valid = False
         End If
         If Me.cboType.SelectedIndex = -1 Then
-            Dim ep3 As ErrorProvider = Errors
-            ep3.SetError(Me.cboType, "Required")
+            Errors.SetError(Me.cboType, "Required")
             valid = False
         End If
         If Me.txtDetail.Text = String.Empty Then
-            Dim ep4 As ErrorProvider = Errors
-            ep4.SetError(Me.txtDetail, "Required")
+            Errors.SetError(Me.txtDetail, "Required")
             valid = False
         End If
 

@@ -34,10 +34,9 @@ Public Class F_Users
         tgUsers.Splits(0).DisplayColumns(0).Visible = False
 
         tgUsers.ExtendRightColumn = True
-        Dim Empty As New EventArgs
         ' Called directly so the edit fields show the current row after every load, not only after
         ' the selection moves.
-        tgUsers_RowColChange(Me, Empty)
+        tgUsers_RowColChange(Me, New EventArgs)
     End Sub
 
 
