@@ -81,16 +81,16 @@ Public Class F_Codes
             DA.Exec("DELETE FROM Codes WHERE CodeGUID = '" & CodeGUID & "'", False)
             'Delete any assosiations
             Select Case cboCats.SelectedIndex
-                Case 2 'Title
+                Case M_Common.CategoryEnum.Title
                     SQL = "UPDATE CONTACTS SET Title = NULL WHERE Title = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
-                Case 0 'Language
+                Case M_Common.CategoryEnum.Language
                     SQL = "UPDATE CONTACTS SET Language = NULL WHERE Language = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
-                Case 1 'Marital status
+                Case M_Common.CategoryEnum.MaritalStatus
                     SQL = "UPDATE CONTACTS SET MaritalStatus = NULL WHERE MaritalStatus = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
-                Case 4 'Medical Aid
+                Case M_Common.CategoryEnum.Medical
                     SQL = "UPDATE CONTACTS SET MBF = NULL WHERE MBF = '" & CodeGUID & "'"
                     DA.Exec(SQL, False)
             End Select
