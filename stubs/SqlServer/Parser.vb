@@ -2,12 +2,12 @@
 ' or a catalogue action. Statements run one by one, so a later one sees what an earlier one made.
 ' Types travel with expressions: a select column that is an expression is named "alias" & Chr(1) & type;
 ' a column's type not known yet is written Chr(2) & "table.column" & Chr(2) until its FROM is read.
-Public Class Tk
-  Public K As Char, T As String, U As String, P As Integer
+Public Class Token
+  Public Kind As Char, Text As String, Upper As String, Pos As Integer
 End Class
 
 Public Class Parser
-  Private ReadOnly s As Session, src As String, tk As New List(Of Tk)
+  Private ReadOnly s As Session, src As String, tokens As New List(Of Token)
   Private i As Integer, first As Boolean = True, inView As Boolean, into As List(Of String), tp As String, tn As String
   Private Const Ph As Char = ChrW(2)
   Private Shared ReadOnly Starters As New HashSet(Of String)("SELECT INSERT UPDATE DELETE CREATE DROP ALTER USE EXEC EXECUTE IF ELSE BEGIN END SET DECLARE PRINT BACKUP RESTORE GO TRUNCATE COMMIT ROLLBACK RETURN".Split(" "c))
@@ -56,26 +56,26 @@ Public Class Parser
         Dim two = If(p + 1 < n, sql.Substring(p, 2), "")
         t = If({"<>", "!=", "<=", ">=", "!<", "!>"}.Contains(two), two, c.ToString()) : p += t.Length
       End If
-      tk.Add(New Tk With {.K = k, .T = t, .U = t.ToUpperInvariant(), .P = st})
+      tokens.Add(New Token With {.Kind = k, .Text = t, .Upper = t.ToUpperInvariant(), .Pos = st})
     End While
-    tk.Add(New Tk With {.K = "e"c, .T = "", .U = "", .P = n})
+    tokens.Add(New Token With {.Kind = "e"c, .Text = "", .Upper = "", .Pos = n})
   End Sub
 
   ' ---- tokens
-  Private Function Pk(Optional o As Integer = 0) As Tk
-    Return tk(Math.Min(i + o, tk.Count - 1))
+  Private Function Pk(Optional o As Integer = 0) As Token
+    Return tokens(Math.Min(i + o, tokens.Count - 1))
   End Function
-  Private Function Nxt() As Tk
-    i += 1 : Return tk(Math.Min(i - 1, tk.Count - 1))
+  Private Function Nxt() As Token
+    i += 1 : Return tokens(Math.Min(i - 1, tokens.Count - 1))
   End Function
   Private Function Kw(w As String, Optional o As Integer = 0) As Boolean
-    Return Pk(o).K = "i"c AndAlso Pk(o).U = w
+    Return Pk(o).Kind = "i"c AndAlso Pk(o).Upper = w
   End Function
   Private Function Op(w As String, Optional o As Integer = 0) As Boolean
-    Return Pk(o).K = "o"c AndAlso Pk(o).T = w
+    Return Pk(o).Kind = "o"c AndAlso Pk(o).Text = w
   End Function
   Private Function IsName(Optional o As Integer = 0) As Boolean
-    Return Pk(o).K = "i"c OrElse Pk(o).K = "q"c
+    Return Pk(o).Kind = "i"c OrElse Pk(o).Kind = "q"c
   End Function
   Private Function Acc(ParamArray w As String()) As Boolean
     If w.Any(Function(x) Kw(x) OrElse Op(x)) Then i += 1 : Return True
@@ -87,11 +87,11 @@ Public Class Parser
     Next
   End Sub
   Private Function Syn() As SqlErr
-    Return New SqlErr(102, "Incorrect syntax near '" & If(Pk().K = "e"c AndAlso i > 0, tk(i - 1).T, Pk().T) & "'.")
+    Return New SqlErr(102, "Incorrect syntax near '" & If(Pk().Kind = "e"c AndAlso i > 0, tokens(i - 1).Text, Pk().Text) & "'.")
   End Function
   Private Function Ident() As String
     If Not IsName() Then Throw Syn()
-    Return Nxt().T
+    Return Nxt().Text
   End Function
   Private Function Parts() As List(Of String)
     Dim r As New List(Of String) From {Ident()}
@@ -104,12 +104,12 @@ Public Class Parser
     Exp("(")
     Dim d = 1
     While d > 0
-      If Pk().K = "e"c Then Throw Syn()
+      If Pk().Kind = "e"c Then Throw Syn()
       d += If(Op("("), 1, If(Op(")"), -1, 0)) : i += 1
     End While
   End Sub
   Private Function AtStmtEnd() As Boolean
-    Return Pk().K = "e"c OrElse Op(";") OrElse (Pk().K = "i"c AndAlso Starters.Contains(Pk().U))
+    Return Pk().Kind = "e"c OrElse Op(";") OrElse (Pk().Kind = "i"c AndAlso Starters.Contains(Pk().Upper))
   End Function
   ' f() repeated while a comma follows, joined with ", "
   Private Function List(f As Func(Of String)) As String
@@ -146,15 +146,15 @@ Public Class Parser
   ' ---- statements
   Public Function AtEnd() As Boolean
     While Acc(";") : End While
-    Return Pk().K = "e"c
+    Return Pk().Kind = "e"c
   End Function
 
   Public Function Statement() As Action
     Dim t = Pk(), wasFirst = first
     first = False
     If Op("(") Then Return SelectStmt()
-    If t.K <> "i"c Then Throw Syn()
-    Select Case t.U
+    If t.Kind <> "i"c Then Throw Syn()
+    Select Case t.Upper
       Case "SELECT" : Return SelectStmt()
       Case "INSERT" : Return InsertStmt()
       Case "UPDATE", "DELETE", "TRUNCATE" : Return ChangeStmt()
@@ -211,7 +211,7 @@ Public Class Parser
 
   ' UPDATE, DELETE and TRUNCATE TABLE
   Private Function ChangeStmt() As Action
-    Dim k = Nxt().U, sb As New StringBuilder
+    Dim k = Nxt().Upper, sb As New StringBuilder
     If k = "TRUNCATE" Then Exp("TABLE")
     If k = "DELETE" Then Acc("FROM")
     sb.Append(If(k = "UPDATE", "UPDATE ", "DELETE FROM ") & TableRef(Parts()))
@@ -230,22 +230,22 @@ Public Class Parser
   End Function
 
   Private Function CreateStmt() As Action
-    Dim st = Pk().P
+    Dim st = Pk().Pos
     i += 1
     Dim uq = Acc("UNIQUE")
     Acc("CLUSTERED", "NONCLUSTERED")
-    Select Case Nxt().U
+    Select Case Nxt().Upper
       Case "TABLE" : Return CreateTable()
       Case "VIEW"
         Dim tr = TableRef(Parts()), pre = tp, nm = tn
         If Op("(") Then SkipParens()
         Exp("AS")
         inView = True ' a view names its tables without a schema: SQLite reads them in the view's own
-        Dim q = Clean(Query(False)), text = src.Substring(st, Pk().P - st).Trim()
+        Dim q = Clean(Query(False)), text = src.Substring(st, Pk().Pos - st).Trim()
         Return Sub() Engine.CreateView(s, pre, nm, "CREATE VIEW " & tr & " AS " & q, text)
       Case "FUNCTION", "PROCEDURE", "PROC", "TRIGGER"
-        Dim ty = If(tk(i - 1).U = "FUNCTION", "FN", If(tk(i - 1).U = "TRIGGER", "TR", "P")), nm = Parts().Last(), text = src.Substring(st).Trim()
-        i = tk.Count - 1
+        Dim ty = If(tokens(i - 1).Upper = "FUNCTION", "FN", If(tokens(i - 1).Upper = "TRIGGER", "TR", "P")), nm = Parts().Last(), text = src.Substring(st).Trim()
+        i = tokens.Count - 1
         Return Sub() Engine.SaveObj(s, nm, ty, text)
       Case "INDEX"
         Dim ix = Ident()
@@ -261,8 +261,8 @@ Public Class Parser
         While Acc("ON", "LOG", "PRIMARY", ",")
           If Acc("(") Then
             While Not Acc(")")
-              If Pk().K = "e"c Then Throw Syn()
-              If Acc("FILENAME") Then Exp("=") : f = If(f, Nxt().T) Else i += 1
+              If Pk().Kind = "e"c Then Throw Syn()
+              If Acc("FILENAME") Then Exp("=") : f = If(f, Nxt().Text) Else i += 1
             End While
           End If
         End While
@@ -272,8 +272,8 @@ Public Class Parser
         Dim n = Ident(), o As New Dictionary(Of String, String)
         Exp("WITH")
         Do
-          Dim k = Nxt().U
-          Exp("=") : o(k) = Nxt().T : Acc("MUST_CHANGE")
+          Dim k = Nxt().Upper
+          Exp("=") : o(k) = Nxt().Text : Acc("MUST_CHANGE")
         Loop While Acc(",")
         Return Sub() Engine.CreateLogin(s, n, o.GetValueOrDefault("PASSWORD", ""), o.GetValueOrDefault("DEFAULT_DATABASE"))
     End Select
@@ -306,7 +306,7 @@ Public Class Parser
     Do
       If Acc("CONSTRAINT") Then Ident()
       If Kw("PRIMARY") OrElse Kw("UNIQUE") OrElse Kw("FOREIGN") OrElse Kw("CHECK") Then
-        Dim k = Nxt().U
+        Dim k = Nxt().Upper
         If k = "CHECK" Then SkipParens() : Continue Do
         If k <> "UNIQUE" Then Exp("KEY")
         Acc("CLUSTERED", "NONCLUSTERED") : Exp("(")
@@ -363,7 +363,7 @@ Public Class Parser
   Private Function TypeName(Optional defLen As Boolean = True) As String
     Dim b = Ident().ToLowerInvariant()
     If Acc("(") Then
-      Dim a = List(Function() Nxt().T.ToLowerInvariant())
+      Dim a = List(Function() Nxt().Text.ToLowerInvariant())
       Exp(")") : Return b & "(" & a.Replace(" ", "") & ")"
     End If
     Return If(defLen AndAlso {"char", "varchar", "nchar", "nvarchar"}.Contains(b), b & "(30)", b)
@@ -371,7 +371,7 @@ Public Class Parser
 
   Private Function DropStmt() As Action
     i += 1
-    Dim k = Nxt().U, ifEx = Kw("IF") AndAlso Kw("EXISTS", 1), acts As New List(Of Action)
+    Dim k = Nxt().Upper, ifEx = Kw("IF") AndAlso Kw("EXISTS", 1), acts As New List(Of Action)
     If ifEx Then i += 2
     Do
       Dim p = Parts()
@@ -430,13 +430,13 @@ Public Class Parser
   ' A constant argument: a literal, a parameter's value or a bare word.
   Private Function ConstVal() As Object
     Dim t = Nxt()
-    If t.K = "v"c Then
-      If Not s.Params.ContainsKey(t.T) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.T & """.")
-      Return s.Params(t.T)
+    If t.Kind = "v"c Then
+      If Not s.Params.ContainsKey(t.Text) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.Text & """.")
+      Return s.Params(t.Text)
     End If
-    If t.K = "o"c AndAlso t.T = "-" Then Return "-" & Nxt().T
-    If t.K = "o"c Then Throw Syn()
-    Return If(t.U = "NULL" AndAlso t.K = "i"c, Nothing, t.T)
+    If t.Kind = "o"c AndAlso t.Text = "-" Then Return "-" & Nxt().Text
+    If t.Kind = "o"c Then Throw Syn()
+    Return If(t.Upper = "NULL" AndAlso t.Kind = "i"c, Nothing, t.Text)
   End Function
 
   Private Function ExecStmt() As Action
@@ -453,12 +453,12 @@ Public Class Parser
            End While
          End Sub
     End If
-    If Pk().K = "v"c AndAlso Op("=", 1) Then i += 2
+    If Pk().Kind = "v"c AndAlso Op("=", 1) Then i += 2
     Dim name = Parts().Last(), pos As New List(Of Object), named As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
     If Not AtStmtEnd() Then
       Do
-        If Pk().K = "v"c AndAlso Op("=", 1) Then
-          Dim pn = Nxt().T
+        If Pk().Kind = "v"c AndAlso Op("=", 1) Then
+          Dim pn = Nxt().Text
           i += 1 : named(pn) = ConstVal()
         Else
           pos.Add(ConstVal())
@@ -483,7 +483,7 @@ Public Class Parser
     If Acc("TRAN", "TRANSACTION") Then Return Nothing
     Dim l As New List(Of Action)
     While Not Acc("END")
-      If Pk().K = "e"c Then Throw Syn()
+      If Pk().Kind = "e"c Then Throw Syn()
       If Not AtEnd() Then l.Add(Statement())
     End While
     Return Sub()
@@ -495,7 +495,7 @@ Public Class Parser
 
   Private Function SetStmt() As Action
     i += 1
-    If Pk().K = "v"c Then Throw New SqlErr(137, "Must declare the scalar variable """ & Pk().T & """.")
+    If Pk().Kind = "v"c Then Throw New SqlErr(137, "Must declare the scalar variable """ & Pk().Text & """.")
     Select Case Ident().ToUpperInvariant()
       Case "DATEFORMAT", "LANGUAGE", "ROWCOUNT", "LOCK_TIMEOUT", "TEXTSIZE", "DEADLOCK_PRIORITY" : i += 1
       Case "TRANSACTION"
@@ -510,12 +510,12 @@ Public Class Parser
 
   ' BACKUP DATABASE and RESTORE DATABASE / FILELISTONLY
   Private Function BackupStmt() As Action
-    Dim bk = Nxt().U = "BACKUP", k = Nxt().U, db = If(k = "DATABASE" OrElse k = "LOG", Ident(), Nothing)
+    Dim bk = Nxt().Upper = "BACKUP", k = Nxt().Upper, db = If(k = "DATABASE" OrElse k = "LOG", Ident(), Nothing)
     Exp(If(bk, "TO", "FROM"), "DISK", "=")
     Dim p = CStr(ConstVal()), n = 1, o As New Dictionary(Of String, Object), moves As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     If Acc("WITH") Then
       Do
-        Dim w = Nxt().U
+        Dim w = Nxt().Upper
         If w = "MOVE" Then
           Dim a = CStr(ConstVal())
           Exp("TO") : moves(a) = CStr(ConstVal())
@@ -543,7 +543,7 @@ Public Class Parser
   End Function
 
   Private Function AliasName() As String
-    If Acc("AS") OrElse Pk().K = "s"c OrElse Pk().K = "q"c OrElse (Pk().K = "i"c AndAlso Not Reserved.Contains(Pk().U)) Then Return Nxt().T
+    If Acc("AS") OrElse Pk().Kind = "s"c OrElse Pk().Kind = "q"c OrElse (Pk().Kind = "i"c AndAlso Not Reserved.Contains(Pk().Upper)) Then Return Nxt().Text
     Return Nothing
   End Function
 
@@ -570,7 +570,7 @@ Public Class Parser
       If Acc("INNER") Then
         j = "INNER "
       ElseIf Kw("LEFT") OrElse Kw("RIGHT") OrElse Kw("FULL") OrElse Kw("CROSS") Then
-        j = Nxt().U & If(Acc("OUTER"), " OUTER ", " ")
+        j = Nxt().Upper & If(Acc("OUTER"), " OUTER ", " ")
       ElseIf Not Kw("JOIN") Then
         Exit Do
       End If
@@ -602,20 +602,20 @@ Public Class Parser
     Dim aliases As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase), top As String = Nothing, al As List(Of String()) = Nothing
     Dim sb As New StringBuilder(Core(mark, aliases, top, al))
     While Kw("UNION") OrElse Kw("EXCEPT") OrElse Kw("INTERSECT")
-      sb.Append(" " & Nxt().U & If(Acc("ALL"), " ALL ", " ") & Core(False, Nothing, Nothing, Nothing))
+      sb.Append(" " & Nxt().Upper & If(Acc("ALL"), " ALL ", " ") & Core(False, Nothing, Nothing, Nothing))
     End While
     If Acc("ORDER") Then
       Exp("BY")
       sb.Append(" ORDER BY " & Resolve(List(Function()
                            Dim h As String = Nothing, e As String
-                           If IsName() AndAlso aliases.ContainsKey(Pk().T) AndAlso Not Op(".", 1) AndAlso Not Op("(", 1) Then
-                             Dim a = aliases(Nxt().T)
+                           If IsName() AndAlso aliases.ContainsKey(Pk().Text) AndAlso Not Op(".", 1) AndAlso Not Op("(", 1) Then
+                             Dim a = aliases(Nxt().Text)
                              e = a(0) : h = a(1)
                            Else
                              e = Ex(h)
                            End If
                            If Kind(h) = 2 Then e &= " COLLATE NOCASE"
-                           If Kw("ASC") OrElse Kw("DESC") Then e &= " " & Nxt().U
+                           If Kw("ASC") OrElse Kw("DESC") Then e &= " " & Nxt().Upper
                            Return e
                          End Function), al))
     End If
@@ -627,7 +627,7 @@ Public Class Parser
     Dim sb As New StringBuilder("SELECT ")
     If Acc("DISTINCT") Then sb.Append("DISTINCT ") Else Acc("ALL")
     If Acc("TOP") Then
-      top = If(Acc("("), Ex(Nothing), Nxt().T)
+      top = If(Acc("("), Ex(Nothing), Nxt().Text)
       Acc(")")
       If Acc("PERCENT") Then top = Nothing
     End If
@@ -649,7 +649,7 @@ Public Class Parser
       i = j
     End If
     Dim al As String = Nothing, h As String = Nothing
-    If IsName() AndAlso Op("=", 1) Then al = Nxt().T : i += 1
+    If IsName() AndAlso Op("=", 1) Then al = Nxt().Text : i += 1
     Dim e = Ex(h)
     If al Is Nothing Then al = AliasName()
     If Not mark OrElse (h IsNot Nothing AndAlso h.StartsWith("col:")) Then
@@ -684,8 +684,8 @@ Public Class Parser
     End If
     Dim l = Add(h), neg = ""
     If Kw("NOT") AndAlso (Kw("LIKE", 1) OrElse Kw("IN", 1) OrElse Kw("BETWEEN", 1)) Then i += 1 : neg = "NOT "
-    If Pk().K = "o"c AndAlso {"=", "<>", "!=", "<", ">", "<=", ">=", "!<", "!>"}.Contains(Pk().T) Then
-      Dim o = Nxt().T
+    If Pk().Kind = "o"c AndAlso {"=", "<>", "!=", "<", ">", "<=", ">=", "!<", "!>"}.Contains(Pk().Text) Then
+      Dim o = Nxt().Text
       Return l & " " & If(o = "!<", ">=", If(o = "!>", "<=", o)) & " " & Add(Nothing)
     ElseIf Acc("LIKE") Then
       Return l & " " & neg & "LIKE " & Add(Nothing) & If(Acc("ESCAPE"), " ESCAPE " & Add(Nothing), "")
@@ -706,7 +706,7 @@ Public Class Parser
   Private Function Add(ByRef h As String) As String
     Dim r = Mul(h)
     While Op("+") OrElse Op("-")
-      Dim o = Nxt().T, h2 As String = Nothing, r2 = Mul(h2)
+      Dim o = Nxt().Text, h2 As String = Nothing, r2 = Mul(h2)
       If o = "-" OrElse (Kind(h) = 1 AndAlso Kind(h2) = 1) Then
         r = "(" & r & " " & o & " " & r2 & ")" : h = Arith(h, h2)
       ElseIf Kind(h) = 2 AndAlso Kind(h2) = 2 Then
@@ -720,54 +720,54 @@ Public Class Parser
   Private Function Mul(ByRef h As String) As String
     Dim r = Unary(h)
     While Op("*") OrElse Op("/") OrElse Op("%")
-      Dim o = Nxt().T, h2 As String = Nothing
+      Dim o = Nxt().Text, h2 As String = Nothing
       r = "(" & r & " " & o & " " & Unary(h2) & ")" : h = Arith(h, h2)
     End While
     Return r
   End Function
   Private Function Unary(ByRef h As String) As String
-    If Op("-") OrElse Op("~") Then Return Nxt().T & Unary(h)
+    If Op("-") OrElse Op("~") Then Return Nxt().Text & Unary(h)
     If Acc("+") Then Return Unary(h)
     Return Prim(h)
   End Function
 
   Private Function Prim(ByRef h As String) As String
     Dim t = Nxt()
-    Select Case t.K
+    Select Case t.Kind
       Case "n"c
-        h = If(t.U.Contains("E"), "float", If(t.T.Contains("."), "decimal(38," & (t.T.Length - t.T.IndexOf("."c) - 1) & ")",
-          If(t.T.Length > 9 AndAlso CDec(t.T) > Integer.MaxValue, "bigint", "int")))
-        Return t.T
+        h = If(t.Upper.Contains("E"), "float", If(t.Text.Contains("."), "decimal(38," & (t.Text.Length - t.Text.IndexOf("."c) - 1) & ")",
+          If(t.Text.Length > 9 AndAlso CDec(t.Text) > Integer.MaxValue, "bigint", "int")))
+        Return t.Text
       Case "b"c
         ' A binary literal: 0x and its hex digits, padded to whole bytes as SQL Server does.
-        h = "varbinary(" & Math.Max(1, (t.T.Length + 1) \ 2) & ")"
-        Return "X'" & If(t.T.Length Mod 2 = 1, "0", "") & t.T & "'"
+        h = "varbinary(" & Math.Max(1, (t.Text.Length + 1) \ 2) & ")"
+        Return "X'" & If(t.Text.Length Mod 2 = 1, "0", "") & t.Text & "'"
       Case "s"c
-        h = "varchar(" & Math.Max(1, t.T.Length) & ")"
-        Return Lit(Fn.DateLiteral(t.T))
+        h = "varchar(" & Math.Max(1, t.Text.Length) & ")"
+        Return Lit(Fn.DateLiteral(t.Text))
       Case "v"c
-        Select Case t.U
+        Select Case t.Upper
           Case "@@VERSION" : h = "nvarchar(300)" : Return Lit("Microsoft SQL Server 2012 - 11.0.2100.60 (stand-in on SQLite)")
           Case "@@IDENTITY" : h = "int" : Return "last_insert_rowid()"
           Case "@@ROWCOUNT" : h = "int" : Return "changes()"
           Case "@@SERVERNAME" : h = "nvarchar(128)" : Return Lit(Environment.MachineName)
           Case "@@SPID" : h = "int" : Return "51"
         End Select
-        If t.T.StartsWith("@@") Then h = "int" : Return "0"
-        If Not s.Params.ContainsKey(t.T) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.T & """.")
-        h = s.PTypes.GetValueOrDefault(t.T)
-        Return t.T
+        If t.Text.StartsWith("@@") Then h = "int" : Return "0"
+        If Not s.Params.ContainsKey(t.Text) Then Throw New SqlErr(137, "Must declare the scalar variable """ & t.Text & """.")
+        h = s.PTypes.GetValueOrDefault(t.Text)
+        Return t.Text
       Case "o"c
-        If t.T <> "(" Then i -= 1 : Throw Syn()
+        If t.Text <> "(" Then i -= 1 : Throw Syn()
         Dim e = If(Kw("SELECT"), Query(False), Ex(h))
         Exp(")") : Return "(" & e & ")"
       Case "i"c, "q"c
-        If t.K = "i"c AndAlso t.U = "NULL" Then Return "NULL"
-        If t.K = "i"c AndAlso t.U = "CASE" Then Return CaseEx(h)
-        If t.K = "i"c AndAlso t.U = "CURRENT_TIMESTAMP" Then h = "datetime" : Return "tgetdate()"
+        If t.Kind = "i"c AndAlso t.Upper = "NULL" Then Return "NULL"
+        If t.Kind = "i"c AndAlso t.Upper = "CASE" Then Return CaseEx(h)
+        If t.Kind = "i"c AndAlso t.Upper = "CURRENT_TIMESTAMP" Then h = "datetime" : Return "tgetdate()"
         i -= 1
         Dim p = Parts()
-        If Op("(") AndAlso t.K = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
+        If Op("(") AndAlso t.Kind = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
         h = "col:" & If(p.Count >= 2, p(p.Count - 2), "") & "." & p.Last()
         Return If(p.Count >= 2, Q(p(p.Count - 2)) & ".", "") & Q(p.Last())
     End Select
@@ -803,7 +803,7 @@ Public Class Parser
         Exp(")") : h = ty
         Return "tconv(" & e & ", " & Lit(ty) & ", " & st & ", " & Lit(If(Emb(hs), "")) & ")"
       Case "DATEADD", "DATEDIFF", "DATEPART"
-        Dim pt = Lit(Nxt().T), a = ""
+        Dim pt = Lit(Nxt().Text), a = ""
         Do : Exp(",") : a &= ", " & Ex(Nothing) : Loop Until Op(")")
         Exp(")") : h = If(n = "DATEADD", "datetime", "int")
         Return "t" & n.ToLowerInvariant() & "(" & pt & a & ")"
