@@ -62,32 +62,32 @@ Public Class Parser
   End Sub
 
   ' ---- tokens
-  Private Function Pk(Optional o As Integer = 0) As Token
+  Private Function Peek(Optional o As Integer = 0) As Token
     Return tokens(Math.Min(i + o, tokens.Count - 1))
   End Function
   Private Function Nxt() As Token
     i += 1 : Return tokens(Math.Min(i - 1, tokens.Count - 1))
   End Function
-  Private Function Kw(w As String, Optional o As Integer = 0) As Boolean
-    Return Pk(o).Kind = "i"c AndAlso Pk(o).Upper = w
+  Private Function IsKeyword(w As String, Optional o As Integer = 0) As Boolean
+    Return Peek(o).Kind = "i"c AndAlso Peek(o).Upper = w
   End Function
-  Private Function Op(w As String, Optional o As Integer = 0) As Boolean
-    Return Pk(o).Kind = "o"c AndAlso Pk(o).Text = w
+  Private Function IsOp(w As String, Optional o As Integer = 0) As Boolean
+    Return Peek(o).Kind = "o"c AndAlso Peek(o).Text = w
   End Function
   Private Function IsName(Optional o As Integer = 0) As Boolean
-    Return Pk(o).Kind = "i"c OrElse Pk(o).Kind = "q"c
+    Return Peek(o).Kind = "i"c OrElse Peek(o).Kind = "q"c
   End Function
-  Private Function Acc(ParamArray w As String()) As Boolean
-    If w.Any(Function(x) Kw(x) OrElse Op(x)) Then i += 1 : Return True
+  Private Function Accept(ParamArray w As String()) As Boolean
+    If w.Any(Function(x) IsKeyword(x) OrElse IsOp(x)) Then i += 1 : Return True
     Return False
   End Function
-  Private Sub Exp(ParamArray w As String())
+  Private Sub Expect(ParamArray w As String())
     For Each x In w
-      If Not Acc(x) Then Throw Syn()
+      If Not Accept(x) Then Throw Syn()
     Next
   End Sub
   Private Function Syn() As SqlErr
-    Return New SqlErr(102, "Incorrect syntax near '" & If(Pk().Kind = "e"c AndAlso i > 0, tokens(i - 1).Text, Pk().Text) & "'.")
+    Return New SqlErr(102, "Incorrect syntax near '" & If(Peek().Kind = "e"c AndAlso i > 0, tokens(i - 1).Text, Peek().Text) & "'.")
   End Function
   Private Function Ident() As String
     If Not IsName() Then Throw Syn()
@@ -95,26 +95,26 @@ Public Class Parser
   End Function
   Private Function Parts() As List(Of String)
     Dim r As New List(Of String) From {Ident()}
-    While Acc(".")
-      r.Add(If(Op("."), "", If(Acc("*"), "*", Ident())))
+    While Accept(".")
+      r.Add(If(IsOp("."), "", If(Accept("*"), "*", Ident())))
     End While
     Return r
   End Function
   Private Sub SkipParens()
-    Exp("(")
+    Expect("(")
     Dim d = 1
     While d > 0
-      If Pk().Kind = "e"c Then Throw Syn()
-      d += If(Op("("), 1, If(Op(")"), -1, 0)) : i += 1
+      If Peek().Kind = "e"c Then Throw Syn()
+      d += If(IsOp("("), 1, If(IsOp(")"), -1, 0)) : i += 1
     End While
   End Sub
   Private Function AtStmtEnd() As Boolean
-    Return Pk().Kind = "e"c OrElse Op(";") OrElse (Pk().Kind = "i"c AndAlso Starters.Contains(Pk().Upper))
+    Return Peek().Kind = "e"c OrElse IsOp(";") OrElse (Peek().Kind = "i"c AndAlso Starters.Contains(Peek().Upper))
   End Function
   ' f() repeated while a comma follows, joined with ", "
   Private Function List(f As Func(Of String)) As String
     Dim l As New List(Of String)
-    Do : l.Add(f()) : Loop While Acc(",")
+    Do : l.Add(f()) : Loop While Accept(",")
     Return String.Join(", ", l)
   End Function
 
@@ -145,14 +145,14 @@ Public Class Parser
 
   ' ---- statements
   Public Function AtEnd() As Boolean
-    While Acc(";") : End While
-    Return Pk().Kind = "e"c
+    While Accept(";") : End While
+    Return Peek().Kind = "e"c
   End Function
 
   Public Function Statement() As Action
-    Dim t = Pk(), wasFirst = first
+    Dim t = Peek(), wasFirst = first
     first = False
-    If Op("(") Then Return SelectStmt()
+    If IsOp("(") Then Return SelectStmt()
     If t.Kind <> "i"c Then Throw Syn()
     Select Case t.Upper
       Case "SELECT" : Return SelectStmt()
@@ -173,7 +173,7 @@ Public Class Parser
       Case "PRINT" : i += 1 : Ex(Nothing) : Return Nothing
       Case "GO" : i += 1 : Return Nothing
       Case "COMMIT", "ROLLBACK"
-        i += 1 : Acc("TRAN", "TRANSACTION", "WORK") : Return Nothing
+        i += 1 : Accept("TRAN", "TRANSACTION", "WORK") : Return Nothing
     End Select
     If wasFirst Then Return ExecStmt()
     Throw Syn()
@@ -189,21 +189,21 @@ Public Class Parser
   End Function
 
   Private Function InsertStmt() As Action
-    i += 1 : Acc("INTO")
+    i += 1 : Accept("INTO")
     Dim sb As New StringBuilder("INSERT INTO " & TableRef(Parts()))
-    If Op("(") AndAlso Not Kw("SELECT", 1) Then
-      i += 1 : sb.Append(" (" & List(Function() Q(Parts().Last())) & ")") : Exp(")")
+    If IsOp("(") AndAlso Not IsKeyword("SELECT", 1) Then
+      i += 1 : sb.Append(" (" & List(Function() Q(Parts().Last())) & ")") : Expect(")")
     End If
-    If Acc("VALUES") Then
+    If Accept("VALUES") Then
       sb.Append(" VALUES " & List(Function()
-                      Exp("(")
+                      Expect("(")
                       Dim v = List(Function() Ex(Nothing))
-                      Exp(")") : Return "(" & v & ")"
+                      Expect(")") : Return "(" & v & ")"
                     End Function))
-    ElseIf Kw("SELECT") OrElse Op("(") Then
+    ElseIf IsKeyword("SELECT") OrElse IsOp("(") Then
       sb.Append(" " & Query(False))
     Else
-      Exp("DEFAULT", "VALUES") : sb.Append(" DEFAULT VALUES")
+      Expect("DEFAULT", "VALUES") : sb.Append(" DEFAULT VALUES")
     End If
     Dim sql = Clean(sb.ToString())
     Return Sub() s.SendDone(&HC3, Engine.Exec(s, sql))
@@ -212,36 +212,36 @@ Public Class Parser
   ' UPDATE, DELETE and TRUNCATE TABLE
   Private Function ChangeStmt() As Action
     Dim k = Nxt().Upper, sb As New StringBuilder
-    If k = "TRUNCATE" Then Exp("TABLE")
-    If k = "DELETE" Then Acc("FROM")
+    If k = "TRUNCATE" Then Expect("TABLE")
+    If k = "DELETE" Then Accept("FROM")
     sb.Append(If(k = "UPDATE", "UPDATE ", "DELETE FROM ") & TableRef(Parts()))
     Dim al As New List(Of String()) From {New String() {tn, tp, tn}}
     If k = "UPDATE" Then
-      Exp("SET")
+      Expect("SET")
       sb.Append(" SET " & List(Function()
                     Dim c = Parts().Last()
-                    Exp("=") : Return Q(c) & " = " & Ex(Nothing)
+                    Expect("=") : Return Q(c) & " = " & Ex(Nothing)
                   End Function))
-      If Acc("FROM") Then sb.Append(" FROM " & FromClause(al))
+      If Accept("FROM") Then sb.Append(" FROM " & FromClause(al))
     End If
-    If Acc("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
+    If Accept("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
     Dim sql = Clean(Resolve(sb.ToString(), al))
     Return Sub() s.SendDone(If(k = "UPDATE", &HC5, &HC4), Engine.Exec(s, sql))
   End Function
 
   Private Function CreateStmt() As Action
-    Dim st = Pk().Pos
+    Dim st = Peek().Pos
     i += 1
-    Dim uq = Acc("UNIQUE")
-    Acc("CLUSTERED", "NONCLUSTERED")
+    Dim uq = Accept("UNIQUE")
+    Accept("CLUSTERED", "NONCLUSTERED")
     Select Case Nxt().Upper
       Case "TABLE" : Return CreateTable()
       Case "VIEW"
         Dim tr = TableRef(Parts()), pre = tp, nm = tn
-        If Op("(") Then SkipParens()
-        Exp("AS")
+        If IsOp("(") Then SkipParens()
+        Expect("AS")
         inView = True ' a view names its tables without a schema: SQLite reads them in the view's own
-        Dim q = Clean(Query(False)), text = src.Substring(st, Pk().Pos - st).Trim()
+        Dim q = Clean(Query(False)), text = src.Substring(st, Peek().Pos - st).Trim()
         Return Sub() Engine.CreateView(s, pre, nm, "CREATE VIEW " & tr & " AS " & q, text)
       Case "FUNCTION", "PROCEDURE", "PROC", "TRIGGER"
         Dim ty = If(tokens(i - 1).Upper = "FUNCTION", "FN", If(tokens(i - 1).Upper = "TRIGGER", "TR", "P")), nm = Parts().Last(), text = src.Substring(st).Trim()
@@ -249,32 +249,32 @@ Public Class Parser
         Return Sub() Engine.SaveObj(s, nm, ty, text)
       Case "INDEX"
         Dim ix = Ident()
-        Exp("ON") : TableRef(Parts()) : Exp("(")
+        Expect("ON") : TableRef(Parts()) : Expect("(")
         Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & Q(tp) & "." & Q(ix) & " ON " & Q(tn) & " (" & List(Function()
-                                                                Dim c = Q(Ident()) & If(Acc("DESC"), " DESC", "")
-                                                                Acc("ASC") : Return c
+                                                                Dim c = Q(Ident()) & If(Accept("DESC"), " DESC", "")
+                                                                Accept("ASC") : Return c
                                                               End Function) & ")"
-        Exp(")") : SkipOptions()
+        Expect(")") : SkipOptions()
         Return Ddl(sql)
       Case "DATABASE"
         Dim n = Ident(), f As String = Nothing
-        While Acc("ON", "LOG", "PRIMARY", ",")
-          If Acc("(") Then
-            While Not Acc(")")
-              If Pk().Kind = "e"c Then Throw Syn()
-              If Acc("FILENAME") Then Exp("=") : f = If(f, Nxt().Text) Else i += 1
+        While Accept("ON", "LOG", "PRIMARY", ",")
+          If Accept("(") Then
+            While Not Accept(")")
+              If Peek().Kind = "e"c Then Throw Syn()
+              If Accept("FILENAME") Then Expect("=") : f = If(f, Nxt().Text) Else i += 1
             End While
           End If
         End While
-        If Acc("COLLATE") Then i += 1
+        If Accept("COLLATE") Then i += 1
         Return Sub() Engine.CreateDb(s, n, f)
       Case "LOGIN"
         Dim n = Ident(), o As New Dictionary(Of String, String)
-        Exp("WITH")
+        Expect("WITH")
         Do
           Dim k = Nxt().Upper
-          Exp("=") : o(k) = Nxt().Text : Acc("MUST_CHANGE")
-        Loop While Acc(",")
+          Expect("=") : o(k) = Nxt().Text : Accept("MUST_CHANGE")
+        Loop While Accept(",")
         Return Sub() Engine.CreateLogin(s, n, o.GetValueOrDefault("PASSWORD", ""), o.GetValueOrDefault("DEFAULT_DATABASE"))
     End Select
     Throw Syn()
@@ -282,9 +282,9 @@ Public Class Parser
 
   Private Sub SkipOptions()
     Do
-      If Kw("WITH") AndAlso Op("(", 1) Then
+      If IsKeyword("WITH") AndAlso IsOp("(", 1) Then
         i += 1 : SkipParens()
-      ElseIf Acc("ON", "TEXTIMAGE_ON") Then
+      ElseIf Accept("ON", "TEXTIMAGE_ON") Then
         i += 1
       Else
         Exit Do
@@ -293,37 +293,37 @@ Public Class Parser
   End Sub
   Private Sub SkipRefs()
     Parts()
-    If Op("(") Then SkipParens()
-    While Kw("ON") AndAlso (Kw("DELETE", 1) OrElse Kw("UPDATE", 1))
+    If IsOp("(") Then SkipParens()
+    While IsKeyword("ON") AndAlso (IsKeyword("DELETE", 1) OrElse IsKeyword("UPDATE", 1))
       i += 2
-      If Acc("NO", "SET") Then i += 1 Else Acc("CASCADE")
+      If Accept("NO", "SET") Then i += 1 Else Accept("CASCADE")
     End While
   End Sub
 
   Private Function CreateTable() As Action
     Dim tr = TableRef(Parts()), defs As New List(Of String), pks As New List(Of String()), idn As String = Nothing
-    Exp("(")
+    Expect("(")
     Do
-      If Acc("CONSTRAINT") Then Ident()
-      If Kw("PRIMARY") OrElse Kw("UNIQUE") OrElse Kw("FOREIGN") OrElse Kw("CHECK") Then
+      If Accept("CONSTRAINT") Then Ident()
+      If IsKeyword("PRIMARY") OrElse IsKeyword("UNIQUE") OrElse IsKeyword("FOREIGN") OrElse IsKeyword("CHECK") Then
         Dim k = Nxt().Upper
         If k = "CHECK" Then SkipParens() : Continue Do
-        If k <> "UNIQUE" Then Exp("KEY")
-        Acc("CLUSTERED", "NONCLUSTERED") : Exp("(")
+        If k <> "UNIQUE" Then Expect("KEY")
+        Accept("CLUSTERED", "NONCLUSTERED") : Expect("(")
         Dim c = List(Function()
                 Dim x = Q(Ident())
-                Acc("ASC", "DESC") : Return x
+                Accept("ASC", "DESC") : Return x
               End Function)
-        Exp(")")
-        If k = "FOREIGN" Then Exp("REFERENCES") : SkipRefs() Else pks.Add({k, c})
+        Expect(")")
+        If k = "FOREIGN" Then Expect("REFERENCES") : SkipRefs() Else pks.Add({k, c})
         SkipOptions()
       Else
         Dim c = ColDef()
         If c(2) = "1" Then idn = Q(c(0))
         defs.Add(c(1))
       End If
-    Loop While Acc(",")
-    Exp(")") : SkipOptions()
+    Loop While Accept(",")
+    Expect(")") : SkipOptions()
     For Each c In pks ' with an identity column (SQLite's INTEGER PRIMARY KEY) another key becomes UNIQUE
       If c(0) = "PRIMARY" AndAlso idn IsNot Nothing AndAlso c(1).Equals(idn, StringComparison.OrdinalIgnoreCase) Then Continue For
       defs.Add(If(c(0) = "PRIMARY" AndAlso idn Is Nothing, "PRIMARY KEY", "UNIQUE") & " (" & c(1) & ")")
@@ -335,24 +335,24 @@ Public Class Parser
   Private Function ColDef() As String()
     Dim n = Ident(), ty = TypeName(False), opts As New StringBuilder, isId = False, pk = False
     Do
-      If Acc("IDENTITY") Then
+      If Accept("IDENTITY") Then
         isId = True
-        If Op("(") Then SkipParens()
-      ElseIf Acc("NOT") Then
-        Exp("NULL") : opts.Append(" NOT NULL")
-      ElseIf Acc("CONSTRAINT") OrElse Acc("COLLATE") Then
+        If IsOp("(") Then SkipParens()
+      ElseIf Accept("NOT") Then
+        Expect("NULL") : opts.Append(" NOT NULL")
+      ElseIf Accept("CONSTRAINT") OrElse Accept("COLLATE") Then
         i += 1
-      ElseIf Acc("PRIMARY") Then
-        Exp("KEY") : pk = True : Acc("CLUSTERED", "NONCLUSTERED")
-      ElseIf Acc("UNIQUE") Then
-        opts.Append(" UNIQUE") : Acc("CLUSTERED", "NONCLUSTERED")
-      ElseIf Acc("DEFAULT") Then
+      ElseIf Accept("PRIMARY") Then
+        Expect("KEY") : pk = True : Accept("CLUSTERED", "NONCLUSTERED")
+      ElseIf Accept("UNIQUE") Then
+        opts.Append(" UNIQUE") : Accept("CLUSTERED", "NONCLUSTERED")
+      ElseIf Accept("DEFAULT") Then
         opts.Append(" DEFAULT (" & Clean(Ex(Nothing)) & ")")
-      ElseIf Acc("REFERENCES") Then
+      ElseIf Accept("REFERENCES") Then
         SkipRefs()
-      ElseIf Acc("CHECK") Then
+      ElseIf Accept("CHECK") Then
         SkipParens()
-      ElseIf Not Acc("NULL", "ROWGUIDCOL", "SPARSE") Then
+      ElseIf Not Accept("NULL", "ROWGUIDCOL", "SPARSE") Then
         Exit Do
       End If
     Loop
@@ -362,16 +362,16 @@ Public Class Parser
 
   Private Function TypeName(Optional defLen As Boolean = True) As String
     Dim b = Ident().ToLowerInvariant()
-    If Acc("(") Then
+    If Accept("(") Then
       Dim a = List(Function() Nxt().Text.ToLowerInvariant())
-      Exp(")") : Return b & "(" & a.Replace(" ", "") & ")"
+      Expect(")") : Return b & "(" & a.Replace(" ", "") & ")"
     End If
     Return If(defLen AndAlso {"char", "varchar", "nchar", "nvarchar"}.Contains(b), b & "(30)", b)
   End Function
 
   Private Function DropStmt() As Action
     i += 1
-    Dim k = Nxt().Upper, ifEx = Kw("IF") AndAlso Kw("EXISTS", 1), acts As New List(Of Action)
+    Dim k = Nxt().Upper, ifEx = IsKeyword("IF") AndAlso IsKeyword("EXISTS", 1), acts As New List(Of Action)
     If ifEx Then i += 2
     Do
       Dim p = Parts()
@@ -382,44 +382,44 @@ Public Class Parser
           Dim pre = tp, nm = tn
           acts.Add(Sub() Engine.DropObj(s, pre, nm, If(k = "PROCEDURE", "PROC", k), ifEx))
         Case "INDEX"
-          If Acc("ON") Then Parts()
+          If Accept("ON") Then Parts()
           acts.Add(Ddl("DROP INDEX " & If(ifEx, "IF EXISTS ", "") & Q(p.Last())))
         Case Else : Throw Syn()
       End Select
-    Loop While Acc(",")
+    Loop While Accept(",")
     Return Sub() acts.ForEach(Sub(a) a())
   End Function
 
   Private Function AlterStmt() As Action
     i += 1
-    If Acc("DATABASE") Then
+    If Accept("DATABASE") Then
       ' ALTER DATABASE name SET OFFLINE | ONLINE [WITH ...]
-      Dim n = Ident() : Exp("SET")
-      Dim off = Acc("OFFLINE")
-      If Not off Then Exp("ONLINE")
-      If Acc("WITH") Then
+      Dim n = Ident() : Expect("SET")
+      Dim off = Accept("OFFLINE")
+      If Not off Then Expect("ONLINE")
+      If Accept("WITH") Then
         While Not AtStmtEnd() : i += 1 : End While
       End If
       Return Sub() Engine.SetOffline(s, n, off)
     End If
-    Exp("TABLE")
+    Expect("TABLE")
     Dim tr = TableRef(Parts()), sqls As New List(Of String)
-    If Acc("WITH") Then i += 1
-    If Acc("CHECK", "NOCHECK") Then Exp("CONSTRAINT") : Ident() : Return Nothing
-    If Acc("ADD") Then
+    If Accept("WITH") Then i += 1
+    If Accept("CHECK", "NOCHECK") Then Expect("CONSTRAINT") : Ident() : Return Nothing
+    If Accept("ADD") Then
       Do
-        If Acc("CONSTRAINT") OrElse Kw("PRIMARY") OrElse Kw("FOREIGN") OrElse Kw("UNIQUE") OrElse Kw("DEFAULT") OrElse Kw("CHECK") Then
+        If Accept("CONSTRAINT") OrElse IsKeyword("PRIMARY") OrElse IsKeyword("FOREIGN") OrElse IsKeyword("UNIQUE") OrElse IsKeyword("DEFAULT") OrElse IsKeyword("CHECK") Then
           ' constraints added later change nothing here (no foreign keys; defaults stay as created)
-          While Not (Op(",") OrElse AtStmtEnd())
-            If Op("(") Then SkipParens() Else i += 1
+          While Not (IsOp(",") OrElse AtStmtEnd())
+            If IsOp("(") Then SkipParens() Else i += 1
           End While
         Else
           sqls.Add("ALTER TABLE " & tr & " ADD COLUMN " & ColDef()(1))
         End If
-      Loop While Acc(",")
+      Loop While Accept(",")
     Else
-      Exp("DROP") : Acc("COLUMN")
-      Do : sqls.Add("ALTER TABLE " & tr & " DROP COLUMN " & Q(Ident())) : Loop While Acc(",")
+      Expect("DROP") : Accept("COLUMN")
+      Do : sqls.Add("ALTER TABLE " & tr & " DROP COLUMN " & Q(Ident())) : Loop While Accept(",")
     End If
     Return Sub()
          sqls.ForEach(Sub(x) Engine.Exec(s, x))
@@ -440,10 +440,10 @@ Public Class Parser
   End Function
 
   Private Function ExecStmt() As Action
-    If Acc("(") Then
+    If Accept("(") Then
       Dim sb As New StringBuilder
-      Do : sb.Append(ConstVal()) : Loop While Acc("+")
-      Exp(")")
+      Do : sb.Append(ConstVal()) : Loop While Accept("+")
+      Expect(")")
       Dim sql = sb.ToString()
       Return Sub()
            Dim ps As New Parser(s, sql)
@@ -453,25 +453,25 @@ Public Class Parser
            End While
          End Sub
     End If
-    If Pk().Kind = "v"c AndAlso Op("=", 1) Then i += 2
+    If Peek().Kind = "v"c AndAlso IsOp("=", 1) Then i += 2
     Dim name = Parts().Last(), pos As New List(Of Object), named As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
     If Not AtStmtEnd() Then
       Do
-        If Pk().Kind = "v"c AndAlso Op("=", 1) Then
+        If Peek().Kind = "v"c AndAlso IsOp("=", 1) Then
           Dim pn = Nxt().Text
           i += 1 : named(pn) = ConstVal()
         Else
           pos.Add(ConstVal())
         End If
-        Acc("OUTPUT", "OUT")
-      Loop While Acc(",")
+        Accept("OUTPUT", "OUT")
+      Loop While Accept(",")
     End If
     Return Sub() Engine.Proc(s, name, pos, named)
   End Function
 
   Private Function IfStmt() As Action
     i += 1
-    Dim c = Clean(Ex(Nothing)), a = Statement(), b = If(Acc("ELSE"), Statement(), Nothing)
+    Dim c = Clean(Ex(Nothing)), a = Statement(), b = If(Accept("ELSE"), Statement(), Nothing)
     Return Sub()
          Dim r = If(Engine.Truth(s, c), a, b)
          If r IsNot Nothing Then r()
@@ -480,10 +480,10 @@ Public Class Parser
 
   Private Function BeginStmt() As Action
     i += 1
-    If Acc("TRAN", "TRANSACTION") Then Return Nothing
+    If Accept("TRAN", "TRANSACTION") Then Return Nothing
     Dim l As New List(Of Action)
-    While Not Acc("END")
-      If Pk().Kind = "e"c Then Throw Syn()
+    While Not Accept("END")
+      If Peek().Kind = "e"c Then Throw Syn()
       If Not AtEnd() Then l.Add(Statement())
     End While
     Return Sub()
@@ -495,15 +495,15 @@ Public Class Parser
 
   Private Function SetStmt() As Action
     i += 1
-    If Pk().Kind = "v"c Then Throw New SqlErr(137, "Must declare the scalar variable """ & Pk().Text & """.")
+    If Peek().Kind = "v"c Then Throw New SqlErr(137, "Must declare the scalar variable """ & Peek().Text & """.")
     Select Case Ident().ToUpperInvariant()
       Case "DATEFORMAT", "LANGUAGE", "ROWCOUNT", "LOCK_TIMEOUT", "TEXTSIZE", "DEADLOCK_PRIORITY" : i += 1
       Case "TRANSACTION"
         While Not AtStmtEnd() : i += 1 : End While
       Case "IDENTITY_INSERT" : Parts() : i += 1
       Case Else
-        While Acc(",") : Ident() : End While
-        If Not Acc("ON") Then Exp("OFF")
+        While Accept(",") : Ident() : End While
+        If Not Accept("ON") Then Expect("OFF")
     End Select
     Return Nothing
   End Function
@@ -511,18 +511,18 @@ Public Class Parser
   ' BACKUP DATABASE and RESTORE DATABASE / FILELISTONLY
   Private Function BackupStmt() As Action
     Dim bk = Nxt().Upper = "BACKUP", k = Nxt().Upper, db = If(k = "DATABASE" OrElse k = "LOG", Ident(), Nothing)
-    Exp(If(bk, "TO", "FROM"), "DISK", "=")
+    Expect(If(bk, "TO", "FROM"), "DISK", "=")
     Dim p = CStr(ConstVal()), n = 1, o As New Dictionary(Of String, Object), moves As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-    If Acc("WITH") Then
+    If Accept("WITH") Then
       Do
         Dim w = Nxt().Upper
         If w = "MOVE" Then
           Dim a = CStr(ConstVal())
-          Exp("TO") : moves(a) = CStr(ConstVal())
+          Expect("TO") : moves(a) = CStr(ConstVal())
         Else
-          o(w) = If(Acc("="), ConstVal(), "")
+          o(w) = If(Accept("="), ConstVal(), "")
         End If
-      Loop While Acc(",")
+      Loop While Accept(",")
     End If
     If o.ContainsKey("FILE") Then n = CInt(o("FILE"))
     If bk Then Return Sub() Engine.Backup(s, db, p, o.ContainsKey("INIT") OrElse o.ContainsKey("FORMAT"), CStr(o.GetValueOrDefault("NAME", "")))
@@ -543,20 +543,20 @@ Public Class Parser
   End Function
 
   Private Function AliasName() As String
-    If Acc("AS") OrElse Pk().Kind = "s"c OrElse Pk().Kind = "q"c OrElse (Pk().Kind = "i"c AndAlso Not Reserved.Contains(Pk().Upper)) Then Return Nxt().Text
+    If Accept("AS") OrElse Peek().Kind = "s"c OrElse Peek().Kind = "q"c OrElse (Peek().Kind = "i"c AndAlso Not Reserved.Contains(Peek().Upper)) Then Return Nxt().Text
     Return Nothing
   End Function
 
   Private Function Source(al As List(Of String())) As String
     Dim sql As String
     tp = Nothing : tn = Nothing
-    If Acc("(") Then
-      sql = "(" & Query(False) & ")" : Exp(")")
+    If Accept("(") Then
+      sql = "(" & Query(False) & ")" : Expect(")")
     Else
       sql = TableRef(Parts())
     End If
     Dim a = AliasName()
-    If Kw("WITH") AndAlso Op("(", 1) Then i += 1 : SkipParens()
+    If IsKeyword("WITH") AndAlso IsOp("(", 1) Then i += 1 : SkipParens()
     If a Is Nothing AndAlso tp Is Nothing Then a = tn
     al.Add({If(a, tn), tp, tn})
     Return sql & If(a IsNot Nothing, " AS " & Q(a), "")
@@ -565,17 +565,17 @@ Public Class Parser
   Private Function FromClause(al As List(Of String())) As String
     Dim sb As New StringBuilder(Source(al))
     Do
-      If Acc(",") Then sb.Append(", " & Source(al)) : Continue Do
+      If Accept(",") Then sb.Append(", " & Source(al)) : Continue Do
       Dim j = ""
-      If Acc("INNER") Then
+      If Accept("INNER") Then
         j = "INNER "
-      ElseIf Kw("LEFT") OrElse Kw("RIGHT") OrElse Kw("FULL") OrElse Kw("CROSS") Then
-        j = Nxt().Upper & If(Acc("OUTER"), " OUTER ", " ")
-      ElseIf Not Kw("JOIN") Then
+      ElseIf IsKeyword("LEFT") OrElse IsKeyword("RIGHT") OrElse IsKeyword("FULL") OrElse IsKeyword("CROSS") Then
+        j = Nxt().Upper & If(Accept("OUTER"), " OUTER ", " ")
+      ElseIf Not IsKeyword("JOIN") Then
         Exit Do
       End If
-      Exp("JOIN") : sb.Append(" " & j & "JOIN " & Source(al))
-      If Acc("ON") Then sb.Append(" ON " & Ex(Nothing))
+      Expect("JOIN") : sb.Append(" " & j & "JOIN " & Source(al))
+      If Accept("ON") Then sb.Append(" ON " & Ex(Nothing))
     Loop
     Return sb.ToString()
   End Function
@@ -595,27 +595,27 @@ Public Class Parser
   End Function
 
   Private Function Query(mark As Boolean) As String
-    If Acc("(") Then
+    If Accept("(") Then
       Dim inner = Query(mark)
-      Exp(")") : Return inner
+      Expect(")") : Return inner
     End If
     Dim aliases As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase), top As String = Nothing, al As List(Of String()) = Nothing
     Dim sb As New StringBuilder(Core(mark, aliases, top, al))
-    While Kw("UNION") OrElse Kw("EXCEPT") OrElse Kw("INTERSECT")
-      sb.Append(" " & Nxt().Upper & If(Acc("ALL"), " ALL ", " ") & Core(False, Nothing, Nothing, Nothing))
+    While IsKeyword("UNION") OrElse IsKeyword("EXCEPT") OrElse IsKeyword("INTERSECT")
+      sb.Append(" " & Nxt().Upper & If(Accept("ALL"), " ALL ", " ") & Core(False, Nothing, Nothing, Nothing))
     End While
-    If Acc("ORDER") Then
-      Exp("BY")
+    If Accept("ORDER") Then
+      Expect("BY")
       sb.Append(" ORDER BY " & Resolve(List(Function()
                            Dim h As String = Nothing, e As String
-                           If IsName() AndAlso aliases.ContainsKey(Pk().Text) AndAlso Not Op(".", 1) AndAlso Not Op("(", 1) Then
+                           If IsName() AndAlso aliases.ContainsKey(Peek().Text) AndAlso Not IsOp(".", 1) AndAlso Not IsOp("(", 1) Then
                              Dim a = aliases(Nxt().Text)
                              e = a(0) : h = a(1)
                            Else
                              e = Ex(h)
                            End If
                            If Kind(h) = 2 Then e &= " COLLATE NOCASE"
-                           If Kw("ASC") OrElse Kw("DESC") Then e &= " " & Nxt().Upper
+                           If IsKeyword("ASC") OrElse IsKeyword("DESC") Then e &= " " & Nxt().Upper
                            Return e
                          End Function), al))
     End If
@@ -623,33 +623,33 @@ Public Class Parser
   End Function
 
   Private Function Core(mark As Boolean, aliases As Dictionary(Of String, String()), ByRef top As String, ByRef al As List(Of String())) As String
-    Exp("SELECT")
+    Expect("SELECT")
     Dim sb As New StringBuilder("SELECT ")
-    If Acc("DISTINCT") Then sb.Append("DISTINCT ") Else Acc("ALL")
-    If Acc("TOP") Then
-      top = If(Acc("("), Ex(Nothing), Nxt().Text)
-      Acc(")")
-      If Acc("PERCENT") Then top = Nothing
+    If Accept("DISTINCT") Then sb.Append("DISTINCT ") Else Accept("ALL")
+    If Accept("TOP") Then
+      top = If(Accept("("), Ex(Nothing), Nxt().Text)
+      Accept(")")
+      If Accept("PERCENT") Then top = Nothing
     End If
     sb.Append(List(Function() SelItem(mark, aliases)))
-    If mark AndAlso Acc("INTO") Then into = Parts()
+    If mark AndAlso Accept("INTO") Then into = Parts()
     al = New List(Of String())
-    If Acc("FROM") Then sb.Append(" FROM " & FromClause(al))
-    If Acc("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
-    If Acc("GROUP") Then Exp("BY") : sb.Append(" GROUP BY " & List(Function() Ex(Nothing)))
-    If Acc("HAVING") Then sb.Append(" HAVING " & Ex(Nothing))
+    If Accept("FROM") Then sb.Append(" FROM " & FromClause(al))
+    If Accept("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
+    If Accept("GROUP") Then Expect("BY") : sb.Append(" GROUP BY " & List(Function() Ex(Nothing)))
+    If Accept("HAVING") Then sb.Append(" HAVING " & Ex(Nothing))
     Return Resolve(sb.ToString(), al)
   End Function
 
   Private Function SelItem(mark As Boolean, aliases As Dictionary(Of String, String())) As String
-    If Acc("*") Then Return "*"
-    If IsName() AndAlso Op(".", 1) Then
+    If Accept("*") Then Return "*"
+    If IsName() AndAlso IsOp(".", 1) Then
       Dim j = i, p = Parts()
       If p.Last() = "*" Then Return Q(p(p.Count - 2)) & ".*"
       i = j
     End If
     Dim al As String = Nothing, h As String = Nothing
-    If IsName() AndAlso Op("=", 1) Then al = Nxt().Text : i += 1
+    If IsName() AndAlso IsOp("=", 1) Then al = Nxt().Text : i += 1
     Dim e = Ex(h)
     If al Is Nothing Then al = AliasName()
     If Not mark OrElse (h IsNot Nothing AndAlso h.StartsWith("col:")) Then
@@ -665,47 +665,47 @@ Public Class Parser
   ' ---- expressions: each returns SQLite text and sets h to its T-SQL type when known
   Private Function Ex(ByRef h As String) As String
     Dim r = AndEx(h)
-    While Acc("OR") : r &= " OR " & AndEx(Nothing) : End While
+    While Accept("OR") : r &= " OR " & AndEx(Nothing) : End While
     Return r
   End Function
   Private Function AndEx(ByRef h As String) As String
     Dim r = NotEx(h)
-    While Acc("AND") : r &= " AND " & NotEx(Nothing) : End While
+    While Accept("AND") : r &= " AND " & NotEx(Nothing) : End While
     Return r
   End Function
   Private Function NotEx(ByRef h As String) As String
-    Return If(Acc("NOT"), "NOT " & NotEx(h), Pred(h))
+    Return If(Accept("NOT"), "NOT " & NotEx(h), Pred(h))
   End Function
   Private Function Pred(ByRef h As String) As String
-    If Acc("EXISTS") Then
-      Exp("(")
+    If Accept("EXISTS") Then
+      Expect("(")
       Dim q = Query(False)
-      Exp(")") : Return "EXISTS (" & q & ")"
+      Expect(")") : Return "EXISTS (" & q & ")"
     End If
     Dim l = Add(h), neg = ""
-    If Kw("NOT") AndAlso (Kw("LIKE", 1) OrElse Kw("IN", 1) OrElse Kw("BETWEEN", 1)) Then i += 1 : neg = "NOT "
-    If Pk().Kind = "o"c AndAlso {"=", "<>", "!=", "<", ">", "<=", ">=", "!<", "!>"}.Contains(Pk().Text) Then
+    If IsKeyword("NOT") AndAlso (IsKeyword("LIKE", 1) OrElse IsKeyword("IN", 1) OrElse IsKeyword("BETWEEN", 1)) Then i += 1 : neg = "NOT "
+    If Peek().Kind = "o"c AndAlso {"=", "<>", "!=", "<", ">", "<=", ">=", "!<", "!>"}.Contains(Peek().Text) Then
       Dim o = Nxt().Text
       Return l & " " & If(o = "!<", ">=", If(o = "!>", "<=", o)) & " " & Add(Nothing)
-    ElseIf Acc("LIKE") Then
-      Return l & " " & neg & "LIKE " & Add(Nothing) & If(Acc("ESCAPE"), " ESCAPE " & Add(Nothing), "")
-    ElseIf Acc("IN") Then
-      Exp("(")
-      Dim r = If(Kw("SELECT"), Query(False), List(Function() Ex(Nothing)))
-      Exp(")") : Return l & " " & neg & "IN (" & r & ")"
-    ElseIf Acc("BETWEEN") Then
+    ElseIf Accept("LIKE") Then
+      Return l & " " & neg & "LIKE " & Add(Nothing) & If(Accept("ESCAPE"), " ESCAPE " & Add(Nothing), "")
+    ElseIf Accept("IN") Then
+      Expect("(")
+      Dim r = If(IsKeyword("SELECT"), Query(False), List(Function() Ex(Nothing)))
+      Expect(")") : Return l & " " & neg & "IN (" & r & ")"
+    ElseIf Accept("BETWEEN") Then
       Dim a = Add(Nothing)
-      Exp("AND") : Return l & " " & neg & "BETWEEN " & a & " AND " & Add(Nothing)
-    ElseIf Acc("IS") Then
-      Dim n = Acc("NOT")
-      Exp("NULL") : Return l & " IS " & If(n, "NOT ", "") & "NULL"
+      Expect("AND") : Return l & " " & neg & "BETWEEN " & a & " AND " & Add(Nothing)
+    ElseIf Accept("IS") Then
+      Dim n = Accept("NOT")
+      Expect("NULL") : Return l & " IS " & If(n, "NOT ", "") & "NULL"
     End If
     Return l
   End Function
   ' + adds numbers and joins strings: decided here when both types are known, else by tplus at run time
   Private Function Add(ByRef h As String) As String
     Dim r = Mul(h)
-    While Op("+") OrElse Op("-")
+    While IsOp("+") OrElse IsOp("-")
       Dim o = Nxt().Text, h2 As String = Nothing, r2 = Mul(h2)
       If o = "-" OrElse (Kind(h) = 1 AndAlso Kind(h2) = 1) Then
         r = "(" & r & " " & o & " " & r2 & ")" : h = Arith(h, h2)
@@ -719,15 +719,15 @@ Public Class Parser
   End Function
   Private Function Mul(ByRef h As String) As String
     Dim r = Unary(h)
-    While Op("*") OrElse Op("/") OrElse Op("%")
+    While IsOp("*") OrElse IsOp("/") OrElse IsOp("%")
       Dim o = Nxt().Text, h2 As String = Nothing
       r = "(" & r & " " & o & " " & Unary(h2) & ")" : h = Arith(h, h2)
     End While
     Return r
   End Function
   Private Function Unary(ByRef h As String) As String
-    If Op("-") OrElse Op("~") Then Return Nxt().Text & Unary(h)
-    If Acc("+") Then Return Unary(h)
+    If IsOp("-") OrElse IsOp("~") Then Return Nxt().Text & Unary(h)
+    If Accept("+") Then Return Unary(h)
     Return Prim(h)
   End Function
 
@@ -759,15 +759,15 @@ Public Class Parser
         Return t.Text
       Case "o"c
         If t.Text <> "(" Then i -= 1 : Throw Syn()
-        Dim e = If(Kw("SELECT"), Query(False), Ex(h))
-        Exp(")") : Return "(" & e & ")"
+        Dim e = If(IsKeyword("SELECT"), Query(False), Ex(h))
+        Expect(")") : Return "(" & e & ")"
       Case "i"c, "q"c
         If t.Kind = "i"c AndAlso t.Upper = "NULL" Then Return "NULL"
         If t.Kind = "i"c AndAlso t.Upper = "CASE" Then Return CaseEx(h)
         If t.Kind = "i"c AndAlso t.Upper = "CURRENT_TIMESTAMP" Then h = "datetime" : Return "tgetdate()"
         i -= 1
         Dim p = Parts()
-        If Op("(") AndAlso t.Kind = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
+        If IsOp("(") AndAlso t.Kind = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
         h = "col:" & If(p.Count >= 2, p(p.Count - 2), "") & "." & p.Last()
         Return If(p.Count >= 2, Q(p(p.Count - 2)) & ".", "") & Q(p.Last())
     End Select
@@ -776,54 +776,54 @@ Public Class Parser
 
   Private Function CaseEx(ByRef h As String) As String
     Dim sb As New StringBuilder("CASE")
-    If Not Kw("WHEN") Then sb.Append(" " & Ex(Nothing))
-    While Acc("WHEN")
+    If Not IsKeyword("WHEN") Then sb.Append(" " & Ex(Nothing))
+    While Accept("WHEN")
       Dim th As String = Nothing
-      sb.Append(" WHEN " & Ex(Nothing)) : Exp("THEN") : sb.Append(" THEN " & Ex(th))
+      sb.Append(" WHEN " & Ex(Nothing)) : Expect("THEN") : sb.Append(" THEN " & Ex(th))
       If h Is Nothing Then h = Emb(th)
     End While
-    If Acc("ELSE") Then sb.Append(" ELSE " & Ex(Nothing))
-    Exp("END") : Return sb.Append(" END").ToString()
+    If Accept("ELSE") Then sb.Append(" ELSE " & Ex(Nothing))
+    Expect("END") : Return sb.Append(" END").ToString()
   End Function
 
   Private Function Func(n As String, ByRef h As String) As String
-    Exp("(")
+    Expect("(")
     Select Case n
       Case "COUNT", "COUNT_BIG"
         h = If(n = "COUNT", "int", "bigint")
-        If Acc("*") Then Exp(")") : Return "count(*)"
+        If Accept("*") Then Expect(")") : Return "count(*)"
       Case "CAST", "TRY_CAST", "CONVERT", "TRY_CONVERT"
         Dim hs As String = Nothing, ty As String, e As String, st = "NULL"
         If n.EndsWith("CAST") Then
-          e = Ex(hs) : Exp("AS") : ty = TypeName()
+          e = Ex(hs) : Expect("AS") : ty = TypeName()
         Else
-          ty = TypeName() : Exp(",") : e = Ex(hs)
-          If Acc(",") Then st = Ex(Nothing)
+          ty = TypeName() : Expect(",") : e = Ex(hs)
+          If Accept(",") Then st = Ex(Nothing)
         End If
-        Exp(")") : h = ty
+        Expect(")") : h = ty
         Return "tconv(" & e & ", " & Lit(ty) & ", " & st & ", " & Lit(If(Emb(hs), "")) & ")"
       Case "DATEADD", "DATEDIFF", "DATEPART"
         Dim pt = Lit(Nxt().Text), a = ""
-        Do : Exp(",") : a &= ", " & Ex(Nothing) : Loop Until Op(")")
-        Exp(")") : h = If(n = "DATEADD", "datetime", "int")
+        Do : Expect(",") : a &= ", " & Ex(Nothing) : Loop Until IsOp(")")
+        Expect(")") : h = If(n = "DATEADD", "datetime", "int")
         Return "t" & n.ToLowerInvariant() & "(" & pt & a & ")"
       Case "OBJECT_ID", "DB_ID"
         Dim v = CStr(ConstVal())
-        If Acc(",") Then ConstVal()
-        Exp(")") : h = "int"
+        If Accept(",") Then ConstVal()
+        Expect(")") : h = "int"
         If n = "DB_ID" Then Return "(SELECT dbid FROM " & Q(Engine.AttachDb(s, "master")) & ".__databases WHERE name = " & Lit(v) & ")"
         Return "(SELECT id FROM " & Engine.Catalog("sysobjects", "", "main", s.Db, s) & " WHERE name = " & Lit(v.Split("."c).Last().Trim("["c, "]"c)) & " COLLATE NOCASE)"
     End Select
-    Dim dist = If(Acc("DISTINCT"), "DISTINCT ", ""), args As New List(Of String), hs0 As String = Nothing
-    Acc("ALL")
-    If Not Op(")") Then
+    Dim dist = If(Accept("DISTINCT"), "DISTINCT ", ""), args As New List(Of String), hs0 As String = Nothing
+    Accept("ALL")
+    If Not IsOp(")") Then
       Do
         Dim ah As String = Nothing
         args.Add(Ex(ah))
         If args.Count = 1 Then hs0 = Emb(ah)
-      Loop While Acc(",")
+      Loop While Accept(",")
     End If
-    Exp(")")
+    Expect(")")
     Dim arg = Function(k As Integer) If(k < args.Count, args(k), "NULL"), all = dist & String.Join(", ", args)
     Select Case n
       Case "COUNT", "COUNT_BIG" : Return "count(" & all & ")"
