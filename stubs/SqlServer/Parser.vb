@@ -170,7 +170,7 @@ Public Class Parser
       Case "BEGIN" : Return BeginStmt()
       Case "SET" : Return SetStmt()
       Case "BACKUP", "RESTORE" : Return BackupStmt()
-      Case "PRINT" : i += 1 : Ex(Nothing) : Return Nothing
+      Case "PRINT" : i += 1 : Expr(Nothing) : Return Nothing
       Case "GO" : i += 1 : Return Nothing
       Case "COMMIT", "ROLLBACK"
         i += 1 : Accept("TRAN", "TRANSACTION", "WORK") : Return Nothing
@@ -197,7 +197,7 @@ Public Class Parser
     If Accept("VALUES") Then
       sb.Append(" VALUES " & List(Function()
                       Expect("(")
-                      Dim v = List(Function() Ex(Nothing))
+                      Dim v = List(Function() Expr(Nothing))
                       Expect(")") : Return "(" & v & ")"
                     End Function))
     ElseIf IsKeyword("SELECT") OrElse IsOp("(") Then
@@ -220,11 +220,11 @@ Public Class Parser
       Expect("SET")
       sb.Append(" SET " & List(Function()
                     Dim c = Parts().Last()
-                    Expect("=") : Return Q(c) & " = " & Ex(Nothing)
+                    Expect("=") : Return Q(c) & " = " & Expr(Nothing)
                   End Function))
       If Accept("FROM") Then sb.Append(" FROM " & FromClause(al))
     End If
-    If Accept("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
+    If Accept("WHERE") Then sb.Append(" WHERE " & Expr(Nothing))
     Dim sql = Clean(Resolve(sb.ToString(), al))
     Return Sub() s.SendDone(If(k = "UPDATE", &HC5, &HC4), Engine.Exec(s, sql))
   End Function
@@ -347,7 +347,7 @@ Public Class Parser
       ElseIf Accept("UNIQUE") Then
         opts.Append(" UNIQUE") : Accept("CLUSTERED", "NONCLUSTERED")
       ElseIf Accept("DEFAULT") Then
-        opts.Append(" DEFAULT (" & Clean(Ex(Nothing)) & ")")
+        opts.Append(" DEFAULT (" & Clean(Expr(Nothing)) & ")")
       ElseIf Accept("REFERENCES") Then
         SkipRefs()
       ElseIf Accept("CHECK") Then
@@ -471,7 +471,7 @@ Public Class Parser
 
   Private Function IfStmt() As Action
     i += 1
-    Dim c = Clean(Ex(Nothing)), a = Statement(), b = If(Accept("ELSE"), Statement(), Nothing)
+    Dim c = Clean(Expr(Nothing)), a = Statement(), b = If(Accept("ELSE"), Statement(), Nothing)
     Return Sub()
          Dim r = If(Engine.Truth(s, c), a, b)
          If r IsNot Nothing Then r()
@@ -575,7 +575,7 @@ Public Class Parser
         Exit Do
       End If
       Expect("JOIN") : sb.Append(" " & j & "JOIN " & Source(al))
-      If Accept("ON") Then sb.Append(" ON " & Ex(Nothing))
+      If Accept("ON") Then sb.Append(" ON " & Expr(Nothing))
     Loop
     Return sb.ToString()
   End Function
@@ -612,7 +612,7 @@ Public Class Parser
                              Dim a = aliases(Nxt().Text)
                              e = a(0) : h = a(1)
                            Else
-                             e = Ex(h)
+                             e = Expr(h)
                            End If
                            If Kind(h) = 2 Then e &= " COLLATE NOCASE"
                            If IsKeyword("ASC") OrElse IsKeyword("DESC") Then e &= " " & Nxt().Upper
@@ -627,7 +627,7 @@ Public Class Parser
     Dim sb As New StringBuilder("SELECT ")
     If Accept("DISTINCT") Then sb.Append("DISTINCT ") Else Accept("ALL")
     If Accept("TOP") Then
-      top = If(Accept("("), Ex(Nothing), Nxt().Text)
+      top = If(Accept("("), Expr(Nothing), Nxt().Text)
       Accept(")")
       If Accept("PERCENT") Then top = Nothing
     End If
@@ -635,9 +635,9 @@ Public Class Parser
     If mark AndAlso Accept("INTO") Then into = Parts()
     al = New List(Of String())
     If Accept("FROM") Then sb.Append(" FROM " & FromClause(al))
-    If Accept("WHERE") Then sb.Append(" WHERE " & Ex(Nothing))
-    If Accept("GROUP") Then Expect("BY") : sb.Append(" GROUP BY " & List(Function() Ex(Nothing)))
-    If Accept("HAVING") Then sb.Append(" HAVING " & Ex(Nothing))
+    If Accept("WHERE") Then sb.Append(" WHERE " & Expr(Nothing))
+    If Accept("GROUP") Then Expect("BY") : sb.Append(" GROUP BY " & List(Function() Expr(Nothing)))
+    If Accept("HAVING") Then sb.Append(" HAVING " & Expr(Nothing))
     Return Resolve(sb.ToString(), al)
   End Function
 
@@ -650,7 +650,7 @@ Public Class Parser
     End If
     Dim al As String = Nothing, h As String = Nothing
     If IsName() AndAlso IsOp("=", 1) Then al = Nxt().Text : i += 1
-    Dim e = Ex(h)
+    Dim e = Expr(h)
     If al Is Nothing Then al = AliasName()
     If Not mark OrElse (h IsNot Nothing AndAlso h.StartsWith("col:")) Then
       If al Is Nothing Then Return e
@@ -663,18 +663,18 @@ Public Class Parser
   End Function
 
   ' ---- expressions: each returns SQLite text and sets h to its T-SQL type when known
-  Private Function Ex(ByRef h As String) As String
-    Dim r = AndEx(h)
-    While Accept("OR") : r &= " OR " & AndEx(Nothing) : End While
+  Private Function Expr(ByRef h As String) As String
+    Dim r = AndExpr(h)
+    While Accept("OR") : r &= " OR " & AndExpr(Nothing) : End While
     Return r
   End Function
-  Private Function AndEx(ByRef h As String) As String
-    Dim r = NotEx(h)
-    While Accept("AND") : r &= " AND " & NotEx(Nothing) : End While
+  Private Function AndExpr(ByRef h As String) As String
+    Dim r = NotExpr(h)
+    While Accept("AND") : r &= " AND " & NotExpr(Nothing) : End While
     Return r
   End Function
-  Private Function NotEx(ByRef h As String) As String
-    Return If(Accept("NOT"), "NOT " & NotEx(h), Pred(h))
+  Private Function NotExpr(ByRef h As String) As String
+    Return If(Accept("NOT"), "NOT " & NotExpr(h), Pred(h))
   End Function
   Private Function Pred(ByRef h As String) As String
     If Accept("EXISTS") Then
@@ -691,7 +691,7 @@ Public Class Parser
       Return l & " " & neg & "LIKE " & Add(Nothing) & If(Accept("ESCAPE"), " ESCAPE " & Add(Nothing), "")
     ElseIf Accept("IN") Then
       Expect("(")
-      Dim r = If(IsKeyword("SELECT"), Query(False), List(Function() Ex(Nothing)))
+      Dim r = If(IsKeyword("SELECT"), Query(False), List(Function() Expr(Nothing)))
       Expect(")") : Return l & " " & neg & "IN (" & r & ")"
     ElseIf Accept("BETWEEN") Then
       Dim a = Add(Nothing)
@@ -759,11 +759,11 @@ Public Class Parser
         Return t.Text
       Case "o"c
         If t.Text <> "(" Then i -= 1 : Throw Syn()
-        Dim e = If(IsKeyword("SELECT"), Query(False), Ex(h))
+        Dim e = If(IsKeyword("SELECT"), Query(False), Expr(h))
         Expect(")") : Return "(" & e & ")"
       Case "i"c, "q"c
         If t.Kind = "i"c AndAlso t.Upper = "NULL" Then Return "NULL"
-        If t.Kind = "i"c AndAlso t.Upper = "CASE" Then Return CaseEx(h)
+        If t.Kind = "i"c AndAlso t.Upper = "CASE" Then Return CaseExpr(h)
         If t.Kind = "i"c AndAlso t.Upper = "CURRENT_TIMESTAMP" Then h = "datetime" : Return "tgetdate()"
         i -= 1
         Dim p = Parts()
@@ -774,15 +774,15 @@ Public Class Parser
     i -= 1 : Throw Syn()
   End Function
 
-  Private Function CaseEx(ByRef h As String) As String
+  Private Function CaseExpr(ByRef h As String) As String
     Dim sb As New StringBuilder("CASE")
-    If Not IsKeyword("WHEN") Then sb.Append(" " & Ex(Nothing))
+    If Not IsKeyword("WHEN") Then sb.Append(" " & Expr(Nothing))
     While Accept("WHEN")
       Dim th As String = Nothing
-      sb.Append(" WHEN " & Ex(Nothing)) : Expect("THEN") : sb.Append(" THEN " & Ex(th))
+      sb.Append(" WHEN " & Expr(Nothing)) : Expect("THEN") : sb.Append(" THEN " & Expr(th))
       If h Is Nothing Then h = Emb(th)
     End While
-    If Accept("ELSE") Then sb.Append(" ELSE " & Ex(Nothing))
+    If Accept("ELSE") Then sb.Append(" ELSE " & Expr(Nothing))
     Expect("END") : Return sb.Append(" END").ToString()
   End Function
 
@@ -795,16 +795,16 @@ Public Class Parser
       Case "CAST", "TRY_CAST", "CONVERT", "TRY_CONVERT"
         Dim hs As String = Nothing, ty As String, e As String, st = "NULL"
         If n.EndsWith("CAST") Then
-          e = Ex(hs) : Expect("AS") : ty = TypeName()
+          e = Expr(hs) : Expect("AS") : ty = TypeName()
         Else
-          ty = TypeName() : Expect(",") : e = Ex(hs)
-          If Accept(",") Then st = Ex(Nothing)
+          ty = TypeName() : Expect(",") : e = Expr(hs)
+          If Accept(",") Then st = Expr(Nothing)
         End If
         Expect(")") : h = ty
         Return "tconv(" & e & ", " & Lit(ty) & ", " & st & ", " & Lit(If(Emb(hs), "")) & ")"
       Case "DATEADD", "DATEDIFF", "DATEPART"
         Dim pt = Lit(Nxt().Text), a = ""
-        Do : Expect(",") : a &= ", " & Ex(Nothing) : Loop Until IsOp(")")
+        Do : Expect(",") : a &= ", " & Expr(Nothing) : Loop Until IsOp(")")
         Expect(")") : h = If(n = "DATEADD", "datetime", "int")
         Return "t" & n.ToLowerInvariant() & "(" & pt & a & ")"
       Case "OBJECT_ID", "DB_ID"
@@ -819,7 +819,7 @@ Public Class Parser
     If Not IsOp(")") Then
       Do
         Dim ah As String = Nothing
-        args.Add(Ex(ah))
+        args.Add(Expr(ah))
         If args.Count = 1 Then hs0 = Emb(ah)
       Loop While Accept(",")
     End If
