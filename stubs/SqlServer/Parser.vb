@@ -8,8 +8,8 @@ End Class
 
 Public Class Parser
   Private ReadOnly s As Session, src As String, tokens As New List(Of Token)
-  Private i As Integer, first As Boolean = True, inView As Boolean, into As List(Of String), tp As String, tn As String
-  Private Const Ph As Char = ChrW(2)
+  Private i As Integer, first As Boolean = True, inView As Boolean, into As List(Of String), refSchema As String, refName As String
+  Private Const Placeholder As Char = ChrW(2)
   Private Shared ReadOnly Starters As New HashSet(Of String)("SELECT INSERT UPDATE DELETE CREATE DROP ALTER USE EXEC EXECUTE IF ELSE BEGIN END SET DECLARE PRINT BACKUP RESTORE GO TRUNCATE COMMIT ROLLBACK RETURN".Split(" "c))
   Private Shared ReadOnly Reserved As New HashSet(Of String)(("FROM WHERE GROUP ORDER HAVING UNION EXCEPT INTERSECT ON JOIN INNER LEFT RIGHT FULL OUTER CROSS INTO AS AND OR NOT " &
     "IS IN LIKE BETWEEN WITH WHEN THEN CASE VALUES FOR OPTION COLLATE ASC DESC").Split(" "c).Concat(Starters))
@@ -119,13 +119,13 @@ Public Class Parser
   End Function
 
   Private Shared Function Emb(h As String) As String
-    Return If(h IsNot Nothing AndAlso h.StartsWith("col:"), Ph & h.Substring(4) & Ph, h)
+    Return If(h IsNot Nothing AndAlso h.StartsWith("col:"), Placeholder & h.Substring(4) & Placeholder, h)
   End Function
   Private Shared Function Clean(sql As String) As String
-    Return Regex.Replace(sql, Ph & "[^" & Ph & "]*" & Ph, "")
+    Return Regex.Replace(sql, Placeholder & "[^" & Placeholder & "]*" & Placeholder, "")
   End Function
   Private Shared Function Kind(h As String) As Integer ' 1 number, 2 string, 0 unknown
-    If h Is Nothing OrElse h.StartsWith("col:") OrElse h.Contains(Ph) Then Return 0
+    If h Is Nothing OrElse h.StartsWith("col:") OrElse h.Contains(Placeholder) Then Return 0
     Dim b = Fn.BaseType(h)
     If {"int", "bigint", "smallint", "tinyint", "bit", "float", "real", "decimal", "numeric", "money", "smallmoney"}.Contains(b) Then Return 1
     Return If({"char", "varchar", "nchar", "nvarchar", "text", "ntext"}.Contains(b), 2, 0)
@@ -184,7 +184,7 @@ Public Class Parser
     Dim q = Clean(Query(True))
     If into Is Nothing Then Return Sub() s.SendRS(Engine.Query(s, q))
     TableRef(into)
-    Dim pre = tp, nm = tn
+    Dim pre = refSchema, nm = refName
     Return Sub() Engine.SelectInto(s, q, pre, nm)
   End Function
 
@@ -215,7 +215,7 @@ Public Class Parser
     If k = "TRUNCATE" Then Expect("TABLE")
     If k = "DELETE" Then Accept("FROM")
     sb.Append(If(k = "UPDATE", "UPDATE ", "DELETE FROM ") & TableRef(Parts()))
-    Dim al As New List(Of String()) From {New String() {tn, tp, tn}}
+    Dim al As New List(Of String()) From {New String() {refName, refSchema, refName}}
     If k = "UPDATE" Then
       Expect("SET")
       sb.Append(" SET " & List(Function()
@@ -237,7 +237,7 @@ Public Class Parser
     Select Case Nxt().Upper
       Case "TABLE" : Return CreateTable()
       Case "VIEW"
-        Dim tr = TableRef(Parts()), pre = tp, nm = tn
+        Dim tr = TableRef(Parts()), pre = refSchema, nm = refName
         If IsOp("(") Then SkipParens()
         Expect("AS")
         inView = True ' a view names its tables without a schema: SQLite reads them in the view's own
@@ -250,7 +250,7 @@ Public Class Parser
       Case "INDEX"
         Dim ix = Ident()
         Expect("ON") : TableRef(Parts()) : Expect("(")
-        Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & Q(tp) & "." & Q(ix) & " ON " & Q(tn) & " (" & List(Function()
+        Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & Q(refSchema) & "." & Q(ix) & " ON " & Q(refName) & " (" & List(Function()
                                                                 Dim c = Q(Ident()) & If(Accept("DESC"), " DESC", "")
                                                                 Accept("ASC") : Return c
                                                               End Function) & ")"
@@ -379,7 +379,7 @@ Public Class Parser
         Case "DATABASE" : acts.Add(Sub() Engine.DropDb(s, p.Last()))
         Case "TABLE", "VIEW", "FUNCTION", "PROCEDURE", "PROC", "TRIGGER"
           TableRef(p)
-          Dim pre = tp, nm = tn
+          Dim pre = refSchema, nm = refName
           acts.Add(Sub() Engine.DropObj(s, pre, nm, If(k = "PROCEDURE", "PROC", k), ifEx))
         Case "INDEX"
           If Accept("ON") Then Parts()
@@ -532,14 +532,14 @@ Public Class Parser
   End Function
 
   ' ---- queries
-  ' A table or catalogue view; sets tp (schema, Nothing for a catalogue view) and tn (name).
+  ' A table or catalogue view; sets refSchema (schema, Nothing for a catalogue view) and refName (name).
   Private Function TableRef(p As List(Of String)) As String
-    tn = p.Last()
+    refName = p.Last()
     Dim sch = If(p.Count >= 2, p(p.Count - 2), ""), db = If(p.Count >= 3, p(p.Count - 3), "")
-    tp = If(db = "", "main", Engine.AttachDb(s, db))
-    Dim cat = Engine.Catalog(tn, sch, tp, If(db = "", s.Db, db), s)
-    If cat IsNot Nothing Then tp = Nothing : Return cat
-    Return If(inView AndAlso tp = "main", "", Q(tp) & ".") & Q(tn)
+    refSchema = If(db = "", "main", Engine.AttachDb(s, db))
+    Dim cat = Engine.Catalog(refName, sch, refSchema, If(db = "", s.Db, db), s)
+    If cat IsNot Nothing Then refSchema = Nothing : Return cat
+    Return If(inView AndAlso refSchema = "main", "", Q(refSchema) & ".") & Q(refName)
   End Function
 
   Private Function AliasName() As String
@@ -549,7 +549,7 @@ Public Class Parser
 
   Private Function Source(al As List(Of String())) As String
     Dim sql As String
-    tp = Nothing : tn = Nothing
+    refSchema = Nothing : refName = Nothing
     If Accept("(") Then
       sql = "(" & Query(False) & ")" : Expect(")")
     Else
@@ -557,8 +557,8 @@ Public Class Parser
     End If
     Dim a = AliasName()
     If IsKeyword("WITH") AndAlso IsOp("(", 1) Then i += 1 : SkipParens()
-    If a Is Nothing AndAlso tp Is Nothing Then a = tn
-    al.Add({If(a, tn), tp, tn})
+    If a Is Nothing AndAlso refSchema Is Nothing Then a = refName
+    al.Add({If(a, refName), refSchema, refName})
     Return sql & If(a IsNot Nothing, " AS " & Q(a), "")
   End Function
 
@@ -582,7 +582,7 @@ Public Class Parser
 
   ' Fills in the types of columns named Chr(2) & "alias.column" & Chr(2) from the FROM list al.
   Private Function Resolve(sql As String, al As List(Of String())) As String
-    Return Regex.Replace(sql, Ph & "([^" & Ph & "]*)" & Ph,
+    Return Regex.Replace(sql, Placeholder & "([^" & Placeholder & "]*)" & Placeholder,
       Function(m)
         Dim v = m.Groups(1).Value, k = v.LastIndexOf("."c), a = v.Substring(0, k)
         For Each f In al
