@@ -1,7 +1,7 @@
 ' Stands in for Microsoft SQL Server: the catalogue in master, databases as SQLite files, the
 ' system procedures, backup and restore, and running translated statements.
 Public Module Engine
-  Public ReadOnly Lk As New Object
+  Public ReadOnly Lock As New Object
   Private ReadOnly Conns As New Dictionary(Of String, SqliteConnection)(StringComparer.OrdinalIgnoreCase)
   Private Const UserObj = " name NOT LIKE 'sqlite!_%' ESCAPE '!' AND name NOT LIKE '!_!_%' ESCAPE '!'"
 
@@ -9,11 +9,11 @@ Public Module Engine
     Directory.CreateDirectory(DataDir)
     Dim isNew = Not File.Exists(Path.Combine(DataDir, "master.mdf"))
     Conns("master") = Open(Path.Combine(DataDir, "master.mdf"))
-    Run(M, "CREATE TABLE IF NOT EXISTS __databases(name nvarchar_128 COLLATE NOCASE PRIMARY KEY, filename nvarchar_260, dbid int, crdate datetime)")
-    Run(M, "CREATE TABLE IF NOT EXISTS __logins(name nvarchar_128 COLLATE NOCASE PRIMARY KEY, password nvarchar_128, dbname nvarchar_128)")
+    Run(Master, "CREATE TABLE IF NOT EXISTS __databases(name nvarchar_128 COLLATE NOCASE PRIMARY KEY, filename nvarchar_260, dbid int, crdate datetime)")
+    Run(Master, "CREATE TABLE IF NOT EXISTS __logins(name nvarchar_128 COLLATE NOCASE PRIMARY KEY, password nvarchar_128, dbname nvarchar_128)")
     If isNew Then
-      Run(M, "INSERT INTO __databases VALUES ('master', 'master.mdf', 1, @d)", "@d", Fn.Canon(Now))
-      Run(M, "INSERT INTO __logins VALUES ('sa', @p, 'master')", "@p", SaPassword)
+      Run(Master, "INSERT INTO __databases VALUES ('master', 'master.mdf', 1, @d)", "@d", Fn.Canon(Now))
+      Run(Master, "INSERT INTO __logins VALUES ('sa', @p, 'master')", "@p", SaPassword)
     End If
   End Sub
 
@@ -25,7 +25,7 @@ Public Module Engine
     Return c
   End Function
 
-  Public Function Q(n As String) As String
+  Public Function QuoteName(n As String) As String
     Return "`" & n.Replace("`", "``") & "`"
   End Function
 
@@ -61,13 +61,13 @@ Public Module Engine
   End Function
 
   ' ---- databases and logins
-  Private ReadOnly Property M As SqliteConnection
+  Private ReadOnly Property Master As SqliteConnection
     Get
       Return Conns("master")
     End Get
   End Property
   Public Function DbName(n As String) As String
-    Return CStr(Scalar(M, "SELECT name FROM __databases WHERE name = @n", "@n", n))
+    Return CStr(Scalar(Master, "SELECT name FROM __databases WHERE name = @n", "@n", n))
   End Function
   Private Function Need(n As String) As String
     Dim r = DbName(n)
@@ -75,18 +75,18 @@ Public Module Engine
     Return r
   End Function
   Public Function DbFile(n As String) As String
-    Return Path.Combine(DataDir, CStr(Scalar(M, "SELECT filename FROM __databases WHERE name = @n", "@n", n)))
+    Return Path.Combine(DataDir, CStr(Scalar(Master, "SELECT filename FROM __databases WHERE name = @n", "@n", n)))
   End Function
   Private Function LogFile(f As String) As String
     Return Path.Combine(Path.GetDirectoryName(f), Path.GetFileNameWithoutExtension(f) & "_log.ldf")
   End Function
   Public Function CheckLogin(u As String, p As String) As String
-    Dim r = Rows(M, "SELECT password, dbname FROM __logins WHERE name = @n", "@n", u)
+    Dim r = Rows(Master, "SELECT password, dbname FROM __logins WHERE name = @n", "@n", u)
     Return If(r.Count = 1 AndAlso CStr(r(0)(0)) = p, CStr(r(0)(1)), Nothing)
   End Function
   Public Sub CreateLogin(s As Session, n As String, p As String, db As String)
-    If Scalar(M, "SELECT 1 FROM __logins WHERE name = @n", "@n", n) IsNot Nothing Then Throw New SqlErr(15025, "The server principal '" & n & "' already exists.")
-    Run(M, "INSERT INTO __logins VALUES (@n, @p, @d)", "@n", n, "@p", p, "@d", If(db, "master"))
+    If Scalar(Master, "SELECT 1 FROM __logins WHERE name = @n", "@n", n) IsNot Nothing Then Throw New SqlErr(15025, "The server principal '" & n & "' already exists.")
+    Run(Master, "INSERT INTO __logins VALUES (@n, @p, @d)", "@n", n, "@p", p, "@d", If(db, "master"))
     s.SendDone()
   End Sub
 
@@ -106,7 +106,7 @@ Public Module Engine
     Conn(r)
     Dim n = If(r.Equals("main", StringComparison.OrdinalIgnoreCase) OrElse r.Equals("temp", StringComparison.OrdinalIgnoreCase), "db " & r, r)
     If Not s.Attached.Any(Function(a) a.Item1 Is c AndAlso a.Item2 = n) Then
-      Run(c, "ATTACH DATABASE @f AS " & Q(n), "@f", DbFile(r))
+      Run(c, "ATTACH DATABASE @f AS " & QuoteName(n), "@f", DbFile(r))
       s.Attached.Add(Tuple.Create(c, n))
     End If
     Return n
@@ -114,7 +114,7 @@ Public Module Engine
   Public Sub DetachAll(s As Session)
     For Each a In s.Attached
       Try
-        Run(a.Item1, "DETACH DATABASE " & Q(a.Item2))
+        Run(a.Item1, "DETACH DATABASE " & QuoteName(a.Item2))
       Catch
       End Try
     Next
@@ -138,14 +138,14 @@ Public Module Engine
     s.Db = r : s.EnvDb(r, old) : s.SendDone()
   End Sub
 
-  Private Function Exists(n As String) As SqlErr
+  Private Function DupDb(n As String) As SqlErr
     Return New SqlErr(1801, "Database '" & n & "' already exists. Choose a different database name.")
   End Function
   Private Function NoDb(n As String) As SqlErr
     Return New SqlErr(15010, "The database '" & n & "' does not exist. Supply a valid database name. To see available databases, use sys.databases.")
   End Function
   Public Sub CreateDb(s As Session, n As String, f As String)
-    If DbName(n) IsNot Nothing Then Throw Exists(n)
+    If DbName(n) IsNot Nothing Then Throw DupDb(n)
     f = MapPath(If(f, n & ".mdf"))
     If Not Directory.Exists(Path.GetDirectoryName(f)) Then f = Path.Combine(DataDir, Path.GetFileName(f))
     If File.Exists(f) Then Throw New SqlErr(5170, "Cannot create file '" & f & "' because it already exists. Change the file path or the file name, and retry the operation.")
@@ -153,11 +153,11 @@ Public Module Engine
     Register(n, f) : s.SendDone()
   End Sub
   Private Sub Register(n As String, f As String)
-    Run(M, "INSERT INTO __databases VALUES (@n, @f, (SELECT max(dbid) + 1 FROM __databases), @d)", "@n", n,
+    Run(Master, "INSERT INTO __databases VALUES (@n, @f, (SELECT max(dbid) + 1 FROM __databases), @d)", "@n", n,
       "@f", If(Path.GetDirectoryName(f) = DataDir, Path.GetFileName(f), f), "@d", Fn.Canon(Now))
   End Sub
   Private Sub Unregister(n As String)
-    Run(M, "DELETE FROM __databases WHERE name = @n", "@n", n)
+    Run(Master, "DELETE FROM __databases WHERE name = @n", "@n", n)
   End Sub
   Public Sub DropDb(s As Session, n As String)
     Dim r = DbName(n)
@@ -239,13 +239,13 @@ Public Module Engine
 
   ' SELECT ... INTO: the result's columns and types make the new table, then its rows go in.
   Public Sub SelectInto(s As Session, sql As String, pre As String, tbl As String)
-    Dim r = Query(s, sql), c = Conn(s.Db), t = Q(pre) & "." & Q(tbl), idn = False
+    Dim r = Query(s, sql), c = Conn(s.Db), t = QuoteName(pre) & "." & QuoteName(tbl), idn = False
     If ObjType(s, pre, tbl) IsNot Nothing Then Throw New SqlErr(2714, "There is already an object named '" & tbl & "' in the database.")
     Dim cols = r.Names.Select(Function(n, k)
                    Dim ty = r.Types(k)
-                   If ty.EndsWith(" identity") AndAlso Not idn Then idn = True : Return Q(n) & " INTEGER PRIMARY KEY AUTOINCREMENT"
+                   If ty.EndsWith(" identity") AndAlso Not idn Then idn = True : Return QuoteName(n) & " INTEGER PRIMARY KEY AUTOINCREMENT"
                    ty = ty.Replace(" identity", "")
-                   Return Q(n) & " " & Enc(ty) & If(IsText(Fn.BaseType(ty)), " COLLATE NOCASE", "")
+                   Return QuoteName(n) & " " & Enc(ty) & If(IsText(Fn.BaseType(ty)), " COLLATE NOCASE", "")
                  End Function)
     Run(c, "CREATE TABLE " & t & " (" & String.Join(", ", cols) & ")")
     Run(c, "BEGIN")
@@ -260,8 +260,8 @@ Public Module Engine
   End Sub
 
   Public Function ObjType(s As Session, pre As String, n As String) As String
-    Return CStr(If(Scalar(Conn(s.Db), "SELECT type FROM " & Q(pre) & ".sqlite_master WHERE name = @n COLLATE NOCASE", "@n", n),
-           Scalar(Conn(s.Db), "SELECT type FROM " & Q(pre) & ".__sql WHERE name = @n", "@n", n)))
+    Return CStr(If(Scalar(Conn(s.Db), "SELECT type FROM " & QuoteName(pre) & ".sqlite_master WHERE name = @n COLLATE NOCASE", "@n", n),
+           Scalar(Conn(s.Db), "SELECT type FROM " & QuoteName(pre) & ".__sql WHERE name = @n", "@n", n)))
   End Function
   Private Function Dup(n As String) As SqlErr
     Return New SqlErr(2714, "There is already an object named '" & n & "' in the database.")
@@ -269,7 +269,7 @@ Public Module Engine
   Public Sub CreateView(s As Session, pre As String, n As String, sql As String, text As String)
     If ObjType(s, pre, n) IsNot Nothing Then Throw Dup(n)
     Exec(s, sql)
-    Run(Conn(s.Db), "INSERT INTO " & Q(pre) & ".__sql VALUES (@n, 'V', @t)", "@n", n, "@t", text)
+    Run(Conn(s.Db), "INSERT INTO " & QuoteName(pre) & ".__sql VALUES (@n, 'V', @t)", "@n", n, "@t", text)
     s.SendDone()
   End Sub
   Public Sub SaveObj(s As Session, n As String, type As String, text As String)
@@ -283,8 +283,8 @@ Public Module Engine
       If ifEx Then Return
       Throw New SqlErr(3701, "Cannot drop the " & If(kind = "PROC", "procedure", kind.ToLowerInvariant()) & " '" & n & "', because it does not exist or you do not have permission.")
     End If
-    If t = "table" OrElse t = "view" Then Run(c, "DROP " & t & " " & Q(pre) & "." & Q(n))
-    Run(c, "DELETE FROM " & Q(pre) & ".__sql WHERE name = @n", "@n", n)
+    If t = "table" OrElse t = "view" Then Run(c, "DROP " & t & " " & QuoteName(pre) & "." & QuoteName(n))
+    Run(c, "DELETE FROM " & QuoteName(pre) & ".__sql WHERE name = @n", "@n", n)
     s.SendDone()
   End Sub
 
@@ -311,13 +311,13 @@ Public Module Engine
       Case "sp_helptext" : HelpText(s, ObjName(arg(0, "@objname")))
       Case "sp_databases"
         Dim r = NewRS("DATABASE_NAME|nvarchar(128);DATABASE_SIZE|int;REMARKS|varchar(254)")
-        For Each d In Rows(M, "SELECT name FROM __databases ORDER BY name")
+        For Each d In Rows(Master, "SELECT name FROM __databases ORDER BY name")
           r.Rows.Add({d(0), SizeOf(DbFile(CStr(d(0)))) \ 1024, Nothing})
         Next
         s.SendRS(r)
       Case "sp_attach_db"
         Dim n = arg(0, "@dbname"), f = MapPath(arg(1, "@filename1"))
-        If DbName(n) IsNot Nothing Then Throw Exists(n)
+        If DbName(n) IsNot Nothing Then Throw DupDb(n)
         If Not File.Exists(f) Then Throw New SqlErr(5120, "Unable to open the physical file """ & f & """. Operating system error 2: ""2(The system cannot find the file specified.)"".")
         Try
           Using c = Open(f)
@@ -336,7 +336,7 @@ Public Module Engine
 
   Private Sub HelpDb(s As Session, n As String)
     Dim r = NewRS("name|nvarchar(128);db_size|nvarchar(13);owner|nvarchar(128);dbid|smallint;created|nvarchar(11);status|nvarchar(600);compatibility_level|tinyint")
-    For Each d In Rows(M, "SELECT name, dbid, crdate FROM __databases WHERE @n IS NULL OR name = @n ORDER BY name", "@n", n)
+    For Each d In Rows(Master, "SELECT name, dbid, crdate FROM __databases WHERE @n IS NULL OR name = @n ORDER BY name", "@n", n)
       r.Rows.Add({d(0), (SizeOf(DbFile(CStr(d(0)))) / 1048576.0).ToString("0.00", CultureInfo.InvariantCulture).PadLeft(10) & " MB", "sa", d(1),
             Fn.Conv(d(2), "nvarchar(11)", Nothing, ""), "Status=ONLINE, Updateability=READ_WRITE, UserAccess=MULTI_USER, Recovery=SIMPLE, Version=706, " &
             "Collation=SQL_Latin1_General_CP1_CI_AS, SQLSortOrder=52, IsAutoCreateStatistics, IsAutoUpdateStatistics", 110L})
@@ -391,14 +391,14 @@ Public Module Engine
 
   ' Text of a catalogue view seen through the schema pre (main or an attached database), or Nothing.
   Public Function Catalog(n As String, sch As String, pre As String, db As String, s As Session) As String
-    Dim p = Q(pre) & ".", u = n.ToUpperInvariant(), sc = sch.ToUpperInvariant(), vu = "CASE type WHEN 'view' THEN 'V' ELSE 'U' END"
+    Dim p = QuoteName(pre) & ".", u = n.ToUpperInvariant(), sc = sch.ToUpperInvariant(), vu = "CASE type WHEN 'view' THEN 'V' ELSE 'U' END"
     Dim objs = "SELECT name, rowid AS id, rowid AS object_id, " & vu & " AS xtype, " & vu & " AS type, CASE type WHEN 'view' THEN 'VIEW' ELSE 'USER_TABLE' END AS type_desc, 1 AS uid, 1 AS schema_id FROM " & p &
          "sqlite_master WHERE type IN ('table', 'view') AND" & UserObj & " UNION ALL SELECT name, 1000000 + rowid, 1000000 + rowid, type, type, type, 1, 1 FROM " & p & "__sql WHERE type <> 'V'"
     Dim info = "SELECT " & Lit(db) & " AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, "
     If u = "SYSOBJECTS" OrElse (sc = "SYS" AndAlso u = "OBJECTS") Then Return "(" & objs & ")"
     If sc = "SYS" AndAlso (u = "TABLES" OrElse u = "VIEWS") Then Return "(SELECT * FROM (" & objs & ") WHERE type = '" & u(0).ToString().Replace("T", "U") & "')"
     If u = "SYSDATABASES" OrElse (sc = "SYS" AndAlso u = "DATABASES") Then
-      Return "(SELECT name, dbid, dbid AS database_id, filename, crdate, crdate AS create_date, 'ONLINE' AS state_desc FROM " & Q(AttachDb(s, "master")) & ".__databases)"
+      Return "(SELECT name, dbid, dbid AS database_id, filename, crdate, crdate AS create_date, 'ONLINE' AS state_desc FROM " & QuoteName(AttachDb(s, "master")) & ".__databases)"
     End If
     If sc = "INFORMATION_SCHEMA" AndAlso u = "TABLES" Then Return "(" & info & "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM " & p & "sqlite_master WHERE type IN ('table', 'view') AND" & UserObj & ")"
     If sc = "INFORMATION_SCHEMA" AndAlso u = "VIEWS" Then Return "(" & info & "text AS VIEW_DEFINITION FROM " & p & "__sql WHERE type = 'V')"

@@ -192,7 +192,7 @@ Public Class Parser
     i += 1 : Accept("INTO")
     Dim sb As New StringBuilder("INSERT INTO " & TableRef(Parts()))
     If IsOp("(") AndAlso Not IsKeyword("SELECT", 1) Then
-      i += 1 : sb.Append(" (" & List(Function() Q(Parts().Last())) & ")") : Expect(")")
+      i += 1 : sb.Append(" (" & List(Function() QuoteName(Parts().Last())) & ")") : Expect(")")
     End If
     If Accept("VALUES") Then
       sb.Append(" VALUES " & List(Function()
@@ -220,7 +220,7 @@ Public Class Parser
       Expect("SET")
       sb.Append(" SET " & List(Function()
                     Dim c = Parts().Last()
-                    Expect("=") : Return Q(c) & " = " & Expr(Nothing)
+                    Expect("=") : Return QuoteName(c) & " = " & Expr(Nothing)
                   End Function))
       If Accept("FROM") Then sb.Append(" FROM " & FromClause(al))
     End If
@@ -250,8 +250,8 @@ Public Class Parser
       Case "INDEX"
         Dim ix = Ident()
         Expect("ON") : TableRef(Parts()) : Expect("(")
-        Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & Q(refSchema) & "." & Q(ix) & " ON " & Q(refName) & " (" & List(Function()
-                                                                Dim c = Q(Ident()) & If(Accept("DESC"), " DESC", "")
+        Dim sql = "CREATE " & If(uq, "UNIQUE ", "") & "INDEX " & QuoteName(refSchema) & "." & QuoteName(ix) & " ON " & QuoteName(refName) & " (" & List(Function()
+                                                                Dim c = QuoteName(Ident()) & If(Accept("DESC"), " DESC", "")
                                                                 Accept("ASC") : Return c
                                                               End Function) & ")"
         Expect(")") : SkipOptions()
@@ -311,7 +311,7 @@ Public Class Parser
         If k <> "UNIQUE" Then Expect("KEY")
         Accept("CLUSTERED", "NONCLUSTERED") : Expect("(")
         Dim c = List(Function()
-                Dim x = Q(Ident())
+                Dim x = QuoteName(Ident())
                 Accept("ASC", "DESC") : Return x
               End Function)
         Expect(")")
@@ -319,7 +319,7 @@ Public Class Parser
         SkipOptions()
       Else
         Dim c = ColDef()
-        If c(2) = "1" Then idn = Q(c(0))
+        If c(2) = "1" Then idn = QuoteName(c(0))
         defs.Add(c(1))
       End If
     Loop While Accept(",")
@@ -357,7 +357,7 @@ Public Class Parser
       End If
     Loop
     Dim t = If(isId, "INTEGER PRIMARY KEY AUTOINCREMENT", Engine.Enc(ty) & If(pk, " PRIMARY KEY", ""))
-    Return {n, Q(n) & " " & t & opts.ToString() & If(Engine.IsText(Fn.BaseType(ty)), " COLLATE NOCASE", ""), If(isId, "1", "0")}
+    Return {n, QuoteName(n) & " " & t & opts.ToString() & If(Engine.IsText(Fn.BaseType(ty)), " COLLATE NOCASE", ""), If(isId, "1", "0")}
   End Function
 
   Private Function TypeName(Optional defLen As Boolean = True) As String
@@ -383,7 +383,7 @@ Public Class Parser
           acts.Add(Sub() Engine.DropObj(s, pre, nm, If(k = "PROCEDURE", "PROC", k), ifEx))
         Case "INDEX"
           If Accept("ON") Then Parts()
-          acts.Add(Ddl("DROP INDEX " & If(ifEx, "IF EXISTS ", "") & Q(p.Last())))
+          acts.Add(Ddl("DROP INDEX " & If(ifEx, "IF EXISTS ", "") & QuoteName(p.Last())))
         Case Else : Throw Syn()
       End Select
     Loop While Accept(",")
@@ -419,7 +419,7 @@ Public Class Parser
       Loop While Accept(",")
     Else
       Expect("DROP") : Accept("COLUMN")
-      Do : sqls.Add("ALTER TABLE " & tr & " DROP COLUMN " & Q(Ident())) : Loop While Accept(",")
+      Do : sqls.Add("ALTER TABLE " & tr & " DROP COLUMN " & QuoteName(Ident())) : Loop While Accept(",")
     End If
     Return Sub()
          sqls.ForEach(Sub(x) Engine.Exec(s, x))
@@ -539,7 +539,7 @@ Public Class Parser
     refSchema = If(db = "", "main", Engine.AttachDb(s, db))
     Dim cat = Engine.Catalog(refName, sch, refSchema, If(db = "", s.Db, db), s)
     If cat IsNot Nothing Then refSchema = Nothing : Return cat
-    Return If(inView AndAlso refSchema = "main", "", Q(refSchema) & ".") & Q(refName)
+    Return If(inView AndAlso refSchema = "main", "", QuoteName(refSchema) & ".") & QuoteName(refName)
   End Function
 
   Private Function AliasName() As String
@@ -559,7 +559,7 @@ Public Class Parser
     If IsKeyword("WITH") AndAlso IsOp("(", 1) Then i += 1 : SkipParens()
     If a Is Nothing AndAlso refSchema Is Nothing Then a = refName
     al.Add({If(a, refName), refSchema, refName})
-    Return sql & If(a IsNot Nothing, " AS " & Q(a), "")
+    Return sql & If(a IsNot Nothing, " AS " & QuoteName(a), "")
   End Function
 
   Private Function FromClause(al As List(Of String())) As String
@@ -645,7 +645,7 @@ Public Class Parser
     If Accept("*") Then Return "*"
     If IsName() AndAlso IsOp(".", 1) Then
       Dim j = i, p = Parts()
-      If p.Last() = "*" Then Return Q(p(p.Count - 2)) & ".*"
+      If p.Last() = "*" Then Return QuoteName(p(p.Count - 2)) & ".*"
       i = j
     End If
     Dim al As String = Nothing, h As String = Nothing
@@ -654,10 +654,10 @@ Public Class Parser
     If al Is Nothing Then al = AliasName()
     If Not mark OrElse (h IsNot Nothing AndAlso h.StartsWith("col:")) Then
       If al Is Nothing Then Return e
-      If mark Then aliases(al) = {Q(al), h}
-      Return e & " AS " & Q(al)
+      If mark Then aliases(al) = {QuoteName(al), h}
+      Return e & " AS " & QuoteName(al)
     End If
-    Dim emitted = Q(If(al, "") & ChrW(1) & If(h, ""))
+    Dim emitted = QuoteName(If(al, "") & ChrW(1) & If(h, ""))
     If al IsNot Nothing Then aliases(al) = {emitted, h}
     Return e & " AS " & emitted
   End Function
@@ -769,7 +769,7 @@ Public Class Parser
         Dim p = Parts()
         If IsOp("(") AndAlso t.Kind = "i"c Then Return Func(p.Last().ToUpperInvariant(), h)
         h = "col:" & If(p.Count >= 2, p(p.Count - 2), "") & "." & p.Last()
-        Return If(p.Count >= 2, Q(p(p.Count - 2)) & ".", "") & Q(p.Last())
+        Return If(p.Count >= 2, QuoteName(p(p.Count - 2)) & ".", "") & QuoteName(p.Last())
     End Select
     i -= 1 : Throw Syn()
   End Function
@@ -811,7 +811,7 @@ Public Class Parser
         Dim v = CStr(ConstVal())
         If Accept(",") Then ConstVal()
         Expect(")") : h = "int"
-        If n = "DB_ID" Then Return "(SELECT dbid FROM " & Q(Engine.AttachDb(s, "master")) & ".__databases WHERE name = " & Lit(v) & ")"
+        If n = "DB_ID" Then Return "(SELECT dbid FROM " & QuoteName(Engine.AttachDb(s, "master")) & ".__databases WHERE name = " & Lit(v) & ")"
         Return "(SELECT id FROM " & Engine.Catalog("sysobjects", "", "main", s.Db, s) & " WHERE name = " & Lit(v.Split("."c).Last().Trim("["c, "]"c)) & " COLLATE NOCASE)"
     End Select
     Dim dist = If(Accept("DISTINCT"), "DISTINCT ", ""), args As New List(Of String), hs0 As String = Nothing

@@ -122,7 +122,7 @@ Public Class Session
     Dim pw = Encoding.Unicode.GetString(m.Skip(BitConverter.ToUInt16(m, 44)).Take(2 * BitConverter.ToUInt16(m, 46)).Select(Function(b) CByte((((b Xor &HA5) << 4) Or ((b Xor &HA5) >> 4)) And 255)).ToArray())
     User = fld(1)
     Dim want = fld(8), e As SqlErr = Nothing
-    SyncLock Engine.Lk
+    SyncLock Engine.Lock
       Dim def = Engine.CheckLogin(User, pw)
       If def IsNot Nothing Then
         Db = Engine.DbName(If(want = "", def, want))
@@ -200,7 +200,7 @@ Public Class Session
 
   ' Runs one batch; the first error ends it.
   Private Sub Exec(sql As String)
-    SyncLock Engine.Lk
+    SyncLock Engine.Lock
       Try
         Dim ps As New Parser(Me, sql)
         While Not ps.AtEnd()
