@@ -20,11 +20,11 @@ End Class
 
 Public Class Session
   Private ReadOnly cli As TcpClient, ns As NetworkStream
-  Private o As New MemoryStream, pkt As Integer = 4096, tdsVer As UInteger, inRpc As Boolean
+  Private output As New MemoryStream, packetSize As Integer = 4096, tdsVer As UInteger, inRpc As Boolean
   Public Db As String = "master", LoginDb As String = "master", User As String = ""
   Public Params As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase), PTypes As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
   Public Attached As New List(Of Tuple(Of SqliteConnection, String))
-  Private Shared ReadOnly Coll As Byte() = {9, 4, &HD0, 0, &H34} ' SQL_Latin1_General_CP1_CI_AS
+  Private Shared ReadOnly Collation As Byte() = {9, 4, &HD0, 0, &H34} ' SQL_Latin1_General_CP1_CI_AS
 
   Public Sub New(c As TcpClient)
     cli = c : ns = c.GetStream()
@@ -37,7 +37,7 @@ Public Class Session
         If m Is Nothing Then Exit Do
         Select Case typ
           Case 18 ' PRELOGIN: version 11.0.2100, encryption not supported, no MARS
-            W(0, 0, 21, 0, 6, 1, 0, 27, 0, 1, 2, 0, 28, 0, 1, 4, 0, 29, 0, 1, &HFF, 11, 0, 8, 52, 0, 0, 2, 0, 0) : Flush()
+            Write(0, 0, 21, 0, 6, 1, 0, 27, 0, 1, 2, 0, 28, 0, 1, 4, 0, 29, 0, 1, &HFF, 11, 0, 8, 52, 0, 0, 2, 0, 0) : Flush()
           Case 16 : If Not Login(m) Then Exit Do
           Case 1, 3
             If (st And &H18) <> 0 Then Db = LoginDb ' reset connection
@@ -75,49 +75,49 @@ Public Class Session
   End Function
 
   Private Sub Flush()
-    Dim d = o.ToArray(), p = 0, id = 1
-    o = New MemoryStream
+    Dim d = output.ToArray(), p = 0, id = 1
+    output = New MemoryStream
     Do
-      Dim n = Math.Min(pkt - 8, d.Length - p)
+      Dim n = Math.Min(packetSize - 8, d.Length - p)
       ns.Write({4, CByte(If(p + n >= d.Length, 1, 0)), CByte((n + 8) >> 8), CByte((n + 8) And 255), 0, 51, CByte(id And 255), 0}, 0, 8)
       ns.Write(d, p, n) : p += n : id += 1
     Loop While p < d.Length
   End Sub
 
   ' ---- writing
-  Private Sub W(ParamArray b As Byte())
-    o.Write(b, 0, b.Length)
+  Private Sub Write(ParamArray b As Byte())
+    output.Write(b, 0, b.Length)
   End Sub
-  Private Sub W16(v As Integer)
-    W(CByte(v And 255), CByte((v >> 8) And 255))
+  Private Sub Write16(v As Integer)
+    Write(CByte(v And 255), CByte((v >> 8) And 255))
   End Sub
-  Private Sub W32(v As Long)
-    W(BitConverter.GetBytes(CUInt(v And &HFFFFFFFFL)))
+  Private Sub Write32(v As Long)
+    Write(BitConverter.GetBytes(CUInt(v And &HFFFFFFFFL)))
   End Sub
-  Private Shared Function BV(s As String) As Byte() ' B_VARCHAR
+  Private Shared Function BVarChar(s As String) As Byte() ' B_VARCHAR
     Return {CByte(s.Length)}.Concat(Encoding.Unicode.GetBytes(s)).ToArray()
   End Function
   Private Sub Tok(t As Byte, ParamArray parts As Byte()()) ' a token with a USHORT length
     Dim b = parts.SelectMany(Function(x) x).ToArray()
-    W(t) : W16(b.Length) : W(b)
+    Write(t) : Write16(b.Length) : Write(b)
   End Sub
   Public Sub EnvDb(newDb As String, old As String)
-    Tok(&HE3, {1}, BV(newDb), BV(old))
+    Tok(&HE3, {1}, BVarChar(newDb), BVarChar(old))
   End Sub
   Private Sub Done(t As Byte, st As Integer, cmd As Integer, n As Long)
-    W(t) : W16(st) : W16(cmd) : W(BitConverter.GetBytes(n))
+    Write(t) : Write16(st) : Write16(cmd) : Write(BitConverter.GetBytes(n))
   End Sub
   Public Sub SendDone(Optional cmd As Integer = 0, Optional n As Long = -1)
     Done(If(inRpc, &HFF, &HFD), If(n >= 0, &H11, 1), cmd, Math.Max(n, 0))
   End Sub
   Private Sub SendErr(e As SqlErr)
-    Tok(&HAA, BitConverter.GetBytes(e.Number), {1, e.Cls}, BitConverter.GetBytes(CShort(e.Message.Length)), Encoding.Unicode.GetBytes(e.Message), BV("SQLSTANDIN"), {0}, BitConverter.GetBytes(1))
+    Tok(&HAA, BitConverter.GetBytes(e.Number), {1, e.Cls}, BitConverter.GetBytes(CShort(e.Message.Length)), Encoding.Unicode.GetBytes(e.Message), BVarChar("SQLSTANDIN"), {0}, BitConverter.GetBytes(1))
   End Sub
 
   ' LOGIN7: the SQL login checked against master, then the database, collation, packet size and LOGINACK.
   Private Function Login(m As Byte()) As Boolean
     tdsVer = BitConverter.ToUInt32(m, 4)
-    pkt = Math.Max(512, Math.Min(32767, BitConverter.ToInt32(m, 8)))
+    packetSize = Math.Max(512, Math.Min(32767, BitConverter.ToInt32(m, 8)))
     Dim fld = Function(k As Integer) Encoding.Unicode.GetString(m, BitConverter.ToUInt16(m, 36 + 4 * k), 2 * BitConverter.ToUInt16(m, 38 + 4 * k))
     Dim pw = Encoding.Unicode.GetString(m.Skip(BitConverter.ToUInt16(m, 44)).Take(2 * BitConverter.ToUInt16(m, 46)).Select(Function(b) CByte((((b Xor &HA5) << 4) Or ((b Xor &HA5) >> 4)) And 255)).ToArray())
     User = fld(1)
@@ -133,10 +133,10 @@ Public Class Session
     If e IsNot Nothing Then SendErr(e) : Done(&HFD, 2, 0, 0) : Flush() : Return False
     LoginDb = Db
     EnvDb(Db, "master")
-    Tok(&HE3, {7, 5}, Coll, {0})
-    Tok(&HE3, {4}, BV(CStr(pkt)), BV("4096"))
+    Tok(&HE3, {7, 5}, Collation, {0})
+    Tok(&HE3, {4}, BVarChar(CStr(packetSize)), BVarChar("4096"))
     Dim v = BitConverter.GetBytes(Math.Min(tdsVer, &H74000004UI)).Reverse().ToArray()
-    Tok(&HAD, {1}, v, BV("Microsoft SQL Server"), {11, 0, 8, 52})
+    Tok(&HAD, {1}, v, BVarChar("Microsoft SQL Server"), {11, 0, 8, 52})
     Done(&HFD, 0, 0, 0) : Flush()
     Return True
   End Function
@@ -207,7 +207,7 @@ Public Class Session
           Dim a = ps.Statement()
           If a IsNot Nothing Then a()
         End While
-        If inRpc Then W(&H79) : W32(0) ' RETURNSTATUS 0
+        If inRpc Then Write(&H79) : Write32(0) ' RETURNSTATUS 0
         Done(If(inRpc, &HFE, &HFD), 0, 0, 0)
       Catch ex As Exception
         SendErr(Engine.MapErr(ex))
@@ -221,78 +221,78 @@ Public Class Session
 
   ' ---- results: COLMETADATA, ROWs and DONE; strings over 4000 characters or of max size go as PLP
   Public Sub SendRS(r As RS)
-    Dim n = r.Names.Count, start = o.Position, ty = r.Types.Select(AddressOf Fn.BaseType).ToArray(), ml(n - 1) As Integer
-    W(&H81) : W16(n)
+    Dim n = r.Names.Count, start = output.Position, ty = r.Types.Select(AddressOf Fn.BaseType).ToArray(), ml(n - 1) As Integer
+    Write(&H81) : Write16(n)
     For c = 0 To n - 1
       Dim a = Fn.TypeArg(r.Types(c), 0), k = c
       ml(c) = If(a = "max" OrElse ty(c).EndsWith("text") OrElse ty(c) = "xml", 4001, Math.Max(If(a = "", 1, CInt(Val(a))), r.Rows.Select(Function(x) If(TypeOf x(k) Is String, CStr(x(k)).Length, 0)).DefaultIfEmpty(0).Max()))
-      W32(0) : W16(1)
+      Write32(0) : Write16(1)
       Select Case ty(c)
-        Case "tinyint", "smallint", "int", "bigint" : W(&H26, CByte({1, 2, 4, 8}(Array.IndexOf({"tinyint", "smallint", "int", "bigint"}, ty(c)))))
-        Case "bit" : W(&H68, 1)
-        Case "float", "real" : W(&H6D, 8)
-        Case "money", "smallmoney" : W(&H6E, 8)
-        Case "decimal", "numeric" : W(&H6A, 17, 38, CByte(Val(Fn.TypeArg(r.Types(c), 1, "0"))))
-        Case "datetime", "smalldatetime", "date", "datetime2" : W(&H6F, 8)
-        Case "uniqueidentifier" : W(&H24, 16)
-        Case "varbinary", "binary", "image" : W(&HA5) : W16(8000)
-        Case "time" : W(&H29, 7)
-        Case Else : W(&HE7) : W16(If(ml(c) > 4000, &HFFFF, ml(c) * 2)) : W(Coll)
+        Case "tinyint", "smallint", "int", "bigint" : Write(&H26, CByte({1, 2, 4, 8}(Array.IndexOf({"tinyint", "smallint", "int", "bigint"}, ty(c)))))
+        Case "bit" : Write(&H68, 1)
+        Case "float", "real" : Write(&H6D, 8)
+        Case "money", "smallmoney" : Write(&H6E, 8)
+        Case "decimal", "numeric" : Write(&H6A, 17, 38, CByte(Val(Fn.TypeArg(r.Types(c), 1, "0"))))
+        Case "datetime", "smalldatetime", "date", "datetime2" : Write(&H6F, 8)
+        Case "uniqueidentifier" : Write(&H24, 16)
+        Case "varbinary", "binary", "image" : Write(&HA5) : Write16(8000)
+        Case "time" : Write(&H29, 7)
+        Case Else : Write(&HE7) : Write16(If(ml(c) > 4000, &HFFFF, ml(c) * 2)) : Write(Collation)
       End Select
-      W(BV(r.Names(c)))
+      Write(BVarChar(r.Names(c)))
     Next
     Try
       For Each row In r.Rows
-        W(&HD1)
+        Write(&HD1)
         For c = 0 To n - 1
-          WVal(ty(c), Fn.TypeArg(r.Types(c), 1, "0"), ml(c) > 4000, If(TypeOf row(c) Is DBNull, Nothing, row(c)))
+          WriteValue(ty(c), Fn.TypeArg(r.Types(c), 1, "0"), ml(c) > 4000, If(TypeOf row(c) Is DBNull, Nothing, row(c)))
         Next
       Next
     Catch
-      o.SetLength(start) : Throw
+      output.SetLength(start) : Throw
     End Try
     SendDone(&HC1, r.Rows.Count)
   End Sub
 
-  Private Sub WVal(t As String, scale As String, plp As Boolean, v As Object)
+  Private Sub WriteValue(t As String, scale As String, plp As Boolean, v As Object)
     Dim cv = Function(ty As String) Fn.Conv(v, ty, Nothing, "")
     Select Case t
       Case "tinyint", "smallint", "int", "bigint"
         Dim sz = {1, 2, 4, 8}(Array.IndexOf({"tinyint", "smallint", "int", "bigint"}, t))
-        If v Is Nothing Then W(0) Else W(CByte(sz)) : o.Write(BitConverter.GetBytes(CLng(cv("bigint"))), 0, sz)
-      Case "bit" : If v Is Nothing Then W(0) Else W(1, CByte(cv("bit")))
-      Case "float", "real" : If v Is Nothing Then W(0) Else W(8) : W(BitConverter.GetBytes(CDbl(cv("float"))))
+        If v Is Nothing Then Write(0) Else Write(CByte(sz)) : output.Write(BitConverter.GetBytes(CLng(cv("bigint"))), 0, sz)
+      Case "bit" : If v Is Nothing Then Write(0) Else Write(1, CByte(cv("bit")))
+      Case "float", "real" : If v Is Nothing Then Write(0) Else Write(8) : Write(BitConverter.GetBytes(CDbl(cv("float"))))
       Case "money", "smallmoney"
-        If v Is Nothing Then W(0) : Return
+        If v Is Nothing Then Write(0) : Return
         Dim x = CLng(Math.Round(CDec(cv("float")) * 10000D, MidpointRounding.AwayFromZero))
-        W(8) : W32(x >> 32) : W32(x)
+        Write(8) : Write32(x >> 32) : Write32(x)
       Case "decimal", "numeric"
-        If v Is Nothing Then W(0) : Return
+        If v Is Nothing Then Write(0) : Return
         Dim d = Math.Round(CDec(cv("float")), CInt(scale), MidpointRounding.AwayFromZero), b(15) As Byte, mag = New BigInteger(Math.Abs(d) * CDec(Math.Pow(10, CInt(scale)))).ToByteArray()
         Array.Copy(mag, b, Math.Min(16, mag.Length))
-        W(17, CByte(If(d < 0, 0, 1))) : W(b)
+        Write(17, CByte(If(d < 0, 0, 1))) : Write(b)
       Case "datetime", "smalldatetime", "date", "datetime2"
-        If v Is Nothing Then W(0) : Return
+        If v Is Nothing Then Write(0) : Return
         Dim d = Fn.ParseDate(CStr(cv("datetime")))
-        W(8) : W32((d.Date - New DateTime(1900, 1, 1)).Days) : W32(CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3)))
+        Write(8) : Write32((d.Date - New DateTime(1900, 1, 1)).Days) : Write32(CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3)))
       Case "uniqueidentifier"
-        If v Is Nothing Then W(0) Else W(16) : W(Guid.Parse(CStr(cv("uniqueidentifier"))).ToByteArray())
+        If v Is Nothing Then Write(0) Else Write(16) : Write(Guid.Parse(CStr(cv("uniqueidentifier"))).ToByteArray())
       Case "time"
         ' TIMEN of scale 7: five bytes of 100-nanosecond units since midnight.
-        If v Is Nothing Then W(0) Else W(5) : W(BitConverter.GetBytes(TimeSpan.Parse(CStr(cv("nvarchar")), CultureInfo.InvariantCulture).Ticks).Take(5).ToArray())
+        If v Is Nothing Then Write(0) Else Write(5) : Write(BitConverter.GetBytes(TimeSpan.Parse(CStr(cv("nvarchar")), CultureInfo.InvariantCulture).Ticks).Take(5).ToArray())
       Case "varbinary", "binary", "image"
         Dim b = If(TypeOf v Is Byte(), CType(v, Byte()), Encoding.UTF8.GetBytes(CStr(If(v, ""))))
-        If v Is Nothing Then W16(&HFFFF) Else W16(b.Length) : W(b)
+        If v Is Nothing Then Write16(&HFFFF) Else Write16(b.Length) : Write(b)
       Case Else
         Dim b = If(v Is Nothing, Nothing, Encoding.Unicode.GetBytes(CStr(cv("nvarchar"))))
         If Not plp Then
-          If b Is Nothing Then W16(&HFFFF) Else W16(b.Length) : W(b)
+          If b Is Nothing Then Write16(&HFFFF) Else Write16(b.Length) : Write(b)
         ElseIf b Is Nothing Then
-          W(BitConverter.GetBytes(-1L))
+          Write(BitConverter.GetBytes(-1L))
         Else
-          W(BitConverter.GetBytes(CLng(b.Length)))
-          If b.Length > 0 Then W32(b.Length) : W(b)
-          W32(0)
+          Write(BitConverter.GetBytes(CLng(b.Length)))
+          If b.Length > 0 Then Write32(b.Length) : Write(b)
+          Write32(0)
         End If
     End Select
   End Sub
