@@ -40,7 +40,7 @@ Public Class F_Document
 
     End Sub
 
-    Private Sub txtView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdView.Click
+    Private Sub cmdView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdView.Click
 
         ' View works from Document.Path, so the shown path is stored on Document first, even if OK
         ' is never pressed.
