@@ -96,6 +96,5 @@ Public Class F_Reminders
             ' Saved after each send, so a later failure cannot leave a sent reminder unflagged.
             _Diary.Update(_ds)
         Next
-        _Diary.Update(_ds)
     End Sub
 End Class
