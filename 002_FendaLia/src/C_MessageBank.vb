@@ -112,7 +112,9 @@ Public Class C_MessageBank
     End Sub
 
     Public Sub Delete()
-        ' Needs _dr, which is set only by loading an existing message or by its first Save.
+        ' _dr is set only by loading an existing message or by its first Save; a message never
+        ' saved has no row to delete.
+        If _dr Is Nothing Then Return
         _dr.Delete()
         _data.Update(_ds)
     End Sub

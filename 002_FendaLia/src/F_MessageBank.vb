@@ -48,7 +48,7 @@ Public Class F_MessageBank
         frm.Msg = Msg
 
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            _Category.Messages.Add(Msg)
+            _Category.Messages.Add(Msg, Msg.MessageGUID)
             tgMessages.DataSource = _Category.Messages
             tgMessages.Rebind(False)
             FormatGrid()
@@ -73,7 +73,7 @@ Public Class F_MessageBank
 
     Private Sub cmdDeleteMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteMessage.Click
         Dim MsgGUID As String = tgMessages(tgMessages.Row, 1).ToString
-        Dim Msg As New C_MessageBank(MsgGUID, Nothing)
+        Dim Msg As C_MessageBank = _Category.Messages(MsgGUID)
 
         If MessageBox.Show("OK to delete message?", "Delete message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = vbYes Then
             _Category.Messages.Remove(MsgGUID)

@@ -312,6 +312,14 @@ Public Class SmsTests
             mb.txtCategoryName.Text = name
             mb.cmdAddMessage.PerformClick()
             mb.cmdAddMessage.PerformClick()
+            mb.cmdAddMessage.PerformClick()
+            ' Messages added in this sitting are deleted and edited before OK.
+            mb.tgMessages.Row = 1
+            mb.cmdDeleteMessage.PerformClick()
+            Assert.Equal("Delete message: OK to delete message?", d.Shown.Single)
+            mb.tgMessages.Row = 1
+            mb.cmdEditMessage.PerformClick()
+            Assert.Equal({"Tip 1", "Tip 4"}, Enumerable.Range(0, mb.tgMessages.RowCount).Select(Function(i) mb.tgMessages(i, 3)))
             mb.OK_Button.PerformClick()
         End Using
         Dim category As Object = Scalar("SELECT CategoryGUID FROM MessageBankCategories WHERE CategoryName = @p0", name)
@@ -329,7 +337,7 @@ Public Class SmsTests
             End Using
             If f.Visible Then f.Close()
         Next
-        Assert.Equal({"Tip 1", "Tip 2"}, Outbox.Select(Function(r) r("data1").ToString.Replace(" www.smsapp.example", "")))
+        Assert.Equal({"Tip 1", "Tip 4"}, Outbox.Select(Function(r) r("data1").ToString.Replace(" www.smsapp.example", "")))
         Assert.Equal({"06/May/2030", "07/May/2030"}, Outbox.Select(Function(r) r("sendtime").ToString.Substring(0, 11)))
         Call New C_MessageBankCategories(category.ToString).Delete()
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM MessageBank WHERE CategoryGUID = @p0", category))
