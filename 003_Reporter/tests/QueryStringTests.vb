@@ -96,6 +96,9 @@ Public Class QueryStringTests
         Pick(q, 1, #3/1/2024#, #3/31/2024#)
         Assert.Equal(" ( dbo.Birthday(DOB, '01 Mar 2024', '31 Mar 2024') = 1) ", q.QueryString(False))
         Assert.Equal("O'Brien,Smith", Db.Surnames(q.QueryString(False)))
+        ' Over New Year, with both dates in one year, as the SQL function ignores the years.
+        Pick(q, 1, #12/1/2026#, #1/31/2026#)
+        Assert.Equal("Naidoo", Db.Surnames(q.QueryString(False)))
     End Sub
 
     <Fact>

@@ -202,12 +202,11 @@ Public Module Fn
     End Select
   End Function
 
-  ' dbo.Birthday(@DOB, @From, @To): 1 when DOB's month and day fall in [From, To] ignoring the year.
+  ' dbo.Birthday(@DOB, @From, @To): 1 when DOB's month and day fall in [From, To] ignoring the years;
+  ' a From whose month and day come after To's wraps over New Year.
   Public Function Birthday(dob As Object, f As Object, t As Object) As Object
     If dob Is Nothing OrElse TypeOf dob Is DBNull OrElse f Is Nothing OrElse TypeOf f Is DBNull OrElse t Is Nothing OrElse TypeOf t Is DBNull Then Return 0L
     Dim d = AsDate(dob), a = AsDate(f), b = AsDate(t)
-    If b < a Then Return 0L
-    If (b - a).TotalDays >= 365 Then Return 1L
     Dim md = d.Month * 100 + d.Day, ma = a.Month * 100 + a.Day, mb = b.Month * 100 + b.Day
     Return If(If(ma <= mb, md >= ma AndAlso md <= mb, md >= ma OrElse md <= mb), 1L, 0L)
   End Function
